@@ -1,0 +1,30 @@
+using Microsoft.VisualBasic.CompilerServices;
+using System.Windows.Forms;
+using System.Windows.Forms.Design;
+namespace DorteVan
+{
+    /// <summary>
+    /// Property-grid editor for the flow binary modeling data file, preselecting the configured
+    /// name.
+    /// </summary>
+    public class clsFileNameEditorBMDQ : FileNameEditor
+    {
+        protected override void InitializeDialog(OpenFileDialog openFileDialog)
+        {
+            base.InitializeDialog(openFileDialog);   // Initialize the base class.
+
+            // Customize the file dialog box.
+            openFileDialog.AddExtension = true;
+            // A missing file is accepted, so a new output name can be typed.
+            openFileDialog.CheckFileExists = false;
+            openFileDialog.InitialDirectory = modPreRiv1.Project.FileName;
+            // The setting goes through Conversions.ToString before it becomes the dialog's file
+            // name.
+            openFileDialog.FileName = Conversions.ToString(modPreRiv1.Project.RunOptions.BMDMainQ);
+            openFileDialog.DefaultExt = ".bmd";
+            openFileDialog.Filter = "Binary Modeling Data file (*.bmd)|*.bmd";
+
+        }
+    }
+
+}
