@@ -1,0 +1,1 @@
+' Stand-in for the maker's WRDB libraries; see WRDB.vbproj.
