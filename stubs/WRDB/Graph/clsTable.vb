@@ -1,5 +1,7 @@
 ' Stands in for the WRDB library's table descriptor (WRDB.Graph.clsTable): where a table of
-' observed data lives (a project table, a data file or a BMD file) and how to open it.
+' observed data lives (a WRDB project table, a text table file or a data file such as a BMD file)
+' and how to open it. WRDB projects are SQLite databases (see CreateWRDBTable).
+Imports System.IO
 Imports WRDB.Data
 
 Namespace Graph
@@ -38,29 +40,65 @@ Namespace Graph
 
         Private ReadOnly ProjectFile As String
 
+        ''' <summary>
+        ''' ProjectFile is the calling program's project; relative data file names are taken from its folder.
+        ''' </summary>
         Public Sub New(ByVal ProjectFile As String, ByVal ExpertMode As Boolean)
             Me.ProjectFile = ProjectFile
         End Sub
+
+        Private Function FullName(ByVal FileName As String, ByVal Folder As String) As String
+            If Folder = "" AndAlso Not String.IsNullOrEmpty(ProjectFile) Then Folder = Path.GetDirectoryName(ProjectFile)
+            Return If(Path.IsPathRooted(FileName) OrElse Folder = "", FileName, Path.Combine(Folder, FileName))
+        End Function
 
         ''' <summary>
         ''' Opens a data file (model output and the like) as a memory table; FileName may be relative to Folder.
         ''' </summary>
         Public Function CreateWRDBDataTable(ByVal FileName As String, ByVal Folder As String) As Boolean
-            Throw New NotImplementedException
+            FileName = FullName(FileName, Folder)
+            If Not File.Exists(FileName) Then Return False
+            dsData = clsData.Instantiate(FileName)
+            TableType = enumTableType.wrdMemoryTable
+            DataSource = FileName
+            TableFile = Path.GetFileName(FileName)
+            TableName = Path.GetFileNameWithoutExtension(FileName)
+            Return True
         End Function
 
         ''' <summary>
-        ''' Opens a table file (tab- or comma-delimited text) in Folder as a file table.
+        ''' Opens a table file (tab- or comma-delimited text with a heading line) in Folder as a file
+        ''' table, loaded into a memory database under TableName (by default the file name).
         ''' </summary>
         Public Function CreateDatabaseFileTable(ByVal Folder As String, ByVal FileName As String, Optional ByVal TableName As String = "") As Boolean
-            Throw New NotImplementedException
+            Dim FilePath As String = FullName(FileName, Folder)
+            If Not File.Exists(FilePath) OrElse Not {".txt", ".csv"}.Contains(Path.GetExtension(FilePath).ToLower) Then Return False
+            If TableName = "" Then TableName = Path.GetFileNameWithoutExtension(FilePath)
+            Me.TableName = Text.RegularExpressions.Regex.Replace(TableName, "\W", "_")
+            WRDBProject = New clsProject(Me.TableName, New clsDatabase(":memory:"))
+            WRDBProject.DB.CreateTable(Me.TableName, clsDataText.ReadTable(FilePath))
+            TableType = enumTableType.wrdbFile
+            DataSource = Path.GetDirectoryName(FilePath) & Path.DirectorySeparatorChar
+            TableFile = Path.GetFileName(FilePath)
+            Return True
         End Function
 
         ''' <summary>
-        ''' Opens the named WRDB project; TableName is set by the caller.
+        ''' Opens the WRDB project ProjectName: the SQLite database ProjectName.sqlite in the WRDB folder,
+        ''' or the database file that ProjectName names. TableName is set by the caller.
         ''' </summary>
         Public Function CreateWRDBTable(ByVal ProjectName As String, ByVal TableType As enumTableType) As Boolean
-            Throw New NotImplementedException
+            Dim DBFile As String = ProjectFileName(ProjectName)
+            If Not File.Exists(DBFile) Then Return False
+            WRDBProject = New clsProject(ProjectName, New clsDatabase(DBFile))
+            Me.ProjectName = ProjectName
+            Me.TableType = TableType
+            DataSource = DBFile
+            Return True
+        End Function
+
+        Public Shared Function ProjectFileName(ByVal ProjectName As String) As String
+            Return If(Path.IsPathRooted(ProjectName), ProjectName, Path.Combine(WRDBPath, ProjectName & ".sqlite"))
         End Function
 
         ''' <summary>
@@ -69,8 +107,8 @@ Namespace Graph
         Public Overrides Function ToString() As String
             Select Case TableType
                 Case enumTableType.wrdbFile : Return TableFile
-                Case enumTableType.wrdMemoryTable, enumTableType.dtBMD : Return IO.Path.GetFileName(DataSource)
-                Case Else : Return If(ProjectName = "", TableName, $"{ProjectName}: {TableName}")
+                Case enumTableType.wrdMemoryTable, enumTableType.dtBMD : Return Path.GetFileName(DataSource)
+                Case Else : Return If(ProjectName = "", TableName, $"{Path.GetFileNameWithoutExtension(ProjectName)}: {TableName}")
             End Select
         End Function
 
