@@ -53,11 +53,12 @@ Namespace Graph
         End Function
 
         ''' <summary>
-        ''' Opens a data file (model output and the like) as a memory table; FileName may be relative to Folder.
+        ''' Opens a data file (a BMD file, or delimited text such as model output) as a memory table; FileName may be relative to Folder.
         ''' </summary>
         Public Function CreateWRDBDataTable(ByVal FileName As String, ByVal Folder As String) As Boolean
             FileName = FullName(FileName, Folder)
-            If Not File.Exists(FileName) Then Return False
+            ' WDM, HBN and TS files are binary formats of other programs, which this reader lacks.
+            If Not File.Exists(FileName) OrElse {".wdm", ".hbn", ".ts"}.Contains(Path.GetExtension(FileName).ToLower) Then Return False
             dsData = clsData.Instantiate(FileName)
             TableType = enumTableType.wrdMemoryTable
             DataSource = FileName
