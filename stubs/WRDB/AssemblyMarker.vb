@@ -1,1 +1,0 @@
-' Stand-in for the maker's WRDB libraries; see WRDB.vbproj.
