@@ -7,6 +7,11 @@ Namespace Controls
     Public Class ContextMenuEventArgs
         Inherits CancelEventArgs
 
+        ''' <summary>
+        ''' The grid menu's actions. The callers were written against several versions of this list, so
+        ''' each action's other names share its value (an insert is also InsertRowBefore, InsertRows and
+        ''' RowInserted).
+        ''' </summary>
         Public Enum ContextMenuTypeEnum
             Cut
             Copy
