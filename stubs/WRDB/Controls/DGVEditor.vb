@@ -49,6 +49,7 @@ Namespace Controls
             Public ValueType As Type, AllowBlank As Boolean, MinValue As Object, MaxValue As Object
         End Class
 
+        Private Shared Editors As New Runtime.CompilerServices.ConditionalWeakTable(Of DataGridView, DGVEditor)
         Private WithEvents dgv As DataGridView
         Private WithEvents mnu As New ContextMenuStrip
         Private Doc As PrintDocument
@@ -58,6 +59,14 @@ Namespace Controls
         Private _AllowRowChange, _AutoNumberRows As Boolean
 
         Public Sub New(Grid As DataGridView, Optional GridFont As Font = Nothing, Optional BackColor As Color = Nothing, Optional AltBackColor As Color = Nothing, Optional RowHeight As Integer = 0, Optional PrintDoc As PrintDocument = Nothing)
+            'a grid wrapped again (as frmPreferences does on each refresh) leaves its earlier editor
+            Dim Old As DGVEditor = Nothing
+            If Editors.TryGetValue(Grid, Old) Then
+                If Grid.ContextMenuStrip Is Old.mnu Then Grid.ContextMenuStrip = Nothing
+                Old.dgv = Nothing
+                Editors.Remove(Grid)
+            End If
+            Editors.Add(Grid, Me)
             dgv = Grid
             Doc = PrintDoc
             If GridFont IsNot Nothing Then dgv.Font = GridFont
@@ -161,7 +170,7 @@ Namespace Controls
                     Old.DefaultCellStyle.Format = "MM/dd/yyyy HH:mm"
                     Exit Sub
                 Case enumColumnTypes.Link
-                    NewCol = New DataGridViewLinkColumn With {.TrackVisitedState = TypeOf Items Is Boolean AndAlso CBool(Items)}
+                    NewCol = New DataGridViewLinkColumn
                 Case Else
                     Dim cbo As New DataGridViewComboBoxColumn With {.FlatStyle = FlatStyle.Flat}
                     If TypeOf Items Is IEnumerable AndAlso Not TypeOf Items Is String Then
@@ -178,6 +187,8 @@ Namespace Controls
             End With
             dgv.Columns.RemoveAt(Col)
             dgv.Columns.Insert(Col, NewCol)
+            'set once the column is in the grid (Mono fails on a link column outside one)
+            If ColType = enumColumnTypes.Link Then CType(NewCol, DataGridViewLinkColumn).TrackVisitedState = TypeOf Items Is Boolean AndAlso CBool(Items)
         End Sub
 
         ''' <summary>Makes one cell a drop-down list of Items; its value (or DefaultValue when blank) stays.</summary>
@@ -453,8 +464,8 @@ Namespace Controls
 
         ''' <summary>Copies the selected cells as tab-separated lines (unselected cells inside the block are blank).</summary>
         Private Sub CopyCells()
-            If dgv.SelectedCells.Count = 0 Then Exit Sub
-            Dim Cells = dgv.SelectedCells.Cast(Of DataGridViewCell)()
+            Dim Cells = dgv.SelectedCells.Cast(Of DataGridViewCell)().Where(Function(c) c.RowIndex < DataRowCount())
+            If Not Cells.Any Then Exit Sub
             Dim sb As New System.Text.StringBuilder
             For r As Integer = Cells.Min(Function(c) c.RowIndex) To Cells.Max(Function(c) c.RowIndex)
                 Dim Line As New List(Of String)

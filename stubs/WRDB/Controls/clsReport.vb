@@ -33,9 +33,9 @@ Namespace Controls
             Public Grid As DataGridView, ScaleToFit As Boolean, NoHeadings As Boolean, Widths As Single()
         End Class
 
-        ''' <summary>A string (clipped to Width when Width > 0), or a line to X2, Y2 when Text is Nothing; in points.</summary>
+        ''' <summary>A string at X, Y, or a line to X2, Y2 when Text is Nothing; in points.</summary>
         Private Class DrawItem
-            Public Text As String, Font As Font, Color As Color, X As Single, Y As Single, Width As Single, X2 As Single, Y2 As Single
+            Public Text As String, Font As Font, Color As Color, X As Single, Y As Single, X2 As Single, Y2 As Single
         End Class
 
         Private Doc As PrintDocument
@@ -101,7 +101,6 @@ Namespace Controls
             Pages = New List(Of List(Of DrawItem))
             Using bmp As New Bitmap(1, 1)
                 g = Graphics.FromImage(bmp)
-                g.PageUnit = GraphicsUnit.Point
                 NewPage()
                 For Each Item As Object In Items
                     If TypeOf Item Is Single Then
@@ -130,6 +129,7 @@ Namespace Controls
             For Each h As TextItem In Headers
                 PutText(h, Pages.Count)
             Next
+            If Headers.Count > 0 Then Y += 4
         End Sub
 
         Private Function ExpandText(t As TextItem, PageNo As Integer) As String()
@@ -147,7 +147,7 @@ Namespace Controls
                 For i As Integer = 0 To Parts.Length - 1
                     If Parts(i) = "" Then Continue For
                     Dim Align As HorizontalAlignment = If(Parts.Length = 1, t.Align, CType(Choose(Math.Min(i, 2) + 1, HorizontalAlignment.Left, HorizontalAlignment.Center, HorizontalAlignment.Right), HorizontalAlignment))
-                    Dim w As Single = g.MeasureString(Parts(i), t.Font).Width
+                    Dim w As Single = Measure(Parts(i), t.Font)
                     Dim X As Single = If(Align = HorizontalAlignment.Left, PageLeft, If(Align = HorizontalAlignment.Right, PageRight - w, (PageLeft + PageRight - w) / 2))
                     Page.Add(New DrawItem With {.Text = Parts(i), .Font = t.Font, .Color = t.Color, .X = X, .Y = Y})
                 Next
@@ -166,9 +166,9 @@ Namespace Controls
             Dim W(Cols.Count - 1) As Single
             For i As Integer = 0 To Cols.Count - 1
                 If gi.Widths IsNot Nothing AndAlso i < gi.Widths.Length Then W(i) = gi.Widths(i) * 72 : Continue For
-                If Headings Then W(i) = g.MeasureString(Cols(i).HeaderText, HeadFont).Width
+                If Headings Then W(i) = Measure(Cols(i).HeaderText, HeadFont)
                 For Each r As DataGridViewRow In Rows
-                    W(i) = Math.Max(W(i), g.MeasureString(CellText(r.Cells(Cols(i).Index)), r.Cells(Cols(i).Index).InheritedStyle.Font).Width)
+                    W(i) = Math.Max(W(i), Measure(CellText(r.Cells(Cols(i).Index)), r.Cells(Cols(i).Index).InheritedStyle.Font))
                 Next
                 W(i) += 6
             Next
@@ -183,6 +183,19 @@ Namespace Controls
                 PutRow(Cells.Select(Function(c) CellText(c)).ToList, Cells.Select(Function(c) c.InheritedStyle.Font).ToList, Cells.Select(Function(c) c.InheritedStyle.Alignment).ToList, W, Scale, Lines)
             Next
         End Sub
+
+        ''' <summary>
+        ''' The same font with its size in pixels: on a graphics in pixels scaled to points (or unscaled,
+        ''' for measuring) it has its size in points. This is how text lays out in points on every
+        ''' graphics, including libgdiplus, which ignores a page unit of points for text.
+        ''' </summary>
+        Private Shared Function PointFont(f As Font) As Font
+            Return New Font(f.FontFamily, f.SizeInPoints, f.Style, GraphicsUnit.Pixel)
+        End Function
+
+        Private Function Measure(Text As String, f As Font) As Single
+            Return g.MeasureString(Text, PointFont(f)).Width
+        End Function
 
         Private Function CellText(Cell As DataGridViewCell) As String
             Return Convert.ToString(Cell.FormattedValue).Replace(vbCr, "")
@@ -204,18 +217,18 @@ Namespace Controls
                 If X + cw > PageRight + 1 Then cw = PageRight - X
                 If cw <= 0 Then Exit For
                 Dim f As Font = If(Scale < 1, New Font(Fonts(i).FontFamily, Fonts(i).SizeInPoints * Scale, Fonts(i).Style, GraphicsUnit.Point), Fonts(i))
-                Dim tw As Single = g.MeasureString(Texts(i), f).Width
+                'text wider than its column is cut short
+                Dim Text As String = Texts(i), tw As Single = Measure(Text, f)
+                Do While Text <> "" AndAlso tw > cw - 2
+                    Text = Text.Substring(0, Text.Length - 1) : tw = Measure(Text, f)
+                Loop
                 Dim Align As String = Aligns(i).ToString
-                Dim tx As Single = If(Align.EndsWith("Right"), X + cw - tw - 2, If(Align.EndsWith("Center"), X + (cw - tw) / 2, X + 2))
-                If Texts(i) <> "" Then Page.Add(New DrawItem With {.Text = Texts(i), .Font = f, .Color = Color.Black, .X = Math.Max(tx, X), .Y = Y + 1, .Width = X + cw - Math.Max(tx, X)})
-                If Lines Then
-                    Page.Add(New DrawItem With {.X = X, .Y = Y, .X2 = X, .Y2 = Y + h})
-                    Page.Add(New DrawItem With {.X = X + cw, .Y = Y, .X2 = X + cw, .Y2 = Y + h})
-                    Page.Add(New DrawItem With {.X = X, .Y = Y, .X2 = X + cw, .Y2 = Y})
-                    Page.Add(New DrawItem With {.X = X, .Y = Y + h, .X2 = X + cw, .Y2 = Y + h})
-                End If
+                Dim tx As Single = If(Align.EndsWith("Right"), X + cw - tw - 1, If(Align.EndsWith("Center"), X + (cw - tw) / 2, X + 1))
+                If Text <> "" Then Page.Add(New DrawItem With {.Text = Text, .Font = f, .Color = Color.Black, .X = tx, .Y = Y + 1})
+                If Lines Then Page.Add(New DrawItem With {.X = X, .Y = Y, .X2 = X + cw, .Y2 = Y}) : Page.Add(New DrawItem With {.X = X, .Y = Y, .X2 = X, .Y2 = Y + h})
                 X += cw
             Next
+            If Lines Then Page.Add(New DrawItem With {.X = X, .Y = Y, .X2 = X, .Y2 = Y + h}) : Page.Add(New DrawItem With {.X = PageLeft, .Y = Y + h, .X2 = X, .Y2 = Y + h})
             Y += h
         End Sub
 
@@ -230,12 +243,14 @@ Namespace Controls
             AddHandler Doc.QueryPageSettings, AddressOf Doc_QueryPageSettings
             AddHandler Doc.PrintPage, AddressOf Doc_PrintPage
             Try
-                If Preview Then
+                If Not Preview Then
+                    Doc.Print()
+                ElseIf Doc.PrinterSettings.IsValid Then
                     Using dlg As New PrintPreviewDialog With {.Document = Doc, .Width = 800, .Height = 700}
                         dlg.ShowDialog()
                     End Using
                 Else
-                    Doc.Print()
+                    ShowPreview()
                 End If
             Finally
                 RemoveHandler Doc.BeginPrint, AddressOf Doc_BeginPrint
@@ -253,20 +268,65 @@ Namespace Controls
         End Sub
 
         Private Sub Doc_PrintPage(sender As Object, e As PrintPageEventArgs)
-            e.Graphics.PageUnit = GraphicsUnit.Point
-            Using Pen As New Pen(Color.Black, 0.5), Format As New StringFormat(StringFormatFlags.NoWrap)
-                For Each d As DrawItem In Pages(PageIndex)
+            DrawPage(e.Graphics, PageIndex)
+            PageIndex += 1
+            e.HasMorePages = PageIndex < Pages.Count
+        End Sub
+
+        Private Sub DrawPage(Gr As Graphics, Page As Integer)
+            Gr.PageUnit = GraphicsUnit.Pixel
+            Gr.ScaleTransform(Gr.DpiX / 72, Gr.DpiY / 72)
+            Using Pen As New Pen(Color.Black, 0.5)
+                For Each d As DrawItem In Pages(Page)
                     If d.Text Is Nothing Then
-                        e.Graphics.DrawLine(Pen, d.X, d.Y, d.X2, d.Y2)
+                        Gr.DrawLine(Pen, d.X, d.Y, d.X2, d.Y2)
                     Else
                         Using Brush As New SolidBrush(d.Color)
-                            e.Graphics.DrawString(d.Text, d.Font, Brush, New RectangleF(d.X, d.Y, If(d.Width > 0, d.Width, PaperW), PaperH), Format)
+                            Gr.DrawString(d.Text, PointFont(d.Font), Brush, d.X, d.Y)
                         End Using
                     End If
                 Next
             End Using
-            PageIndex += 1
-            e.HasMorePages = PageIndex < Pages.Count
+        End Sub
+
+        ''' <summary>
+        ''' Preview window for when the PrintDocument has no valid printer (the PrintPreviewDialog then
+        ''' cannot render): shows the pages drawn on bitmaps, page by page.
+        ''' </summary>
+        Private Sub ShowPreview()
+            Using frm As New Form With {.Text = "Print Preview", .Width = 850, .Height = 900, .StartPosition = FormStartPosition.CenterScreen}
+                Dim pic As New PictureBox With {.SizeMode = PictureBoxSizeMode.AutoSize}
+                Dim pnl As New Panel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = SystemColors.AppWorkspace}
+                Dim bar As New ToolStrip, lbl As New ToolStripLabel, Page As Integer = 0
+                Dim ShowPage As Action(Of Integer) = Sub(p)
+                                                         Page = Math.Max(0, Math.Min(p, Pages.Count - 1))
+                                                         Dim bmp As New Bitmap(CInt(PaperW * 96 / 72), CInt(PaperH * 96 / 72))
+                                                         Using Gr As Graphics = Graphics.FromImage(bmp)
+                                                             Gr.Clear(Color.White)
+                                                             DrawPage(Gr, Page)
+                                                         End Using
+                                                         If pic.Image IsNot Nothing Then pic.Image.Dispose()
+                                                         pic.Image = bmp
+                                                         lbl.Text = String.Format("Page {0} of {1}", Page + 1, Pages.Count)
+                                                     End Sub
+                bar.Items.Add("&Print", Nothing, Sub()
+                                                      Try
+                                                          Doc.Print()
+                                                      Catch ex As Exception
+                                                          MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                                      End Try
+                                                  End Sub)
+                bar.Items.Add("< Pre&vious", Nothing, Sub() ShowPage(Page - 1))
+                bar.Items.Add("&Next >", Nothing, Sub() ShowPage(Page + 1))
+                bar.Items.Add(lbl)
+                bar.Items.Add("&Close", Nothing, Sub() frm.Close())
+                pnl.Controls.Add(pic)
+                frm.Controls.Add(pnl)
+                frm.Controls.Add(bar)
+                ShowPage(0)
+                frm.ShowDialog()
+                pic.Image.Dispose()
+            End Using
         End Sub
 
         ''' <summary>Asks for a file name and writes the report there as a PDF file; opens it afterwards when OpenAfterSave.</summary>
@@ -302,13 +362,11 @@ Namespace Controls
                         Continue For
                     End If
                     Dim Size As Single = d.Font.SizeInPoints, LineY As Single = d.Y
-                    If d.Width > 0 Then sb.AppendFormat("q {0} 0 {1} {2} re W n{3}", N(d.X), N(d.Width), N(PaperH), vbLf)
                     For Each Line As String In d.Text.Split(ChrW(10))
                         sb.AppendFormat("BT /F{0} {1} Tf {2} {3} {4} rg {5} {6} Td ({7}) Tj ET{8}", If(d.Font.Bold, 2, 1), N(Size), N(d.Color.R / 255.0F), N(d.Color.G / 255.0F), N(d.Color.B / 255.0F),
                                         N(d.X), N(PaperH - LineY - Size * 0.9F), Line.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)"), vbLf)
                         LineY += d.Font.GetHeight(72)
                     Next
-                    If d.Width > 0 Then sb.Append("Q" & vbLf)
                 Next
                 Dim Content As String = sb.ToString
                 Objs.Add(String.Format("<< /Length {0} >>{1}stream{1}{2}endstream", Latin1.GetByteCount(Content), vbLf, Content))
