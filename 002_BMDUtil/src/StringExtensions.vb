@@ -92,7 +92,7 @@ Friend Module StringExtensions
     Public Function ContainsAny(ByVal s As String, ByVal value As String, Optional ByVal comparisonType As StringComparison = StringComparison.InvariantCulture)
         ' Each character is tested on its own, so an empty value gives False.
         For Each c As Char In value.ToCharArray
-            If s.Contains(c, comparisonType) Then Return True
+            If s.IndexOf(c, comparisonType) >= 0 Then Return True
         Next
         Return False
     End Function
@@ -108,7 +108,7 @@ Friend Module StringExtensions
         ' Returns True on the first match, and False when no values are passed. An empty
         ' string in values always matches.
         For Each StringValue As String In values
-            If s.Contains(StringValue, comparisonType) Then Return True
+            If s.IndexOf(StringValue, comparisonType) >= 0 Then Return True
         Next
         Return False
     End Function

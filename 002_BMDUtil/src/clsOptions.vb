@@ -71,13 +71,13 @@ Public Class clsOptions
     Public Property BMD2_LogLevel As BMD2Net.clsBMD2.enumLogLevelThreshold = clsBMD2.enumLogLevelThreshold.None
 
     <Category("BMD2 Settings"), DisplayName(" 2. Optimization:"), Description("Select optimization method when creating new file. (OnRead on valid when reading existing, unoptimized files)")>
-    Public Property BMD2_Optimization As BMD2Net.clsBMD2.enumOptimization = clsBMD2.enumOptimization.BMD2
+    Public Property BMD2_Optimization As BMD2Net.clsBMD2.enumOptimization = clsBMD2.enumOptimization.OnClose
 
     <Category("BMD2 Settings"), DisplayName(" 3. Close Algorithm:"), Description("Select type of algorithm to use during optimization (only if Optimization set to OnClose).")>
-    Public Property BMD2_OnCloseAlgorithm As BMD2Net.clsBMD2.enumOnCloseAlgorithm = clsBMD2.enumOnCloseAlgorithm.Hybrid
+    Public Property BMD2_OnCloseAlgorithm As BMD2Net.clsBMD2.enumOnCloseAlgorithm = clsBMD2.enumOnCloseAlgorithm.ByVariable
 
     <Category("BMD2 Settings"), DisplayName(" 4. File Access Method:"), Description("Select type of file access method to use.")>
-    Public Property BMD2_FileAccessMethod As BMD2Net.clsBMD2.enumFileAccessMethod = clsBMD2.enumFileAccessMethod.FileStream
+    Public Property BMD2_FileAccessMethod As BMD2Net.clsBMD2.enumFileAccessMethod = clsBMD2.enumFileAccessMethod.StdIO
 
     <Category("BMD2 Settings"), DisplayName(" 5. Max View Buffer Size:"), Description("Enter number of MB for maximum size of view buffer. Set to 0 to not impose a limit.")>
     Public Property BMD2_MaxViewBufferSize As Integer = 256

@@ -6,7 +6,6 @@ Imports WRDB.Controls
 Partial Public Class frmBMDUtil
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents dta As clsDataSource
 
 #Region "Supporting routines"
     ''' <summary>

@@ -142,4 +142,17 @@ Public Module modSettings
     End Select
   End Function
 
+  ''' <summary>
+  ''' Program-wide settings that the forms read when they open; created with the module, so they are
+  ''' in place before the first window loads.
+  ''' </summary>
+  Public Property ApplicationSettings As New clsApplicationSettings
+
+  Public Class clsApplicationSettings
+    ''' <summary>
+    ''' True keeps restored windows on the primary screen.
+    ''' </summary>
+    Public Property SingleScreen As Boolean = False
+  End Class
+
 End Module
