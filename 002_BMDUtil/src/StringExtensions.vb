@@ -92,7 +92,7 @@ Friend Module StringExtensions
     Public Function ContainsAny(ByVal s As String, ByVal value As String, Optional ByVal comparisonType As StringComparison = StringComparison.InvariantCulture)
         ' Each character is tested on its own, so an empty value gives False.
         For Each c As Char In value.ToCharArray
-            If s.IndexOf(c, comparisonType) >= 0 Then Return True
+            If s.IndexOf(CStr(c), comparisonType) >= 0 Then Return True
         Next
         Return False
     End Function

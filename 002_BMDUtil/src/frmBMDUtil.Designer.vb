@@ -960,6 +960,7 @@ Partial Class frmBMDUtil
         Me.dgBMD.Name = "dgBMD"
         Me.dgBMD.Size = New System.Drawing.Size(291, 234)
         Me.dgBMD.TabIndex = 0
+        Me.dgBMD.VirtualMode = True
         '
         'chkScientific
         '

@@ -1328,4 +1328,29 @@ Module modCommon
             End Set
         End Property
     End Structure
+
+    ''' <summary>
+    ''' The main window, once it has loaded; other forms read its selection and write to its status bar.
+    ''' </summary>
+    Friend BMDUtilForm As frmBMDUtil
+
+    ''' <summary>
+    ''' Enlarges the images on a form's buttons, labels and picture boxes to the screen's DPI (96 DPI is
+    ''' full size), so they keep their size beside the scaled text.
+    ''' </summary>
+    Public Sub AdjustControlImagesDpiScale(ByVal Container As Control, Optional ByVal Scale As Single = 0)
+        If Scale = 0 Then
+            Using g As Graphics = Container.CreateGraphics
+                Scale = g.DpiX / 96
+            End Using
+        End If
+        If Scale = 1 Then Exit Sub
+        For Each c As Control In Container.Controls
+            If TypeOf c Is ButtonBase OrElse TypeOf c Is Label OrElse TypeOf c Is PictureBox Then
+                Dim img As Image = CObj(c).Image
+                If img IsNot Nothing Then CObj(c).Image = New Bitmap(img, CInt(img.Width * Scale), CInt(img.Height * Scale))
+            End If
+            AdjustControlImagesDpiScale(c, Scale)
+        Next
+    End Sub
 End Module
