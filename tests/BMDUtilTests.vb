@@ -121,8 +121,8 @@ Public Class BMDUtilTests
     Public Sub TableShowsSelectedSeriesOverChosenDates()
         frm.OpenDta(WriteBmd("a.bmd", 5))
         frm.TabControl1.SelectedIndex = 2
-        frm.lstSegments.SelectedIndex = 1
-        frm.lstVariables.SelectedIndex = 1
+        frm.lstSegments.ClearSelected() : frm.lstSegments.SelectedIndex = 1
+        frm.lstVariables.ClearSelected() : frm.lstVariables.SelectedIndex = 1
         frm.dtStarting.Value = Start.AddHours(1)
         frm.dtEnding.Value = Start.AddHours(3)
         Assert.Equal(3, frm.dgBMD.RowCount - If(frm.dgBMD.AllowUserToAddRows, 1, 0))
