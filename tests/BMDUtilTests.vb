@@ -14,6 +14,7 @@ Public Class BMDUtilTests
 
     Private ReadOnly frm As New frmBMDUtil
     Private ReadOnly Dismissed As New List(Of String)
+    Private OnDialog As Action(Of Form) = Sub(f) f.Close()
     Private WithEvents Closer As New Timer With {.Interval = 100}
     Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
     Private ReadOnly Start As New Date(2020, 6, 1)
@@ -33,7 +34,7 @@ Public Class BMDUtilTests
 
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If f IsNot frm Then Dismissed.Add(f.Text) : f.Close()
+            If f IsNot frm Then Dismissed.Add(f.Text) : OnDialog(f)
         Next
     End Sub
 
@@ -118,6 +119,17 @@ Public Class BMDUtilTests
     End Sub
 
     <Fact>
+    Public Sub FilterDialogSelectsTheNamesItLeaves()
+        frm.OpenDta(WriteBmd("a.bmd", 5))
+        OnDialog = Sub(f)
+                       CType(f, frmFilter).txtFilter.Text = "Name LIKE '*3' OR Name = 'Seg1'"
+                       CType(f, frmFilter).btnOK.PerformClick()
+                   End Sub
+        frm.btnSegments.PerformClick()
+        Assert.Equal({"Seg1", "Seg3"}, frm.lstSegments.SelectedItems.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub TableShowsSelectedSeriesOverChosenDates()
         frm.OpenDta(WriteBmd("a.bmd", 5))
         frm.TabControl1.SelectedIndex = 2
@@ -170,6 +182,18 @@ Public Class BMDUtilTests
         frm.mnuFileExit.PerformClick()
         Assert.True(frm.IsDisposed)
         Assert.Empty(Dismissed)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsAcceptedAreApplied()
+        OnDialog = Sub(f)
+                       CType(f, frmOptions).Options.BMD_Optimization = True
+                       CType(f, frmOptions).btnOK.PerformClick()
+                   End Sub
+        frm.tbOptions.PerformClick()
+        Assert.True(frm.Options.BMD_Optimization)
+        Assert.True(clsBMD.Optimization)
+        clsBMD.Optimization = False
     End Sub
 
     <Fact>

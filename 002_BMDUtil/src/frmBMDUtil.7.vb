@@ -91,6 +91,8 @@ Partial Public Class frmBMDUtil
             Zed.Invalidate()
         Catch ex As Exception
             frmError.ErrorMsg(, ex)
+        Finally
+            UpdateStatus("")
         End Try
     End Sub
 
