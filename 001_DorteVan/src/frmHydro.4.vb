@@ -132,15 +132,15 @@ Partial Friend Class frmHydro
                                 ' becomes "ABCDEFGHIJKL". A blank name is warned about but stays
                                 ' blank.
                                 If .Name.Trim() = "" Or .Name.Trim().Length > 12 Then
-                                    WarningMsg("Invalid cross section name: '{0}'; the length should be between 1 and 12 characters; the cross section name was changed to: '{1}'", .Name, Left(.Name, 12).Trim())
-                                    .Name = Left(.Name, 12).Trim()
+                                    WarningMsg("Invalid cross section name: '{0}'; the length should be between 1 and 12 characters; the cross section name was changed to: '{1}'", .Name, Strings.Left(.Name, 12).Trim())
+                                    .Name = Strings.Left(.Name, 12).Trim()
                                 End If
 
                                 ' A blank lookup name is accepted; only names longer than 8
                                 ' characters are cut.
                                 If .LookupName.Trim() <> "" And .LookupName.Trim().Length > 8 Then
-                                    WarningMsg("Invalid lookup name: '{0}'; the length should be between 1 and 8 characters; the lookup name was changed to: '{1}'", .LookupName, Left(.LookupName, 8).Trim())
-                                    .LookupName = Left(.LookupName, 8).Trim()
+                                    WarningMsg("Invalid lookup name: '{0}'; the length should be between 1 and 8 characters; the lookup name was changed to: '{1}'", .LookupName, Strings.Left(.LookupName, 8).Trim())
+                                    .LookupName = Strings.Left(.LookupName, 8).Trim()
                                 End If
 
                                 ' lstPrint is indexed by grid row i, not by the packed index K -

@@ -48,7 +48,7 @@ Partial Friend Class frmImport
 
                 ' Version 4.0 and later files carry one extra leading line, which is skipped
                 ' unread.
-                If eFileVersion >= enumFileVersion.Version_4_0 Then hsFile.ReadLine()
+                If eFileVersion >= enumFileVersion.Version_2_0 Then hsFile.ReadLine()
 
                 ' process general information
                 .Description = hsFile.ReadLine
@@ -228,7 +228,7 @@ Partial Friend Class frmImport
                         ' get load flags
                         Dim sLoadFlag(16) As String
                         ' Older files have no load-flag line; their flags are all set to 0 below.
-                        If eFileVersion >= enumFileVersion.Version_4_0 Then
+                        If eFileVersion >= enumFileVersion.Version_2_0 Then
                             sLoadFlag = hsFile.ReadLine.Split(vbTab)
                         End If
 
@@ -241,7 +241,7 @@ Partial Friend Class frmImport
                             .Interp(c) = CInt(Val(sInterp(c)))
                             .ScaleFactors(c) = CSng(Val(sScale(c)))
                             .ConvFactors(c) = CSng(Val(sConv(c)))
-                            If eFileVersion >= enumFileVersion.Version_4_0 Then
+                            If eFileVersion >= enumFileVersion.Version_2_0 Then
                                 .LoadFlags(c) = CSng(Val(sLoadFlag(c)))
                             Else
                                 .LoadFlags(c) = 0

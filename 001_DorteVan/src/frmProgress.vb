@@ -987,7 +987,7 @@ Friend Class frmProgress
                 Next
 
                 'load temporal flow data (if any)
-                If .LatFile <> vbNullString AndAlso IsFilenameValid(.LatFile, enumFileMode.Load) Then
+                If .LatFile <> vbNullString AndAlso IsFilenameValid(.LatFile, enumFileMode.Read) Then
                     Dim tmpAux As New clsAux(Project.LatFileH, enumFileType.LATH)
                     lblProgress.Text = "Loading LAT file..."
                     ProgressBar.Value = 0
@@ -1020,7 +1020,7 @@ Friend Class frmProgress
                 End If
 
                 'load temporal wit data (if any)
-                If .WitFile <> vbNullString AndAlso IsFilenameValid(.WitFile, enumFileMode.Load) Then
+                If .WitFile <> vbNullString AndAlso IsFilenameValid(.WitFile, enumFileMode.Read) Then
                     Dim tmpAux As New clsAux(Project.WitFile, enumFileType.WIT)
                     lblProgress.Text = "Loading WIT file..."
                     ProgressBar.Value = 0

@@ -11,8 +11,6 @@ Partial Friend Class frmProject
 
     Public WithEvents StatusBar As System.Windows.Forms.ToolStripStatusLabel
 
-    Private WithEvents Updates As clsUpdates
-
     Private Sub mnuFileOutput_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles mnuFileOutputBmd.Click, mnuFileOutputHnp.Click, mnuFileOutputQnp.Click
 
@@ -363,9 +361,9 @@ Partial Friend Class frmProject
                     Else
                         frmO.Riv1Type = i
                     End If
-                    ' LastRiv1Run changes only when the dialog returns Continue. A cancelled
+                    ' LastRiv1Run changes only when the dialog returns Yes (Run). A cancelled
                     ' dialog keeps the previous run for graphing.
-                    If frmO.ShowDialog(Me) = DialogResult.Continue Then LastRiv1Run = frmO.Riv1Type
+                    If frmO.ShowDialog(Me) = DialogResult.Yes Then LastRiv1Run = frmO.Riv1Type
                     frmO.Dispose()
 
                 Case 5                                              'graph output
@@ -454,7 +452,7 @@ Partial Friend Class frmProject
                 ' maximum are 0.
                 WriteProgress(Me, i, strTables.Count - 1, "Saving tables...")
             Next
-            clsI.Save("")
+            clsI.Save()
             clsI = Nothing
 
         Catch ex As Exception

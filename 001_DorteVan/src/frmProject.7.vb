@@ -226,7 +226,7 @@ Partial Friend Class frmProject
             End If
             'Open appropriate files
             If AuxLat Is Nothing Then
-                If IsFilenameValid(Project.LatFileH, enumFileMode.Open, False) Then
+                If IsFilenameValid(Project.LatFileH, enumFileMode.Read, False) Then
                     ' CheckState is tested as a Boolean, so Indeterminate counts as checked.
                     If chkLatInflows.CheckState Then
                         AuxLat = New clsAux(Project.LatFileH, enumFileType.LATH)
@@ -235,7 +235,7 @@ Partial Friend Class frmProject
                 End If
             End If
             If AuxWit Is Nothing Then
-                If IsFilenameValid(Project.WitFile, enumFileMode.Open, False) Then
+                If IsFilenameValid(Project.WitFile, enumFileMode.Read, False) Then
                     If chkWithdrawals.CheckState Then
                         AuxWit = New clsAux(Project.WitFile, enumFileType.WIT)
                         If Not LoadAuxFile(AuxWit, True, True) Then chkWithdrawals.CheckState = System.Windows.Forms.CheckState.Unchecked
@@ -243,7 +243,7 @@ Partial Friend Class frmProject
                 End If
             End If
             If AuxPow Is Nothing Then
-                If IsFilenameValid(Project.PowFile, enumFileMode.Open, False) Then
+                If IsFilenameValid(Project.PowFile, enumFileMode.Read, False) Then
                     If chkHeatLoads.CheckState Then
                         AuxPow = New clsAux(Project.PowFile, enumFileType.POW)
                         If Not LoadAuxFile(AuxPow, True, True) Then chkHeatLoads.CheckState = System.Windows.Forms.CheckState.Unchecked

@@ -164,10 +164,10 @@ Partial Friend Class frmProject
             End If
         End With
     End Sub
-    Private Sub Updates_Progress(Value As Integer, MaxValue As Integer, Text As String)
+    Private Sub Updates_Progress(Value As Integer, MaxValue As Integer, Text As String) Handles Updates.Progress
         WriteProgress(Me, Value, MaxValue, Text)
     End Sub
-    Private Sub Updates_ProgressComplete()
+    Private Sub Updates_ProgressComplete() Handles Updates.ProgressComplete
         WriteProgress(Me)
     End Sub
     Private Sub frmProject_Shown(sender As Object, e As EventArgs) Handles Me.Shown

@@ -45,7 +45,7 @@ Partial Friend Class frmProject
     Public WithEvents mnuFileOpenInput As ToolStripMenuItem
 
 #Region "DorteVan-specific Declarations"
-    Private Property Updates As New clsUpdates("DorteVan", "downloads.example")
+    Private WithEvents Updates As New clsUpdates("DorteVan", "downloads.example")
     Private ShutdownCommandline As String = ""
     Friend ShowGettingStarted As Boolean = True
     Private AuxLat As clsAux = Nothing

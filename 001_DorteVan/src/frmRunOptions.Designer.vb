@@ -90,7 +90,7 @@ Partial Class frmRunOptions
         '
         Me.btnRun.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.btnRun.BackColor = System.Drawing.SystemColors.Control
-        Me.btnRun.DialogResult = System.Windows.Forms.DialogResult.Continue
+        Me.btnRun.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.btnRun.ForeColor = System.Drawing.SystemColors.ControlText
         Me.HelpProvider1.SetHelpString(Me.btnRun, resources.GetString("btnRun.HelpString"))
         Me.btnRun.Location = New System.Drawing.Point(172, 5)

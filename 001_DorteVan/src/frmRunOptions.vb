@@ -203,7 +203,7 @@ QualOK:
             End If
 
             'Save variable choices to middle tier array
-            If Riv1Type = enumRiv1Type.Routing Then SaveVariables()
+            If Riv1Type = enumRiv1Type.Riv1R Then SaveVariables()
 
             'Save options to project file
             If SavePRJFile(Project.FileName, enumFileVersion.Version_2_1_3) = False Then GoTo Cancel
@@ -538,7 +538,7 @@ Cancel:
 
             ' Applies only when Riv1Type is Routing. A FileMainR name ending in "-H" (case
             ' ignored) is replaced by the HNP name with "-R.bmd", for example C:\p\river-R.bmd.
-            If Riv1Type = enumRiv1Type.Routing _
+            If Riv1Type = enumRiv1Type.Riv1R _
                     AndAlso System.IO.Path.GetFileNameWithoutExtension(.FileMainR).ToUpper.EndsWith("-H") Then  'Rescue file name if still conventional
                 .FileMainR = System.IO.Path.ChangeExtension(Project.HNPFile, ".bmd").Replace(".bmd", "-R.bmd") : blnReset = True
             End If

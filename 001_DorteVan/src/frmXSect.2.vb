@@ -4,7 +4,7 @@ Namespace DorteVan
 Partial Friend Class frmXSect
   Inherits System.Windows.Forms.Form
 
-  Public WithEvents Label2 As Label
+  Public WithEvents Label2 As System.Windows.Forms.Label
   Public WithEvents cboDisplay As ComboBox
   Public WithEvents btnPrev As Button
   Public WithEvents btnNext As Button

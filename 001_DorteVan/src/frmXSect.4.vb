@@ -13,8 +13,6 @@ Namespace DorteVan
 Partial Friend Class frmXSect
     Inherits System.Windows.Forms.Form
 
-    Private Property CurrentXSect As XSectGeomType
-
     ''' <summary>
     ''' Takes the text before the first " - " as the section name, matching the "Name - Description"
     ''' items built in cboDisplay_SelectedIndexChanged. With no text, CurrentXSect keeps its

@@ -18,7 +18,7 @@ Partial Public Module modPreRiv1
             Dim FileVersion = GetFileVersion(FileName)
 
             ' Rejected before the file is opened for reading.
-            If FileVersion = enumFileVersion.Newer Then WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.") : Return False
+            If FileVersion = enumFileVersion.Invalid Then WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.") : Return False
 
             ' Progress goes to the auxiliary form when one is open, otherwise to the project form.
             WriteProgress(IIf(AuxForm Is Nothing, ProjectForm, AuxForm), "Loading {0}...", FileName)

@@ -49,7 +49,7 @@ Partial Public Module modPreRiv1
                 FileIO = New clsFileIO(.FileName, clsFileIO.enumFileMode.Write)
 
                 'Write to New File
-                If SaveAsVersion > enumFileVersion.Version_1_0_0 Then FileIO.WriteLine($"DorteVan Version: {VersionText(SaveAsVersion)}")
+                If SaveAsVersion > enumFileVersion.Version_1_2 Then FileIO.WriteLine($"DorteVan Version: {VersionText(SaveAsVersion)}")
 
                 ' This prompt comes after the old file has been renamed and the new one opened.
                 ' Cancelling returns False, and the Finally block still closes the new file.
@@ -289,7 +289,7 @@ Partial Public Module modPreRiv1
                             With theXSect.Value
                                 ' Version 1.0.0 files have no TempOption column on the
                                 ' cross-section lines.
-                                If SaveAsVersion > enumFileVersion.Version_1_0_0 Then
+                                If SaveAsVersion > enumFileVersion.Version_1_2 Then
                                     FileIO.WriteLine(.Node, .ScaleFactors(0), .ConvFactors(0), .ScaleFactors(1), _
                                                      .ConvFactors(1), .NodeIntake, .TempOption)
                                 Else

@@ -12,44 +12,6 @@ Namespace DorteVan
 Partial Public Module modPreRiv1
 
     ''' <summary>
-    ''' The ID, units, description and code lists of each group are matched by position. Every list
-    ''' in a group must have the same number of comma-separated entries (18 constituents, 8
-    ''' meteorologic), and no entry may contain a comma.
-    ''' </summary>
-    Const ConstituentID As String = "Flow,Temp,CBODu1,Org-N,NH3-N,NO3-N,Org-P,Ortho-P,Diss-Mn," _
-                                    & "Diss-Fe,DO,Fecal,Algae,CBODu2,CBODu3,TSS,Arb,Depth"
-
-    ''' <summary>
-    ''' The empty entry between "mg/L" and "ft" is the unitless Arb slot. Removing it shifts every
-    ''' later unit onto the wrong constituent.
-    ''' </summary>
-    Const ConstituentUnits As String = "cfs,°C,mg/L,mg/L,mg/L,mg/L,mg/L,mg/L,mg/L," _
-                                    & "mg/L,mg/L,#/100,mg/L,mg/L,mg/L,mg/L,,ft"
-
-
-    Const ConstituentDescr As String = "Discharge,Temperature,Ultimate CBOD 1,Organic Nitrogen,Ammonia Nitrogen,Nitrate," _
-                                    & "Organic Phosphorus,Ortho Phosphate,Dissolved Manganese," _
-                                    & "Dissolved Iron,Dissolved Oxygen,Fecal Coliform,Phytoplankton,Ultimate CBOD 2,Ultimate CBOD 3,Suspended Solids,Arbitrary Constituent,Water Depth"
-
-    Const ConstituentPCode As String = "FLOWCFS,TEMP,CBODU1,NORGAN,NH3,NO2NO3,PORGAN,PORTHO,MANG," _
-                                    & "IRON,DO,FECAL,ALGAE,CBODU2,CBODU3,SOLIDTSS,ARB,DEPTH"
-
-    Const MeteorologicDescr As String = "Cloud Cover,Wind Speed,Dry Bulb Temp,Wet Bulb Temp,Atmos. Press.,Solar Rad," _
-                                 & "Dew Point Temp,Rel. Humidity"
-
-    Const MeteorologicPCode As String = "M-SKYCOVER,M-WIND,M-DRYBULB,M-WETBULB,M-PRESSURE,M-SOLAR-HR," _
-                                 & "M-DEWPOINT,M-RELHUMID"
-
-    ''' <summary>
-    ''' Split on commas, so entries keep this order. One entry may hold more than one
-    ''' description|pattern pair.
-    ''' </summary>
-    Const FileFilter As String = "Hydrodynamic|*.hnp|,Water Quality|*.qnp|,Lateral Inflow|*.lat|,Withdrawal|*.wit|,Cross Section Library|*.xsg|," _
-                               & "Boundary Condition|*.bcf|,Lateral Inflow|*.lat|,Powerplant|*.pow|Powerplant v1.2|*.pow|,Meteorological|*.met|,Boundary Condition|*.bcf|," _
-                               & "Project|*.prj|,Import Specification|*.imp*|,Binary Modeling File|*.bmd|,Model Output Text File|*.err;*.mes;*.mbl|All files|*.*,Configuration File|*.cfg"
-
-
-    ''' <summary>
     ''' Parses one fixed-column card. Columns 1-2 are the card ID, and fields start at column 3. The
     ''' first field is at most 6 characters wide and the rest at most 8. A comma ends a field early.
     ''' Fields must hold at least 10 elements. All 10 are always written, and any past the end of

@@ -46,12 +46,12 @@ Partial Public Module modPreRiv1
             Dim version As enumFileVersion = GetFileVersion(PRJFile)
             ' Files from an unrecognized or newer version are refused before anything in Project
             ' is changed.
-            If version = enumFileVersion.Unknown Then WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.") : Return False
+            If version = enumFileVersion.Invalid Then WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.") : Return False
 
             Dim SR As New clsFileIO(PRJFile, clsFileIO.enumFileMode.Read)
 
             'read the version - no action taken
-            If version > enumFileVersion.Version_0_4_5 Then SR.ReadLine()
+            If version > enumFileVersion.Version_2_1_2 Then SR.ReadLine()
 
             With Project
                 ' The project is reset first, so any section absent from the file keeps its
@@ -192,7 +192,7 @@ Partial Public Module modPreRiv1
                         SR.ReadLine()
                         ' Older versions have no R flag, so every later flag shifts left by one
                         ' item. The flag order here must match what each version wrote.
-                        If version >= enumFileVersion.Version_0_4 Then .RunOptions.BMDMainR = TF(CStr(SR.GetItem))
+                        If version >= enumFileVersion.Version_2_1_2 Then .RunOptions.BMDMainR = TF(CStr(SR.GetItem))
                         .RunOptions.BMDMainH = TF(CStr(SR.GetItem))
                         .RunOptions.BMDMainQ = TF(CStr(SR.GetItem))
 
@@ -201,19 +201,19 @@ Partial Public Module modPreRiv1
                         ' These are cleared first because files older than the version check lack
                         ' the item and would otherwise keep earlier values.
                         .RunOptions.BMDMainQDA = False
-                        If version >= enumFileVersion.Version_0_3 Then .RunOptions.BMDMainQDA = TF(CStr(SR.GetItem))
+                        If version >= enumFileVersion.Version_2_0 Then .RunOptions.BMDMainQDA = TF(CStr(SR.GetItem))
                         .RunOptions.BMDMainHDA = False
-                        If version = enumFileVersion.Version_2_0_1 OrElse version >= enumFileVersion.Version_0_5 Then .RunOptions.BMDMainHDA = TF(CStr(SR.GetItem))
+                        If version = enumFileVersion.Version_2_0_1 OrElse version >= enumFileVersion.Version_2_1_3 Then .RunOptions.BMDMainHDA = TF(CStr(SR.GetItem))
                     ElseIf Item = cBMDFil.Split(":"c)(0) Then
                         ' The filename lines follow the same version rules as the BMD flags. A
                         ' mismatch would shift every later line into the wrong field.
-                        If version >= enumFileVersion.Version_0_4 Then .RunOptions.FileMainR = SR.ReadLine
+                        If version >= enumFileVersion.Version_2_1_2 Then .RunOptions.FileMainR = SR.ReadLine
                         .RunOptions.FileMainH = SR.ReadLine
                         .RunOptions.FileMainQ = SR.ReadLine
                         .RunOptions.FileHeatFlux = SR.ReadLine
                         .RunOptions.FileNutrientFlux = SR.ReadLine
-                        If version >= enumFileVersion.Version_0_3 Then .RunOptions.FileMainQDA = SR.ReadLine
-                        If version = enumFileVersion.Version_2_0_1 OrElse version >= enumFileVersion.Version_0_5 Then .RunOptions.FileMainHDA = SR.ReadLine
+                        If version >= enumFileVersion.Version_2_0 Then .RunOptions.FileMainQDA = SR.ReadLine
+                        If version = enumFileVersion.Version_2_0_1 OrElse version >= enumFileVersion.Version_2_1_3 Then .RunOptions.FileMainHDA = SR.ReadLine
                     ElseIf Item = cVarH.Split(":"c)(0) Then
                         SR.ReadLine()
                         ' Only as many items as both the line and the array hold are read. Extra

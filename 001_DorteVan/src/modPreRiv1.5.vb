@@ -26,7 +26,7 @@ Partial Module modPreRiv1
 
             With Project
                 ' --- Write the version info
-                If SaveAsVersion >= enumFileVersion.Version_2_0_0 Then
+                If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                     xFile.WriteLine(String.Format("DorteVan Version: {0}", VersionText(7)))
                 End If
 
@@ -168,11 +168,11 @@ Partial Module modPreRiv1
                     xFile.WriteLine(cBMDOut)
                     ' The number of flags depends on the version: 7, 6, 5 or 4. The header line
                     ' always names all seven.
-                    If SaveAsVersion >= enumFileVersion.Version_2_2_3 Then
+                    If SaveAsVersion >= enumFileVersion.Version_2_1_3 Then
                         xFile.WriteLine(TF(.BMDMainR), TF(.BMDMainH), TF(.BMDMainQ), TF(.BMDHeatFlux), TF(.BMDNutrientFlux), TF(.BMDMainQDA), TF(.BMDMainHDA))
                     ElseIf SaveAsVersion >= enumFileVersion.Version_2_1_2 Then
                         xFile.WriteLine(TF(.BMDMainR), TF(.BMDMainH), TF(.BMDMainQ), TF(.BMDHeatFlux), TF(.BMDNutrientFlux), TF(.BMDMainQDA))
-                    ElseIf SaveAsVersion >= enumFileVersion.Version_2_0_0 Then
+                    ElseIf SaveAsVersion >= enumFileVersion.Version_2_0 Then
                         xFile.WriteLine(TF(.BMDMainH), TF(.BMDMainQ), TF(.BMDHeatFlux), TF(.BMDNutrientFlux), TF(.BMDMainQDA))
                     Else
                         xFile.WriteLine(TF(.BMDMainH), TF(.BMDMainQ), TF(.BMDHeatFlux), TF(.BMDNutrientFlux))
@@ -192,17 +192,17 @@ Partial Module modPreRiv1
                         xFile.WriteLine("NULL")
                         ' The NULL placeholders mirror the else branch line for line, so the name
                         ' count does not depend on whether QNP is set.
-                        If SaveAsVersion >= enumFileVersion.Version_2_0_0 Then xFile.WriteLine("NULL")
+                        If SaveAsVersion >= enumFileVersion.Version_2_0 Then xFile.WriteLine("NULL")
                     Else
                         xFile.WriteLine(FileOrNull(.FileMainQ))
                         xFile.WriteLine(FileOrNull(.FileHeatFlux))
                         xFile.WriteLine(FileOrNull(.FileNutrientFlux))
-                        If SaveAsVersion >= enumFileVersion.Version_2_0_0 Then
+                        If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                             xFile.WriteLine(FileOrNull(.FileMainQDA))
                         End If
                     End If
                     ' The HDA name is only written for exactly 2.0.1 or for 2.2.3 and later.
-                    If SaveAsVersion = enumFileVersion.Version_2_0_1 Or SaveAsVersion >= enumFileVersion.Version_2_2_3 Then
+                    If SaveAsVersion = enumFileVersion.Version_2_0_1 Or SaveAsVersion >= enumFileVersion.Version_2_1_3 Then
                         xFile.WriteLine(FileOrNull(.FileMainHDA))
                     End If
                     xFile.WriteLine()
@@ -219,12 +219,12 @@ Partial Module modPreRiv1
                     xFile.WriteLine(cVarAlg)
                     For ii = 0 To .VarAlg.Length - 1 : xFile.Write(TF(.VarAlg(ii))) : Next
                     xFile.WriteLine()
-                    If SaveAsVersion >= enumFileVersion.Version_2_0_0 Then
+                    If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                         xFile.WriteLine(cVarQDA)
                         For ii = 0 To .VarQDA.Length - 1 : xFile.Write(TF(.VarQDA(ii))) : Next
                         xFile.WriteLine()
                     End If
-                    If SaveAsVersion >= enumFileVersion.Version_2_2_3 Then
+                    If SaveAsVersion >= enumFileVersion.Version_2_1_3 Then
                         xFile.WriteLine(cVarHDA)
                         For ii = 0 To .VarHDA.Length - 1 : xFile.Write(TF(.VarHDA(ii))) : Next
                         xFile.WriteLine()

@@ -418,7 +418,7 @@ Partial Public Module modPreRiv1
 
         ' Only files older than 2.1.0 are rewritten here. Files at 2.1.0 or later load without
         ' being saved.
-        If WarnOnUpgrade And FileVersion < enumFileVersion.Version_2_1_0 Then
+        If WarnOnUpgrade And FileVersion < enumFileVersion.Version_2_1 Then
           WarningMsg("The file {0} was automatically upgraded from an earlier version of DorteVan. Note that the current version of DorteVan has new features that may require additional input data to operate properly, so, although appropriate default values will be assigned, the upgraded files should be carefully examined for reasonableness.", Path.GetFileName(HNPFile))
           .Modified = True
           ' The reader is closed before SaveHNPFile rewrites the same path. The Finally block

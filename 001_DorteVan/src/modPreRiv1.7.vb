@@ -55,7 +55,7 @@ Partial Module modPreRiv1
             With Hydro
 
                 'If necessary, write the version number
-                If SaveAsVersion > enumFileVersion.Version_1 Then
+                If SaveAsVersion > enumFileVersion.Version_1_2 Then
                     FileIO.WriteLine(String.Format("DorteVan Version: {0}", VersionText(SaveAsVersion)))
                 End If
 
@@ -188,7 +188,7 @@ Partial Module modPreRiv1
 
                 'Check file version
                 Dim FileVersion As enumFileVersion = GetFileVersion(XSGFile)
-                If FileVersion = enumFileVersion.FromNewerProgram Then
+                If FileVersion = enumFileVersion.Invalid Then
                     WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.")
                     Return False
                 End If
@@ -207,7 +207,7 @@ Partial Module modPreRiv1
                     End If
 
                     'Header
-                    If FileVersion > enumFileVersion.Version_1 Then FileIO.ReadLine()
+                    If FileVersion > enumFileVersion.Version_1_2 Then FileIO.ReadLine()
                     For i As Integer = 0 To 2
                         .Description(i) = FileIO.ReadLine.Replace(vbTab, " ")
                     Next i
@@ -388,7 +388,7 @@ Partial Module modPreRiv1
 
             With XSectLibrary
                 'Write the version number if necessary
-                If SaveAsVersion > enumFileVersion.Version_1 Then
+                If SaveAsVersion > enumFileVersion.Version_1_2 Then
                     FileIO.WriteLine(String.Format("DorteVan Version: {0}", VersionText(SaveAsVersion)))
                 End If
 

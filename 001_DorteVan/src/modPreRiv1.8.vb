@@ -46,7 +46,7 @@ Partial Public Module modPreRiv1
 
                     ' Files from an unrecognized version are refused rather than read with a
                     ' guessed layout.
-                    If Version = enumFileVersion.Unknown Then
+                    If Version = enumFileVersion.Invalid Then
                         WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.")
                         Return False
                     End If
@@ -97,7 +97,7 @@ Partial Public Module modPreRiv1
                         TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                     Next i
 
-                    If Version >= enumFileVersion.Version_1_3 Then
+                    If Version >= enumFileVersion.Version_2_0 Then
                         'lines 12 through 14
                         For i As Integer = 1 To 3
                             TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
@@ -126,7 +126,7 @@ Partial Public Module modPreRiv1
 
                     ' RemoveEmptyEntries drops runs of spaces. More values than Kinetics can hold
                     ' throw, and the load then fails.
-                    Dim Readings() As String = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                    Dim Readings() As String = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                     For i As Integer = 0 To Readings.Length - 1
                         .Kinetics(i) = CSng(Readings(i))
@@ -153,9 +153,9 @@ Partial Public Module modPreRiv1
                     TimeStr = F.ReadLine
 
                     If TimeStr.Contains(vbTab) Then
-                        Readings = TimeStr.Split(vbTab, StringSplitOptions.None)
+                        Readings = TimeStr.Split({vbTab}, StringSplitOptions.None)
                     Else
-                        Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                        Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
                     End If
 
                     ' Bypass is 1-based and slot 0 is unused. Reading k goes into slot k+1.
@@ -200,14 +200,14 @@ Partial Public Module modPreRiv1
                                 TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                             Next Row
 
-                            If Version >= enumFileVersion.Version_1_3 Then
+                            If Version >= enumFileVersion.Version_2_0 Then
                                 'lines 2-4
                                 For Row As Integer = 16 To 18
                                     TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                                 Next Row
                             End If
 
-                            Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                            Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                             For Col As Integer = 0 To Readings.Length - 1
                                 ' Val is used here, not CSng, so the logical text at index 42 does
@@ -218,7 +218,7 @@ Partial Public Module modPreRiv1
                             'Convert logical variables
                             .Kinetics(42) = IIf(Readings(42) = ".TRUE.", 1, 0)
 
-                            If Version < enumFileVersion.Version_1_3 Then
+                            If Version < enumFileVersion.Version_2_0 Then
                                 For Col As Integer = 43 To 50
                                     ' BSum is recomputed on each pass, and column 45 is set to 0
                                     ' on the pass before column 46 uses it. So column 46 gets 1
@@ -282,7 +282,7 @@ Partial Public Module modPreRiv1
                                         TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                                     Next Row
 
-                                    Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                                    Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                                     For Col As Integer = 0 To Readings.Length - 1
                                         ' InitialCond is 1-based. The two lines hold 12 and 4
@@ -295,7 +295,7 @@ Partial Public Module modPreRiv1
                                         TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                                     Next Row
 
-                                    Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                                    Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                                     For Col As Integer = 0 To Readings.Length - 1
                                         .LatInflows(Col + 1) = CSng(Readings(Col))
@@ -309,7 +309,7 @@ Partial Public Module modPreRiv1
                                             TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                                         Next Row
 
-                                        Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                                        Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                                         For Col As Integer = 0 To Readings.Length - 1
                                             .BMPs(Col + 1) = CSng(Readings(Col))
@@ -323,19 +323,19 @@ Partial Public Module modPreRiv1
                                     ' A sixth coefficient row exists only from version 1.3. Older
                                     ' files supply indices 0 to 17, and 18 to 21 are derived
                                     ' below.
-                                    If Version >= enumFileVersion.Version_1_3 Then
+                                    If Version >= enumFileVersion.Version_2_0 Then
                                         For Row As Integer = 6 To 6
                                             TimeStr = TimeStr & F.ReadLine.Replace(vbTab, " ") & " "
                                         Next Row
                                     End If
 
-                                    Readings = TimeStr.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
+                                    Readings = TimeStr.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                                     For Col As Integer = 0 To Readings.Length - 1
                                         .Kinetics(Col) = CSng(Readings(Col))
                                     Next Col
 
-                                    If Version < enumFileVersion.Version_1_3 Then
+                                    If Version < enumFileVersion.Version_2_0 Then
                                         .Kinetics(18) = Qual.Branch(i).Kinetics(8)
                                         .Kinetics(19) = Qual.Branch(i).Kinetics(7)
                                         ' RatingDim is 20, so this fills index 20 between 19 and
@@ -351,7 +351,7 @@ Partial Public Module modPreRiv1
                             .USBCFile = Project.BranchQ(i).USBCFile
                             .DSBCFile = Project.BranchQ(i).DSBCFile
 
-                            WriteProgress(ProjectForm, i, .NumBranches, "Loading {0}...", QNPFile)
+                            WriteProgress(ProjectForm, i, Qual.NumBranches, "Loading {0}...", QNPFile)
                         End With
                     Next i
 
@@ -370,7 +370,7 @@ Partial Public Module modPreRiv1
 
                     ' Modified is raised after being cleared above, so an upgraded file shows as
                     ' needing to be saved.
-                    If WarnOnUpgrade = True And Version < enumFileVersion.Version_1_5 Then
+                    If WarnOnUpgrade = True And Version < enumFileVersion.Version_2_0 Then
                         ' Messages use "\n" for line breaks, so backslashes in the path are
                         ' doubled to show literally.
                         WarningMsg("The file {0} was automatically upgraded from an earlier version of DorteVan. Note that the current version of DorteVan has new features that may require additional input data to operate properly, so, although appropriate default values will be assigned, the upgraded files should be carefully examined for reasonableness.", QNPFile.Replace("\", "\\"))
@@ -447,7 +447,7 @@ Partial Public Module modPreRiv1
                     F.WriteLine()
                 Next N
 
-                If SaveAsVersion >= enumFileVersion.Version_1_3 Then
+                If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                     RowStart = {36, 37, 50, 59}
                     For N As Integer = 0 To 2
                         For I = RowStart(N) To RowStart(N + 1) - 1
@@ -489,7 +489,7 @@ Partial Public Module modPreRiv1
                             F.WriteLine()
                         Next n2
 
-                        If SaveAsVersion >= enumFileVersion.Version_1_3 Then
+                        If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                             ' Rows 16 to 18 hold indices 43 to 50, 51 to 63 and 64 to 76, and
                             ' exist only from version 1.3.
                             For I = 43 To 50
@@ -548,7 +548,7 @@ Partial Public Module modPreRiv1
                                     F.WriteLine()
                                 Next N3
 
-                                If SaveAsVersion >= enumFileVersion.Version_1_3 Then
+                                If SaveAsVersion >= enumFileVersion.Version_2_0 Then
                                     For I = 18 To 21
                                         F.Write(.Kinetics(I))
                                     Next I

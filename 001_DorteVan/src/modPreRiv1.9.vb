@@ -82,7 +82,7 @@ Partial Public Module modPreRiv1
       Version = GetFileVersion(Aux.FileName)
 
       ' Files from a newer or unrecognized version are refused, since their layout cannot be read.
-      If Version = enumFileVersion.NewVersion Then
+      If Version = enumFileVersion.Invalid Then
         WarningMsg("The file was found to be created by a newer " &
             "or unrecognized version of DorteVan and cannot be opened " &
             "with this version.")
@@ -138,7 +138,7 @@ Partial Public Module modPreRiv1
 
         ' Files newer than OldVersion have one extra leading line before the three description
         ' lines.
-        If Version > enumFileVersion.OldVersion Then File.ReadLine()
+        If Version > enumFileVersion.Version_1_2 Then File.ReadLine()
 
         For FileNum = 0 To 2
           .Description(FileNum) = File.ReadLine
@@ -490,7 +490,7 @@ Partial Public Module modPreRiv1
               ' A leading tab is dropped so Fields(0) is the node number.
               If VersionStmt.StartsWith(vbTab) Then VersionStmt = VersionStmt.Remove(0, 1)
 
-              Fields = VersionStmt.Split(vbTab, System.StringSplitOptions.None)
+              Fields = VersionStmt.Split({vbTab}, System.StringSplitOptions.None)
 
               NodeTest = CType(Fields(0), Integer)
 
@@ -511,7 +511,7 @@ Partial Public Module modPreRiv1
                   .ScaleFactors(1) = CType(Fields(3), Single)
                   .ConvFactors(1) = CType(Fields(4), Single)
                   .NodeIntake = CType(Fields(5), Integer)
-                  If Version >= enumFileVersion.Version_1_8_0 Then
+                  If Version >= enumFileVersion.Version_2_0 Then
                     .TempOption = CType(Val(Fields(6)), enumTempOption)
                   Else
                     .TempOption = Aux.TempOption
@@ -593,7 +593,7 @@ Partial Public Module modPreRiv1
             VersionStmt = File.ReadLine
             If VersionStmt.StartsWith(vbTab) Then VersionStmt = VersionStmt.Remove(0, 1)
 
-            Fields = VersionStmt.Split(vbTab, System.StringSplitOptions.None)
+            Fields = VersionStmt.Split({vbTab}, System.StringSplitOptions.None)
 
             .InterpOption = CType(Fields(0), Byte)
 
@@ -695,7 +695,7 @@ Partial Public Module modPreRiv1
                   ' Old-version files stop at the Press column. Their cloud cover series gets a 0
                   ' per record so every series stays the same length.
                   For i = 0 To _
-                      IIf(Version <= enumFileVersion.OldVersion, enumMeteorologic.Press, enumMeteorologic.Solar)
+                      IIf(Version <= enumFileVersion.Version_1_2, enumMeteorologic.Press, enumMeteorologic.Solar)
 
                     .Result(i).Add(CType(File.GetItem, Single))
 
@@ -703,7 +703,7 @@ Partial Public Module modPreRiv1
 
                   ' Set the default cloud cover to 0 if reading from an old version file
 
-                  If Version <= enumFileVersion.OldVersion Then
+                  If Version <= enumFileVersion.Version_1_2 Then
                     .Result(5).Add(0)
                   End If
 

@@ -31,27 +31,11 @@ Partial Public Module modPreRiv1
     Private Const MeteorologicDescr As String = "Cloud Cover,Wind Speed,Dry Bulb Temp,Wet Bulb Temp,Atmos. Press.,Solar Rad,Dew Point Temp,Rel. Humidity"
     Private Const MeteorologicPCode As String = "M-SKYCOVER,M-WIND,M-DRYBULB,M-WETBULB,M-PRESSURE,M-SOLAR-HR,M-DEWPOINT,M-RELHUMID"
 
-    Friend Enum enumFileVersion
-        'Native file format
-        Version_1_2
-        Version_2_0
-        Version_2_0_1
-        Version_2_1
-        Version_2_1_1
-        Version_2_1_2
-        Version_2_1_3
-    End Enum
-
     ''' <summary>
     ''' SaveFileName names Version_2_1_3 directly, both in its optional default and in its version
     ''' choice. A new file version has to be set there as well as here.
     ''' </summary>
     Friend Const CurrentVersion As enumFileVersion = enumFileVersion.Version_2_1_3
-
-    Friend Enum enumRiv1Type
-        Hydro
-        Qual
-    End Enum
 
     Private Const cHydro As String = "HYDRODYNAMIC_INPUT_FILE:"
     Private Const cQual As String = "WATER_QUALITY_INPUT_FILE:"
@@ -74,33 +58,6 @@ Partial Public Module modPreRiv1
     Private Const cVarHeat As String = "RIV1Q_OUTPUT_VARIABLE_OPTIONS-HEAT:"
     Private Const cVarAlg As String = "RIV1Q_OUTPUT_VARIABLE_OPTIONS-NUTR:"
     Private Const cPart As String = "PARTITION_NODES: (NUM, NODE NO...)"
-
-    'NOTE: File extensions are in ALL CAPS because AddExtension property (in Windows Dialog controls) returns all extensions in ALL CAPS 
-    Friend Enum enumFileType
-        HNP 'Hydrodynamic Input File
-        QNP 'Water Quality Input File
-        LAT 'Lateral Inflow Input File
-        WIT 'Withdrawal Flow File
-        XSG 'Cross-Section Library File
-        BCF 'Hydrodynamic Boundary Condition File
-        LBC 'Lateral Inflow Boundary Condition File
-        POW 'Powerplant File
-        MET 'Meteorologic Data File
-        QBC 'Water Quality Boundary Condition File
-        PRJ 'Project file
-        IMP 'Import Data Specification file
-        BMD 'Modeling Data (binary) file
-        CFG 'Configuration File
-        All
-    End Enum
-
-    Friend Enum enumBCType
-        Unknown
-        BC_Flow
-        BC_Stage
-        BC_Rating
-        BC_ResTS
-    End Enum
 
     'Constituent-ID, Constituent Units, Constituent Description, and Constituent Parameter Code
     Friend arConstituentID() As String
@@ -260,19 +217,19 @@ Partial Public Module modPreRiv1
 
     ''' <summary>
     ''' There is one entry per enumFileType member in declaration order, so the enum value indexes
-    ''' it directly. LAT (2) and LBC (6) both give "LAT", BCF (5) and QBC (9) both give "BCF", and
-    ''' All (14) gives "*".
+    ''' it directly. LATH (2) and LATQ (6) both give "LAT", BCFH (5) and BCFQ (9) both give "BCF", and
+    ''' ALL (15) gives "*".
     ''' </summary>
-    Friend FileExtension() As String = {"HNP", "QNP", "LAT", "WIT", "XSG", "BCF", "LAT", "POW", "MET", "BCF", "PRJ", "IMP", "BMD", "CFG", "*"}
+    Friend FileExtension() As String = {"HNP", "QNP", "LAT", "WIT", "XSG", "BCF", "LAT", "POW", "MET", "BCF", "PRJ", "IMP", "BMD", "TXT", "CFG", "*"}
     ''' <summary>
-    ''' The index is the enum value plus one because slot 0 is blank. Version_1_2 (0) maps to "1.2"
-    ''' and Version_2_1_3 (6) maps to "2.1.3". Add a text here whenever enumFileVersion gains a
+    ''' The index is the enum value; slot 0 (Invalid) is blank. Version_1_2 (1) maps to "1.2"
+    ''' and Version_2_1_3 (7) maps to "2.1.3". Add a text here whenever enumFileVersion gains a
     ''' member.
     ''' </summary>
     Friend VersionText() As String = {"", "1.2", "2.0", "2.0.1", "2.1", "2.1.1", "2.1.2", "2.1.3"}
     ''' <summary>
-    ''' Each position equals the enumBCType value: "" is Unknown (0), "Q" is BC_Flow (1), "H" is
-    ''' BC_Stage (2), "R" is BC_Rating (3) and "T" is BC_ResTS (4). Reordering either list breaks
+    ''' Each position equals the enumBCType value: "" is Unknown (0), "Q" is Flow (1), "H" is
+    ''' Depth (2), "R" is Rating_Curve (3) and "T" is Rating_Table (4). Reordering either list breaks
     ''' both GetBCType overloads.
     ''' </summary>
     Friend arBCType() As String = {"", "Q", "H", "R", "T"}
