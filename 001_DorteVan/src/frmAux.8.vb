@@ -403,7 +403,7 @@ Partial Friend Class frmAux
             End If
         End With
 
-        GraphIni.Save()
+        GraphIni.Save("")
 
         'Start graph.exe
         Dim strEXEFN As String = "Graph.exe"

@@ -452,7 +452,7 @@ Partial Friend Class frmProject
                 ' maximum are 0.
                 WriteProgress(Me, i, strTables.Count - 1, "Saving tables...")
             Next
-            clsI.Save()
+            clsI.Save("")
             clsI = Nothing
 
         Catch ex As Exception

@@ -1,0 +1,176 @@
+Imports System.IO
+
+Namespace DorteVan
+Partial Friend Class frmProject
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmProject_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Try
+            ProjectForm = Me
+            GetWindowPos(REGAPP, Me)
+            InitializeConstants()
+            Project.Initialize()
+            ShowGettingStarted = CBool(GetSetting(REGAPP, "General", "ShowGettingStarted", CStr(ShowGettingStarted)))
+
+            'Recent projects under the File menu
+            mru = New clsMruStripMenu(mnuFileMRU, AddressOf mnuFileMRU_Click, REGAPP)
+
+            LoadForm()
+            Project.Modified = False
+
+            'Reload the last project
+            If Project.AutoLoad Then mnuFileOpenLast.PerformClick()
+
+            If Project.CheckUpdates AndAlso Updates.UpdatesInstalled(Project.UpdateLocation, False, ShutdownCommandline) Then
+                BeginInvoke(New MethodInvoker(AddressOf Close))
+            End If
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+    End Sub
+
+    Private Sub frmProject_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Project.Modified Then
+            Select Case MessageBox.Show("Save changes to Project?", "DorteVan", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
+                Case DialogResult.Yes
+                    If Not FileSave(False) Then e.Cancel = True : Exit Sub
+                Case DialogResult.Cancel
+                    e.Cancel = True : Exit Sub
+            End Select
+        End If
+        If Not CloseAllForms() Then e.Cancel = True : Exit Sub
+        SaveWindowPos(REGAPP, Me)
+        If mru IsNot Nothing Then mru.SaveToRegistry()
+    End Sub
+
+    Private Sub frmProject_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        'Start the installer of an update once the program has closed
+        If ShutdownCommandline <> "" Then
+            Try
+                StartProcess(ShutdownCommandline)
+            Catch ex As Exception
+                ErrorMsg(ex.Message)
+            End Try
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Fills the form from Project: the description, the input files (blank ones show "(Not
+    ''' Specified)"), the boundary condition and meteorologic lists, the other files and the title.
+    ''' </summary>
+    Friend Sub LoadForm()
+        With Project
+            txtDescription.Text = .Description
+            txtHnp.Text = FileOrNull(.HNPFile)
+            txtQnp.Text = FileOrNull(.QNPFile)
+            txtLatH.Text = FileOrNull(.LatFileH)
+            txtWit.Text = FileOrNull(.WitFile)
+            txtXsg.Text = FileOrNull(.XSGFile)
+            txtLatQ.Text = FileOrNull(.LatFileQ)
+            txtPow.Text = FileOrNull(.PowFile)
+
+            'Boundary condition files are listed as "file <US Branch n>" or "file <DS Branch n>"
+            For Each bc As Boolean In {True, False}
+                Dim cbo As ComboBox = IIf(bc, cboBcfH, cboBcfQ)
+                Dim Branches() As BranchTypeP = IIf(bc, .BranchH, .BranchQ)
+                cbo.Items.Clear()
+                For i As Integer = 0 To IIf(bc, .NumBranchesH, .NumBranchesQ) - 1
+                    If Not String.IsNullOrEmpty(Branches(i).USBCFile) Then cbo.Items.Add(String.Format("{0} <US Branch {1}>", Branches(i).USBCFile, i + 1))
+                    If Not String.IsNullOrEmpty(Branches(i).DSBCFile) Then cbo.Items.Add(String.Format("{0} <DS Branch {1}>", Branches(i).DSBCFile, i + 1))
+                Next
+                If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
+            Next
+
+            cboMet.Items.Clear()
+            For i As Integer = 0 To .NumMetFiles - 1
+                cboMet.Items.Add(.MetFile(i))
+            Next
+            If cboMet.Items.Count > 0 Then cboMet.SelectedIndex = 0
+
+            lvFileList.Items.Clear()
+            For i As Integer = 0 To .NumOtherFiles - 1
+                StickIconOntoListView(.OtherFile(i))
+            Next
+
+            If String.IsNullOrEmpty(.FileName) Then
+                Me.Text = "DorteVan " & My.Application.Info.Version.ToString(3)
+                lblPRJName.Text = "File Name:"
+            Else
+                Me.Text = String.Format("DorteVan {0} - {1}", My.Application.Info.Version.ToString(3), Path.GetFileName(.FileName))
+                lblPRJName.Text = "File Name: " & .FileName
+            End If
+        End With
+        PictureWallpaper.Visible = False
+        SSTabMain.Visible = True
+        MenuEnable(True)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the project file, asking for its name when SaveAs is set or it has none yet. Returns
+    ''' False if the user cancels or the save fails.
+    ''' </summary>
+    Friend Function FileSave(Optional ByVal SaveAs As Boolean = False) As Boolean
+        SaveForm()
+        Dim FileName As String = Project.FileName
+        If SaveAs OrElse String.IsNullOrEmpty(FileName) Then
+            Dim Dir As String = IIf(String.IsNullOrEmpty(FileName), GetSetting(REGAPP, "General", "LastOpenDir", ""), Path.GetDirectoryName(FileName))
+            FileName = SaveFileName(Dir, arFileFilter(enumFileType.PRJ), Path.GetFileName(FileName), "Save Project As")
+            If String.IsNullOrEmpty(FileName) Then Return False
+        End If
+        If Not SavePRJFile(FileName) Then Return False
+        Project.FileName = FileName
+        Project.Modified = False
+        mru.AddFile(FileName)
+        mru.SaveToRegistry()
+        Me.Text = String.Format("DorteVan {0} - {1}", My.Application.Info.Version.ToString(3), Path.GetFileName(FileName))
+        lblPRJName.Text = "File Name: " & FileName
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Enables the menus and buttons that need an open project; the run commands also need the input
+    ''' files they read.
+    ''' </summary>
+    Friend Sub MenuEnable(ByVal Enable As Boolean)
+        For Each Item As ToolStripItem In {mnuFileClose, mnuFileSave, mnuFileSaveAs, mnuFileArchive, mnuFileOutput, mnuFilePrint, mnuFilePDF, _Toolbar_Button3, _Toolbar_Button4}
+            Item.Enabled = Enable
+        Next
+        Dim HasH As Boolean = Enable AndAlso txtHnp.Text.Trim <> "" AndAlso Not txtHnp.Text.StartsWith("(")
+        Dim HasQ As Boolean = Enable AndAlso txtQnp.Text.Trim <> "" AndAlso Not txtQnp.Text.StartsWith("(")
+        For Each Item As ToolStripItem In {mnuRunR, mnuRunH, tbRunR, tbRunH}
+            Item.Enabled = HasH
+        Next
+        mnuRunQ.Enabled = HasQ : tbRunQ.Enabled = HasQ
+        mnuRunBoth.Enabled = HasH And HasQ : tbRunBoth.Enabled = HasH And HasQ
+    End Sub
+
+    ''' <summary>
+    ''' Opens the Auxiliary Input File Builder to build a new file of the given type.
+    ''' </summary>
+    Friend Sub ImportAux(ByVal FileType As enumFileType)
+        With New frmImport
+            If .Initialize("", FileType) Then .ShowDialog(Me)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Browses for a file of the given type and puts it in place of the one shown; a boundary
+    ''' condition file keeps its branch tag.
+    ''' </summary>
+    Friend Sub BrowseAndReplace(ByVal FileType As enumFileType)
+        Dim IsList As Boolean = FileType = enumFileType.BCFH OrElse FileType = enumFileType.BCFQ OrElse FileType = enumFileType.MET
+        Dim Ctl As Control = Controls.Find(IIf(IsList, "cbo", "txt") & GetFileTypeName(FileType), True)(0)
+        If IsList AndAlso CType(Ctl, ComboBox).SelectedIndex = -1 Then Exit Sub
+        Dim BranchTag As String = IIf(Ctl.Text.Contains("<"), " <" & Ctl.Text.Split("<")(1), "")
+        FileBrowse(arFileFilter(FileType), Ctl)
+        If BranchTag <> "" AndAlso Not Ctl.Text.Contains("<") Then
+            With CType(Ctl, ComboBox)
+                Dim i As Integer = .SelectedIndex
+                .Items(i) = .Text & BranchTag
+                .SelectedIndex = i
+            End With
+        End If
+    End Sub
+
+End Class
+End Namespace
