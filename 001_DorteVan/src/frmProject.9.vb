@@ -7,7 +7,6 @@ Partial Friend Class frmProject
     Private Sub frmProject_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             ProjectForm = Me
-            GetWindowPos(REGAPP, Me)
             InitializeConstants()
             Project.Initialize()
             ShowGettingStarted = CBool(GetSetting(REGAPP, "General", "ShowGettingStarted", CStr(ShowGettingStarted)))
@@ -17,6 +16,8 @@ Partial Friend Class frmProject
 
             LoadForm()
             Project.Modified = False
+            'The window shows here, so Shown comes after the settings above
+            GetWindowPos(REGAPP, Me)
 
             'Reload the last project
             If Project.AutoLoad Then mnuFileOpenLast.PerformClick()
