@@ -18,7 +18,8 @@ Friend Class clsFileIcon
 
     Friend ReadOnly Property ShellIcon As Icon
         Get
-            Dim Large As Icon = Icon.ExtractAssociatedIcon(FileName)
+            'A file that is not there gets the general application icon, as the shell gives
+            Dim Large As Icon = If(IO.File.Exists(FileName), Icon.ExtractAssociatedIcon(FileName), SystemIcons.Application)
             If Flags = SHGetFileInfoConstants.SHGFI_SMALLICON Then Return New Icon(Large, 16, 16)
             Return Large
         End Get

@@ -118,9 +118,12 @@ Partial Friend Class frmProject
             FileName = SaveFileName(Dir, arFileFilter(enumFileType.PRJ), Path.GetFileName(FileName), "Save Project As")
             If String.IsNullOrEmpty(FileName) Then Return False
         End If
-        If Not SavePRJFile(FileName) Then Return False
+        'SavePRJFile clears Modified once the file is written; it also returns False when it has
+        'written the file but warned of listed files that are missing
+        Project.Modified = True
+        SavePRJFile(FileName)
+        If Project.Modified Then Return False
         Project.FileName = FileName
-        Project.Modified = False
         mru.AddFile(FileName)
         mru.SaveToRegistry()
         Me.Text = String.Format("DorteVan {0} - {1}", My.Application.Info.Version.ToString(3), Path.GetFileName(FileName))
