@@ -279,6 +279,7 @@ Partial Class frmProject
         'txtHnp
         '
         Me.txtHnp.AcceptsReturn = True
+        Me.txtHnp.AllowDrop = True
         Me.txtHnp.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtHnp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtHnp.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -298,6 +299,7 @@ Partial Class frmProject
         'txtQnp
         '
         Me.txtQnp.AcceptsReturn = True
+        Me.txtQnp.AllowDrop = True
         Me.txtQnp.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtQnp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtQnp.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -332,6 +334,7 @@ Partial Class frmProject
         'txtLatH
         '
         Me.txtLatH.AcceptsReturn = True
+        Me.txtLatH.AllowDrop = True
         Me.txtLatH.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtLatH.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtLatH.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -353,6 +356,7 @@ Partial Class frmProject
         'txtWit
         '
         Me.txtWit.AcceptsReturn = True
+        Me.txtWit.AllowDrop = True
         Me.txtWit.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtWit.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtWit.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -373,6 +377,7 @@ Partial Class frmProject
         'txtXsg
         '
         Me.txtXsg.AcceptsReturn = True
+        Me.txtXsg.AllowDrop = True
         Me.txtXsg.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtXsg.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtXsg.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -393,6 +398,7 @@ Partial Class frmProject
         'txtLatQ
         '
         Me.txtLatQ.AcceptsReturn = True
+        Me.txtLatQ.AllowDrop = True
         Me.txtLatQ.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtLatQ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtLatQ.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -427,6 +433,7 @@ Partial Class frmProject
         'txtPow
         '
         Me.txtPow.AcceptsReturn = True
+        Me.txtPow.AllowDrop = True
         Me.txtPow.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtPow.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtPow.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
@@ -1726,6 +1733,7 @@ Partial Class frmProject
         '
         'lvFileList
         '
+        Me.lvFileList.AllowDrop = True
         Me.lvFileList.BackColor = System.Drawing.SystemColors.Window
         Me.lvFileList.ContextMenuStrip = Me.mnuFileList
         Me.lvFileList.Dock = System.Windows.Forms.DockStyle.Fill

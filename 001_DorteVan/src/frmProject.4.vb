@@ -16,7 +16,7 @@ Partial Friend Class frmProject
 #End Region
 
 
-    Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEditCut.Click, mnuEditCopy.Click, mnuEditPaste.Click, mnuEditReplace.Click, mnuEditHnp.Click, mnuEditQnp.Click, mnuEditLatH.Click, mnuEditWit.Click, mnuEditXsg.Click, mnuEditBcfH.Click, mnuEditLatQ.Click, mnuEditPow.Click, mnuEditMet.Click, mnuEditBcfQ.Click, mnuEditPrefs.Click
+    Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEditUndo.Click, mnuEditCut.Click, mnuEditCopy.Click, mnuEditPaste.Click, mnuEditReplace.Click, mnuEditResetPaths.Click, mnuEditHnp.Click, mnuEditQnp.Click, mnuEditLatH.Click, mnuEditWit.Click, mnuEditXsg.Click, mnuEditBcfH.Click, mnuEditLatQ.Click, mnuEditPow.Click, mnuEditMet.Click, mnuEditBcfQ.Click, mnuEditPrefs.Click
         '
         ' ** Respond to clicks on Edit Menu
         Dim n As Integer = mnuEdit.DropDownItems.IndexOf(CType(sender, ToolStripItem))
@@ -32,13 +32,13 @@ Partial Friend Class frmProject
                 ' Cut, Copy, Paste 
                 If SSTabMain.TabPages(1).Visible Then
                     ' Diagram tab
-                    If n = 1 Then
+                    If n = 3 Then
                         ' Copy
                         My.Computer.Clipboard.SetImage(picDiagram.Image)
                     End If
                 Else
                     ' Cut, copy, paste, edit
-                    SendKeys.Send(CStr(Choose(n + 1, "^X", "^C", "^V")))
+                    SendKeys.Send(CStr(Choose(n - 1, "^X", "^C", "^V")))
                 End If
 
             Case 5 ' Replace A with B
@@ -151,7 +151,7 @@ Partial Friend Class frmProject
     End Sub
 
 
-    Private Sub mnuFileBuild_Click(sender As Object, e As EventArgs) Handles mnuFileBuildHnp.Click, mnuFileBuildQnp.Click, mnuFileBuildXsg.Click, mnuFileBuildLat.Click, mnuFileBuildWit.Click, mnuFileBuildBcf.Click, mnuFileBuildPow.Click, mnuFileBuildMet.Click
+    Private Sub mnuFileBuild_Click(sender As Object, e As EventArgs) Handles mnuFileBuildHnp.Click, mnuFileBuildQnp.Click, mnuFileBuildXsg.Click, mnuFileBuildLat.Click, mnuFileBuildWit.Click, mnuFileBuildBcf.Click, mnuFileBuildPow.Click, mnuFileBuildMet.Click, tbBuildHNP.Click, tbBuildQNP.Click, tbBuildXSG.Click, tbBuildLat.Click, tbBuildWit.Click, tbBuildBcf.Click, tbBuildPow.Click, tbBuildMet.Click
         '
         ' Purpose: Branch to the function that will import (build) the data files
         '

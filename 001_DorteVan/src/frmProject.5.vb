@@ -12,7 +12,7 @@ Partial Friend Class frmProject
     Public WithEvents StatusBar As System.Windows.Forms.ToolStripStatusLabel
 
     Private Sub mnuFileOutput_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles mnuFileOutputBmd.Click, mnuFileOutputHnp.Click, mnuFileOutputQnp.Click
+        Handles mnuFileOutputBmd.Click, mnuFileOutputText.Click, mnuFileOutputRouting.Click, mnuFileOutputHnp.Click, mnuFileOutputQnp.Click
 
         Try
             ' The action is chosen by the item's position in the drop-down, not by which handler
@@ -50,15 +50,13 @@ Partial Friend Class frmProject
                         WarningMsg("You cannot open an output file because no input file is specified.")
                         Exit Sub
                     End If
-                    ' Choose evaluates all three arguments whatever the index, so HNPFile and
-                    ' QNPFile must both be non-null here. A null one raises an exception that the
-                    ' outer handler reports. Replace is case-sensitive, which is why the path is
-                    ' uppercased first. For example, "c:\run\test.hnp" becomes "C:\RUN\TEST-R.out"
-                    ' for item 3 and "C:\RUN\TEST-H.out" for item 4.
+                    ' Choose evaluates all three arguments whatever the index. Replace here ignores
+                    ' case and keeps the rest of the path as it is. For example, "c:\run\test.hnp"
+                    ' becomes "c:\run\test-R.out" for item 3 and "c:\run\test-H.out" for item 4.
                     strOutputFile = Choose(intItem - 2, _
-                                           Project.HNPFile.ToUpper.Replace(".HNP", "-R.out"), _
-                                           Project.HNPFile.ToUpper.Replace(".HNP", "-H.out"), _
-                                           Project.QNPFile.ToUpper.Replace(".QNP", "-Q.out"))
+                                           Replace(Project.HNPFile, ".HNP", "-R.out", Compare:=CompareMethod.Text), _
+                                           Replace(Project.HNPFile, ".HNP", "-H.out", Compare:=CompareMethod.Text), _
+                                           Replace(Project.QNPFile, ".QNP", "-Q.out", Compare:=CompareMethod.Text))
                     If Not My.Computer.FileSystem.FileExists(strOutputFile) Then
                         WarningMsg("Unable to find output file named '{0}'", strOutputFile)
                         Exit Sub
@@ -259,7 +257,7 @@ Partial Friend Class frmProject
     End Sub
 
     Private Sub mnuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles mnuOpenBuild.Click
+        Handles mnuOpenEdit.Click, mnuOpenSelect.Click, mnuOpenCreate.Click, mnuOpenBuild.Click, mnuOpenRemove.Click
 
         Try
             Me.Refresh()

@@ -190,11 +190,11 @@ Partial Friend Class frmProject
 		End Select
 	End Sub
 
-	Private Sub tbRunBoth_ButtonClick(sender As Object, e As EventArgs)
+	Private Sub tbRunBoth_ButtonClick(sender As Object, e As EventArgs) Handles tbRunBoth.ButtonClick
 		mnuRunHQ.PerformClick()
 	End Sub
 
-	Private Sub tbRunBoth_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+	Private Sub tbRunBoth_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles tbRunBoth.DropDownItemClicked
 		Select Case tbRunBoth.DropDownItems.IndexOf(e.ClickedItem)
 			Case 0
 				mnuRunRQ.PerformClick()

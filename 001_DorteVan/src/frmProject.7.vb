@@ -394,7 +394,7 @@ Partial Friend Class frmProject
         DrawNetwork(picDiagram)
     End Sub
 
-    Private Sub mnuOpen_Opening(sender As Object, e As CancelEventArgs)
+    Private Sub mnuOpen_Opening(sender As Object, e As CancelEventArgs) Handles mnuOpen.Opening
         Dim cmnu As ContextMenuStrip = CType(sender, ContextMenuStrip)
         ' The items are addressed by position, so reordering the menu changes which entries are
         ' toggled. Items 0 and 1 are never changed here.

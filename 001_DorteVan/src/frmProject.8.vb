@@ -5,7 +5,7 @@ Partial Friend Class frmProject
     Inherits System.Windows.Forms.Form
 
 #Region " Generic Form Events & Routines"
-    Private Sub mnuFileArchive_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFileArchive_Click(sender As Object, e As EventArgs) Handles mnuFileArchive.Click
         Try
             Dim ArchName As String
             Dim zf As ZipFile
@@ -193,7 +193,7 @@ Partial Friend Class frmProject
 #End Region
 
 #Region " Diagram Page Routines "
-    Private Sub mnuDiagramZoomAuto_Click(sender As Object, e As EventArgs) Handles mnuDiagramZoomAuto.Click
+    Private Sub mnuDiagramZoomAuto_Click(sender As Object, e As EventArgs) Handles mnuDiagramZoomAuto.Click, mnuDiagramZoom150.Click, mnuDiagramZoom200.Click, mnuDiagramZoom300.Click, mnuDiagramZoom500.Click, mnuDiagramZoom1000.Click
 
         'Set all checked properties to false
         mnuDiagramZoomAuto.Checked = False
@@ -211,7 +211,7 @@ Partial Friend Class frmProject
         DrawNetwork(picDiagram)
 
     End Sub
-    Private Sub trkZoom_Scroll(sender As Object, e As EventArgs)
+    Private Sub trkZoom_Scroll(sender As Object, e As EventArgs) Handles trkZoom.Scroll
         Dim Items() As ToolStripMenuItem = {mnuDiagramZoomAuto, mnuDiagramZoom150, mnuDiagramZoom200, mnuDiagramZoom300, mnuDiagramZoom500, mnuDiagramZoom1000}
         ' Choose is 1-based and returns Nothing outside its range, so the track bar must run from
         ' 1 to 6. For example, 3 selects mnuDiagramZoom200.
@@ -221,7 +221,7 @@ Partial Friend Class frmProject
 #End Region
 
 #Region " Input File Routines "
-    Private Sub mnuFileBMDUtil_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFileBMDUtil_Click(sender As Object, e As EventArgs) Handles mnuFileBMDUtil.Click
         Try
             ' BMDUtil.exe is expected in the application's own folder.
             StartProcess(IO.Path.Combine(My.Application.Info.DirectoryPath, "BMDUtil.exe"), Nothing)

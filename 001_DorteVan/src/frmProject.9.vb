@@ -69,6 +69,8 @@ Partial Friend Class frmProject
             txtXsg.Text = FileOrNull(.XSGFile)
             txtLatQ.Text = FileOrNull(.LatFileQ)
             txtPow.Text = FileOrNull(.PowFile)
+            'The diagram reads the auxiliary files of this project afresh
+            AuxLat = Nothing : AuxWit = Nothing : AuxPow = Nothing
 
             'Boundary condition files are listed as "file <US Branch n>" or "file <DS Branch n>"
             For Each bc As Boolean In {True, False}
@@ -174,6 +176,77 @@ Partial Friend Class frmProject
                 .SelectedIndex = i
             End With
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the input file named beside the button in its editor; its link label and the Edit
+    ''' menu click the button too.
+    ''' </summary>
+    Private Sub btnFile_Click(sender As Object, e As EventArgs) Handles btnHnp.Click, btnQnp.Click, btnLatH.Click, btnWit.Click, btnXsg.Click, btnBcfH.Click, btnLatQ.Click, btnPow.Click, btnMet.Click, btnBcfQ.Click
+        Dim Name As String = CType(sender, Control).Name.Replace("btn", "")
+        Dim FileName As String = Controls.Find(IIf(Name.Contains("Met") Or Name.Contains("Bcf"), "cbo", "txt") & Name, True)(0).Text
+        If FileName.Trim = "" OrElse FileName.StartsWith("(") Then
+            WarningMsg("No file is specified; use the button's drop-down menu to select an existing file or to create a new one.")
+        Else
+            SaveForm()
+            FileEdit(GetLongFilename(FileName), GetFileType(Name))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The diagram shows what the check boxes ask for.
+    ''' </summary>
+    Private Sub chkDisplay_CheckedChanged(sender As Object, e As EventArgs) Handles chkHeatLoads.CheckedChanged, chkLatInflows.CheckedChanged, chkMetFiles.CheckedChanged, chkWithdrawals.CheckedChanged, chkXSectNames.CheckedChanged
+        If SSTabMain.SelectedIndex = 1 Then DrawNetwork(picDiagram)
+    End Sub
+
+    Private Sub btnCheckAll_Click(sender As Object, e As EventArgs) Handles btnCheckAll.Click
+        For Each chk As CheckBox In {chkLatInflows, chkWithdrawals, chkHeatLoads, chkMetFiles, chkXSectNames}
+            chk.Checked = True
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Files dropped on the list join the other project files.
+    ''' </summary>
+    Private Sub lvFileList_DragDrop(sender As Object, e As DragEventArgs) Handles lvFileList.DragDrop
+        For Each strFile As String In CType(e.Data.GetData(DataFormats.FileDrop), String())
+            StickIconOntoListView(strFile)
+        Next
+        Project.Modified = True
+    End Sub
+
+    Private Sub mnuDiagramCopy_Click(sender As Object, e As EventArgs) Handles mnuDiagramCopy.Click
+        If picDiagram.Image IsNot Nothing Then My.Computer.Clipboard.SetImage(picDiagram.Image)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the whole diagram (not only the part in view) as a PNG or bitmap image.
+    ''' </summary>
+    Private Sub mnuDiagramSave_Click(sender As Object, e As EventArgs) Handles mnuDiagramSave.Click
+        If bmpNetwork Is Nothing Then Exit Sub
+        Dim FileName As String = SaveFileName(Nothing, "PNG Image|*.png|Bitmap Image|*.bmp", Path.ChangeExtension(Path.GetFileName(Project.FileName), ".png"), "Save Network Diagram")
+        If String.IsNullOrEmpty(FileName) Then Exit Sub
+        bmpNetwork.Save(FileName, IIf(Path.GetExtension(FileName).ToUpper = ".BMP", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Png))
+    End Sub
+
+    ''' <summary>
+    ''' Prints the whole diagram on one page, scaled to fit within the margins.
+    ''' </summary>
+    Private Sub mnuDiagramPrint_Click(sender As Object, e As EventArgs) Handles mnuDiagramPrint.Click
+        If bmpNetwork Is Nothing Then Exit Sub
+        Try
+            Using pd As New Printing.PrintDocument With {.DocumentName = "Network Diagram", .DefaultPageSettings = printDoc.DefaultPageSettings}, dlg As New PrintDialog With {.Document = pd}
+                AddHandler pd.PrintPage, Sub(s As Object, ev As Printing.PrintPageEventArgs)
+                                             Dim r As Rectangle = ev.MarginBounds
+                                             Dim k As Single = Math.Min(r.Width / bmpNetwork.Width, r.Height / bmpNetwork.Height)
+                                             ev.Graphics.DrawImage(bmpNetwork, r.X, r.Y, bmpNetwork.Width * k, bmpNetwork.Height * k)
+                                         End Sub
+                If dlg.ShowDialog(Me) = DialogResult.OK Then pd.Print()
+            End Using
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
 End Class
