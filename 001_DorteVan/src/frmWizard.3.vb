@@ -25,7 +25,7 @@ Partial Friend Class frmWizard
 		Bcf
 	End Enum
 
-	Private Sub optEmptyProject_CheckedChanged(sender As Object, e As EventArgs)
+	Private Sub optEmptyProject_CheckedChanged(sender As Object, e As EventArgs) Handles optEmptyProject.CheckedChanged
 		If sender.Checked Then
 			btnNext.Enabled = False
 			txtDescription.Enabled = False
@@ -37,7 +37,7 @@ Partial Friend Class frmWizard
 		End If
 	End Sub
 
-	Private Sub SSTabMain_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub SSTabMain_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTabMain.SelectedIndexChanged, SSTabAux.SelectedIndexChanged, SSTabQual.SelectedIndexChanged
 		Dim tabMain As TabControl = SSTabMain
 		For i As Integer = 0 To tabMain.TabCount - 1
 			' Only the selected page stays enabled, which keeps the other pages' controls out of
@@ -59,7 +59,7 @@ Partial Friend Class frmWizard
 	End Sub
 
 
-	Private Sub SSTabReqd_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub SSTabReqd_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTabReqd.SelectedIndexChanged
 		Dim tabReqd As TabControl = SSTabReqd
 		For i As Integer = 0 To tabReqd.TabCount - 1
 			tabReqd.TabPages(i).Enabled = i = tabReqd.SelectedIndex
@@ -75,7 +75,7 @@ Partial Friend Class frmWizard
 		tabReqd = Nothing
 	End Sub
 
-	Private Sub SSTabAux_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub SSTabAux_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTabAux.SelectedIndexChanged
 		Dim tabAux As TabControl = SSTabAux
 		For i As Integer = 0 To tabAux.TabCount - 1
 			tabAux.TabPages(i).Enabled = i = tabAux.SelectedIndex
@@ -92,7 +92,7 @@ Partial Friend Class frmWizard
 		tabAux = Nothing
 	End Sub
 
-	Private Sub SSTabHydro_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub SSTabHydro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTabHydro.SelectedIndexChanged
 		Dim tabHydro As TabControl = SSTabHydro
 		For i As Integer = 0 To tabHydro.TabCount - 1
 			tabHydro.TabPages(i).Enabled = i = tabHydro.SelectedIndex
@@ -109,7 +109,7 @@ Partial Friend Class frmWizard
 		tabHydro = Nothing
 	End Sub
 
-	Private Sub SSTabQual_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub SSTabQual_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTabQual.SelectedIndexChanged
 		Dim tabQual As TabControl = SSTabQual
 		For i As Integer = 0 To tabQual.TabCount - 1
 			tabQual.TabPages(i).Enabled = i = tabQual.SelectedIndex
@@ -127,18 +127,18 @@ Partial Friend Class frmWizard
 		tabQual = Nothing
 	End Sub
 
-	Private Sub txtConst_Validating(sender As Object, e As CancelEventArgs)
+	Private Sub txtConst_Validating(sender As Object, e As CancelEventArgs) Handles txtConst_0.Validating, txtConst_1.Validating, txtConst_2.Validating, txtConst_3.Validating, txtConst_4.Validating, txtConst_5.Validating
 		Dim index As Integer = Array.IndexOf(txtConst, sender)
 		' Choose is 1-based, hence index + 1. For example, the third constant box (index 2) gets a
 		' maximum of 1000. The limits must follow the order of txtConst.
 		Dim maxVal As Single = Choose(index + 1, 35, 12, 1000, 25, 10, 100000)
 		If CDbl(txtConst(index).Text) < 0 Or CDbl(txtConst(index).Text) > maxVal Then
-			WarningMsg("The number of cross sections must be in the range 0 to {0}.", maxVal)
+			WarningMsg("The value must be in the range 0 to {0}.", maxVal)
 			e.Cancel = True
 		End If
 	End Sub
 
-	Private Sub txtFile_Click(sender As Object, e As EventArgs)
+	Private Sub txtFile_Click(sender As Object, e As EventArgs) Handles txtFileP.Click, txtFileH.Click, txtFileQ.Click, txtFileXsg.Click, txtFileLat.Click, txtFileWit.Click, txtFileBcfU.Click, txtFileBcfD.Click, txtFilePow.Click, txtFileMet.Click, txtFileB.Click
 		Dim TB As TextBox = sender
 		' The placeholder is cleared on the first click.
 		If TB.Text = "(Enter Filename Here)" Then TB.Text = ""
@@ -146,15 +146,17 @@ Partial Friend Class frmWizard
 		TB = Nothing
 	End Sub
 
-	Private Sub txtFile_KeyDown(sender As Object, e As KeyEventArgs)
+	Private Sub txtFile_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFileP.KeyDown, txtFileH.KeyDown, txtFileQ.KeyDown, txtFileXsg.KeyDown, txtFileLat.KeyDown, txtFileWit.KeyDown, txtFileBcfU.KeyDown, txtFileBcfD.KeyDown, txtFilePow.KeyDown, txtFileMet.KeyDown, txtFileB.KeyDown
 		Dim index As Integer = Array.IndexOf(txtFile, sender)
 		If txtFile(index).Text = "(Enter Filename Here)" Then
 			txtFile(index).Text = ""
 			txtFile(index).ForeColor = Color.Black
 		End If
+		' A typed name is used as found; only a name picked with a New button is written afresh.
+		NewFile(index) = False
 	End Sub
 
-	Private Sub txtFile_Validating(sender As Object, e As CancelEventArgs)
+	Private Sub txtFile_Validating(sender As Object, e As CancelEventArgs) Handles txtFileP.Validating, txtFileH.Validating, txtFileQ.Validating, txtFileXsg.Validating, txtFileLat.Validating, txtFileWit.Validating, txtFileBcfU.Validating, txtFileBcfD.Validating, txtFilePow.Validating, txtFileMet.Validating, txtFileB.Validating
 		Dim index As Integer = Array.IndexOf(txtFile, sender)
 		Dim TB As TextBox = sender
 		' Text starting with "(" counts as the placeholder. It is shown red when the entry's check
@@ -179,7 +181,7 @@ Partial Friend Class frmWizard
 		TB = Nothing
 	End Sub
 
-	Private Sub txtNumXSects_Validating(sender As Object, e As CancelEventArgs)
+	Private Sub txtNumXSects_Validating(sender As Object, e As CancelEventArgs) Handles txtNumXSects.Validating
 		' Accepts 3 to 75 inclusive.
 		If CDbl(txtNumXSects.Text) < 3 Or CDbl(txtNumXSects.Text) > 75 Then
 			WarningMsg("The number of cross sections must be in the range 3 to 75.")
@@ -187,7 +189,7 @@ Partial Friend Class frmWizard
 		End If
 	End Sub
 
-	Private Sub txtUSFlow_Validating(sender As Object, e As CancelEventArgs)
+	Private Sub txtUSFlow_Validating(sender As Object, e As CancelEventArgs) Handles txtUSFlow.Validating
 		If CDbl(txtUSFlow.Text) < 10 Or CDbl(txtUSFlow.Text) > 100000 Then
 			WarningMsg("The initial upstream flow must be in the range 10 cfs to 100,000 cfs.")
 			e.Cancel = True
