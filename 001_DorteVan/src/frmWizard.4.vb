@@ -285,8 +285,8 @@ Partial Friend Class frmWizard
 	''' <summary>
 	''' An empty auxiliary file of entry index. As in a new file of the auxiliary editor, a boundary
 	''' file has one section, here for its end of branch 1 (flow upstream, depth downstream), and a
-	''' meteorological file one "MET" section. The model's upstream boundary holds the upstream flow
-	''' and boundary constants over both simulation periods.
+	''' meteorological file one section. The model's upstream boundary holds the upstream flow and
+	''' boundary constants over both simulation periods.
 	''' </summary>
 	Private Function NewAux(ByVal index As enumWizFile, ByVal FileName As String) As clsAux
 		Dim Aux As New clsAux(FileName, Choose(index - 3, enumFileType.LATH, enumFileType.WIT, enumFileType.BCFH, enumFileType.BCFH, enumFileType.POW, enumFileType.MET, enumFileType.BCFH))
@@ -297,8 +297,13 @@ Partial Friend Class frmWizard
 					.BCType = IIf(index = enumWizFile.BcfD, enumBCType.Depth, enumBCType.Flow)
 					.XSect.Add(0, New clsXSectAux("Boundary", IIf(index = enumWizFile.BcfD, -1, 1)))
 				Case enumWizFile.Met
+					'Meteorology applies from the first cross section of branch 1 to its last
 					.NumConst = 6
-					.XSect.Add(0, New clsXSectAux("MET", 0))
+					With Hydro.Branch(0)
+						Aux.XSect.Add(0, New clsXSectAux(.XSect(0).Name, 1))
+						Aux.XSect(0).NodeIntake = .NumXSects
+						Aux.XSect(0).NameIntake = .XSect(.NumXSects - 1).Name
+					End With
 			End Select
 			If index = enumWizFile.Bcf Then
 				Dim Values() As Single = BoundaryValues()

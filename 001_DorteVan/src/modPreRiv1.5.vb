@@ -41,8 +41,8 @@ Partial Module modPreRiv1
                     With .BranchH(ii)
                         ' This counting pass calls FileOrNull without FileList, so a missing file
                         ' is reported once, in the third loop, not in every pass.
-                        If FileOrNull(.USBCFile) <> "NULL" Then cnt += 1
-                        If FileOrNull(.DSBCFile) <> "NULL" Then cnt += 1
+                        If FileOrNull(.USBCFile, False) <> "NULL" Then cnt += 1
+                        If FileOrNull(.DSBCFile, False) <> "NULL" Then cnt += 1
                     End With
                 Next
                 ' The count line is always written, even when it is 0, but the tag line is only
@@ -55,8 +55,8 @@ Partial Module modPreRiv1
                             ' downstream files with its negative. For example, index 2 with both
                             ' files writes 3 and -3. The tags must agree with the count above and
                             ' with the file order below.
-                            If FileOrNull(.USBCFile) <> "NULL" Then xFile.Write(ii + 1)
-                            If FileOrNull(.DSBCFile) <> "NULL" Then xFile.Write(-(ii + 1))
+                            If FileOrNull(.USBCFile, False) <> "NULL" Then xFile.Write(ii + 1)
+                            If FileOrNull(.DSBCFile, False) <> "NULL" Then xFile.Write(-(ii + 1))
                         End With
                     Next
                     xFile.WriteLine()
@@ -65,8 +65,8 @@ Partial Module modPreRiv1
                     With .BranchH(ii)
                         ' Only the first FileOrNull call passes FileList, so the second call
                         ' writes the name without adding it to the list again.
-                        If FileOrNull(.USBCFile, , FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.USBCFile))
-                        If FileOrNull(.DSBCFile, , FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.DSBCFile))
+                        If FileOrNull(.USBCFile, False, FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.USBCFile))
+                        If FileOrNull(.DSBCFile, False, FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.DSBCFile))
                     End With
                 Next
                 xFile.WriteLine(FileOrNull(.LatFileH, , FileList))
@@ -88,24 +88,24 @@ Partial Module modPreRiv1
                     ' --- Save water quality BCF files
                     For ii = 0 To .NumBranchesQ - 1
                         With .BranchQ(ii)
-                            If FileOrNull(.USBCFile) <> "NULL" Then cnt += 1
-                            If FileOrNull(.DSBCFile) <> "NULL" Then cnt += 1
+                            If FileOrNull(.USBCFile, False) <> "NULL" Then cnt += 1
+                            If FileOrNull(.DSBCFile, False) <> "NULL" Then cnt += 1
                         End With
                     Next
                     xFile.WriteLine(cnt)
                     If cnt > 0 Then
                         For ii = 0 To .NumBranchesQ - 1
                             With .BranchQ(ii)
-                                If FileOrNull(.USBCFile) <> "NULL" Then xFile.Write(ii + 1)
-                                If FileOrNull(.DSBCFile) <> "NULL" Then xFile.Write(-(ii + 1))
+                                If FileOrNull(.USBCFile, False) <> "NULL" Then xFile.Write(ii + 1)
+                                If FileOrNull(.DSBCFile, False) <> "NULL" Then xFile.Write(-(ii + 1))
                             End With
                         Next
                         xFile.WriteLine()
                     End If
                     For ii = 0 To .NumBranchesQ - 1
                         With .BranchQ(ii)
-                            If FileOrNull(.USBCFile, , FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.USBCFile))
-                            If FileOrNull(.DSBCFile, , FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.DSBCFile))
+                            If FileOrNull(.USBCFile, False, FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.USBCFile))
+                            If FileOrNull(.DSBCFile, False, FileList) <> "NULL" Then xFile.WriteLine(FileOrNull(.DSBCFile))
                         End With
                     Next
                     ' The met-file count comes first, then one file per line.

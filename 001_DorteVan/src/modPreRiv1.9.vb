@@ -292,7 +292,7 @@ Partial Public Module modPreRiv1
             .InterpOption = File.GetItem
 
             ' BCType is read only when the heading line has a fourth item.
-            If File.ItemCount >= 4 Then .BCType = GetBCType(File.GetItem)
+            If File.ItemCount >= 4 Then .BCType = GetBCType(CStr(File.GetItem))
 
             ' A step count of 99999 marks a rating table. The real row count is on its own line
             ' after the factor lines.
@@ -835,8 +835,8 @@ Partial Public Module modPreRiv1
             Convert = False
           Else
             ' Section names follow the time series. If the data ran to the end of the file, no
-            ' names are present and the legacy path is taken.
-            Convert = Not File.EndOfFile
+            ' names are present and the legacy path is taken, unless the file has no sections.
+            Convert = Not File.EndOfFile Or .XSect.Count = 0
           End If
 
           If Not Convert Then
