@@ -73,14 +73,14 @@ Partial Friend Class frmWizard
 	Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click, btnBack.Click
 		'Next and Back step through the pages of the current tab first, then on to the first (or last) page of the next
 		'(or previous) tab
-		Dim Dir As Integer = IIf(sender Is btnNext, 1, -1)
+		Dim Direction As Integer = IIf(sender Is btnNext, 1, -1)
 		Dim tabSub As TabControl = SubTab()
-		If tabSub IsNot Nothing AndAlso tabSub.SelectedIndex + Dir >= 0 AndAlso tabSub.SelectedIndex + Dir < tabSub.TabCount Then
-			tabSub.SelectedIndex += Dir
-		ElseIf SSTabMain.SelectedIndex + Dir >= 0 AndAlso SSTabMain.SelectedIndex + Dir < SSTabMain.TabCount Then
-			SSTabMain.SelectedIndex += Dir
+		If tabSub IsNot Nothing AndAlso tabSub.SelectedIndex + Direction >= 0 AndAlso tabSub.SelectedIndex + Direction < tabSub.TabCount Then
+			tabSub.SelectedIndex += Direction
+		ElseIf SSTabMain.SelectedIndex + Direction >= 0 AndAlso SSTabMain.SelectedIndex + Direction < SSTabMain.TabCount Then
+			SSTabMain.SelectedIndex += Direction
 			tabSub = SubTab()
-			If tabSub IsNot Nothing Then tabSub.SelectedIndex = IIf(Dir > 0, 0, tabSub.TabCount - 1)
+			If tabSub IsNot Nothing Then tabSub.SelectedIndex = IIf(Direction > 0, 0, tabSub.TabCount - 1)
 		End If
 	End Sub
 
