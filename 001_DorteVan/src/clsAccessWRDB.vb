@@ -7,7 +7,7 @@ Friend Class clsAccessWRDB
 
     Private Shared Function WRDBProgram() As String
         Dim Folder As String = TryCast(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\WRDB", "InstallDir", Nothing), String)
-        Return IIf(String.IsNullOrEmpty(Folder), "", IO.Path.Combine(Folder, "WRDB.exe"))
+        Return If(String.IsNullOrEmpty(Folder), "", IO.Path.Combine(Folder, "WRDB.exe"))
     End Function
 
     ''' <summary>

@@ -115,12 +115,12 @@ Partial Friend Class frmProject
                             .MetFile(n1) = strProjDir & "\" & Path.GetFileName(.MetFile(n1))
                         Next
                         With .RunOptions
-                            .HydName = strProjDir & "\" & Path.GetFileName(.HydName)
-                            .FileMainH = strProjDir & "\" & Path.GetFileName(.FileMainH)
-                            .FileMainQ = strProjDir & "\" & Path.GetFileName(.FileMainQ)
-                            .FileMainQDA = strProjDir & "\" & Path.GetFileName(.FileMainQDA)
-                            .FileHeatFlux = strProjDir & "\" & Path.GetFileName(.FileHeatFlux)
-                            .FileNutrientFlux = strProjDir & "\" & Path.GetFileName(.FileNutrientFlux)
+                            If FileOrNull(.HydName) <> "(Not Specified)" Then .HydName = strProjDir & "\" & Path.GetFileName(.HydName)
+                            If FileOrNull(.FileMainH) <> "(Not Specified)" Then .FileMainH = strProjDir & "\" & Path.GetFileName(.FileMainH)
+                            If FileOrNull(.FileMainQ) <> "(Not Specified)" Then .FileMainQ = strProjDir & "\" & Path.GetFileName(.FileMainQ)
+                            If FileOrNull(.FileMainQDA) <> "(Not Specified)" Then .FileMainQDA = strProjDir & "\" & Path.GetFileName(.FileMainQDA)
+                            If FileOrNull(.FileHeatFlux) <> "(Not Specified)" Then .FileHeatFlux = strProjDir & "\" & Path.GetFileName(.FileHeatFlux)
+                            If FileOrNull(.FileNutrientFlux) <> "(Not Specified)" Then .FileNutrientFlux = strProjDir & "\" & Path.GetFileName(.FileNutrientFlux)
                         End With
                         .Modified = True
                         ' Unlike Replace, this writes the project file straight away, in version

@@ -27,6 +27,8 @@ Namespace Controls
             SplitClicked = HasMenu AndAlso e.Button = MouseButtons.Left AndAlso e.X >= Width - SplitWidth
             If Not SplitClicked Then MyBase.OnMouseDown(e) : Exit Sub
             If SplitMenuStrip IsNot Nothing Then
+                'the menu's handlers read SourceControl, which Mono's Show(control, point) leaves unset
+                GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.Invoke(SplitMenuStrip, {Me})
                 SplitMenuStrip.Show(Me, New Point(0, Height))
             Else
                 SplitMenu.Show(Me, New Point(0, Height))
