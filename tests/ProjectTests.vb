@@ -322,7 +322,7 @@ Public Class ProjectTests
         Assert.Equal(View.SmallIcon, Main.lvFileList.View)
         Assert.Equal(Notes, Main.lvFileList.Items(1).Text)
         Main.lvFileList.Items(0).Selected = True
-        Click(Main.tbFileListRemove)
+        Click(Main.RemoveFileToolStripMenuItem)
         Main.mnuFileSave.PerformClick()
         Assert.True(LoadPRJFile(PRJ))
         Assert.Equal(1, Project.NumOtherFiles)

@@ -102,14 +102,15 @@ Partial Friend Class frmProject
         End If
     End Sub
     Private Sub mnuFileList_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuFileList.ItemClicked
-        ' Index 1 is not handled.
+        ' Index 1 is not handled. The toolbar's own handler runs, as Mono's PerformClick raises
+        ' only the button's Click.
         Select Case mnuFileList.Items.IndexOf(e.ClickedItem)
             Case 0
-                tbFileListRun.PerformClick()
+                tbFileList_ItemClicked(tbFileList, New ToolStripItemClickedEventArgs(tbFileListRun))
             Case 2
-                tbFileListAdd.PerformClick()
+                tbFileList_ItemClicked(tbFileList, New ToolStripItemClickedEventArgs(tbFileListAdd))
             Case 3
-                tbFileListRemove.PerformClick()
+                tbFileList_ItemClicked(tbFileList, New ToolStripItemClickedEventArgs(tbFileListRemove))
         End Select
     End Sub
     Private Sub mnuFileImport_Click(sender As System.Object, e As System.EventArgs) Handles mnuFileImport.Click
