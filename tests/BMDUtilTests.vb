@@ -9,15 +9,15 @@ Imports Xunit
 ''' Drives the BMDUtil main window as a user would. A timer closes every other window as soon as it
 ''' shows (the start-up file dialog, message boxes, About), noting its title in Dismissed.
 ''' </summary>
-Public Class BMDUtilTests
+Public MustInherit Class BMDUtilWindow
     Implements IDisposable
 
-    Private ReadOnly frm As New frmBMDUtil
-    Private ReadOnly Dismissed As New List(Of String)
-    Private OnDialog As Action(Of Form) = Sub(f) f.Close()
+    Protected ReadOnly frm As New frmBMDUtil
+    Protected ReadOnly Dismissed As New List(Of String)
+    Protected OnDialog As Action(Of Form) = Sub(f) f.Close()
     Private WithEvents Closer As New Timer With {.Interval = 100}
-    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
-    Private ReadOnly Start As New Date(2020, 6, 1)
+    Protected ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
+    Protected ReadOnly Start As New Date(2020, 6, 1)
 
     Public Sub New()
         Closer.Start()
@@ -42,7 +42,7 @@ Public Class BMDUtilTests
     ''' Segments Seg1..Seg3 and variables DO, Temp at NumTimes hourly times; the value at segment s,
     ''' variable v and time t is 100 s + 10 v + t (0-based).
     ''' </summary>
-    Private Function WriteBmd(Name As String, NumTimes As Integer) As String
+    Protected Function WriteBmd(Name As String, NumTimes As Integer) As String
         Dim f = Path.Combine(Folder, Name)
         Dim bmd As New clsBMD(f, True, 1970, False, NumTimes, 3, 2)
         bmd.BypassBoundsChecking = True
@@ -58,7 +58,7 @@ Public Class BMDUtilTests
         Return f
     End Function
 
-    Private Function WriteBmd2(Name As String) As String
+    Protected Function WriteBmd2(Name As String) As String
         Dim f = Path.Combine(Folder, Name)
         Dim bmd As New clsBMD2(f, 2, 1, 3, Start, clsBMD2.enumOptimization.None)
         bmd.SegmentName(0) = "Upper" : bmd.SegmentName(1) = "Lower" : bmd.VariableName(0) = "Flow" : bmd.VariableUnits(0) = "cfs"
@@ -69,13 +69,18 @@ Public Class BMDUtilTests
         Return f
     End Function
 
-    Private Sub Raise(Method As String, e As EventArgs)
+    Protected Sub Raise(Method As String, e As EventArgs)
         GetType(Control).GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {e})
     End Sub
 
-    Private Function Items(lst As ListBox) As String()
+    Protected Function Items(lst As ListBox) As String()
         Return lst.Items.Cast(Of String).ToArray
     End Function
+
+End Class
+
+Public Class BMDUtilTests
+    Inherits BMDUtilWindow
 
     <Fact>
     Public Sub OpeningSeveralFilesListsEachDatasetsNamesAndDates()

@@ -172,7 +172,7 @@ Partial Public Class frmBMDUtil
             SaveFileDialog1.Filter = "Binary Modeling Data|*.bmd|Binary Modeling Data Version 2|*.bmd2"
             SaveFileDialog1.FilterIndex = FilterIndex
             If SaveFileDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-                Call Path.ChangeExtension(SaveFileDialog1.FileName, Choose(SaveFileDialog1.FilterIndex, "bmd2", "bmd"))
+                SaveFileDialog1.FileName = Path.ChangeExtension(SaveFileDialog1.FileName, Choose(SaveFileDialog1.FilterIndex, "bmd", "bmd2"))
                 ExtractDifferences(SaveFileDialog1.FileName)
             End If
             FilterIndex = SaveFileDialog1.FilterIndex

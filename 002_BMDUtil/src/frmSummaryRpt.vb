@@ -114,13 +114,13 @@ Public Class frmSummaryRpt
         'the text we want to put in the clipboard
         Dim ds As String = "Version:1.0" + vbCrLf _
             + "StartHTML:0000000105" + vbCrLf _
-            + String.Format("EndHTML:{0,10:0}{1}", rptHTML.DocumentText.Length + 105, vbCrLf) _
+            + String.Format("EndHTML:{0,10:0}{1}", ReportHTML.Length + 105, vbCrLf) _
             + "StartFragment:0000000105" + vbCrLf _
-            + String.Format("EndFragment:{0,10:0}{1}", rptHTML.DocumentText.Length + 105, vbCrLf)
+            + String.Format("EndFragment:{0,10:0}{1}", ReportHTML.Length + 105, vbCrLf)
         ' The end offsets are the document length plus the 105-character header. For example, a
         ' 2,000-character report gives EndHTML 2105. The {0,10:0} format pads to ten characters
         ' with spaces, which keeps the header length fixed.
-        Dim obj As New DataObject(DataFormats.Html, ds + rptHTML.DocumentText)
+        Dim obj As New DataObject(DataFormats.Html, ds + ReportHTML)
         Clipboard.SetDataObject(obj)
     End Sub
 
@@ -625,7 +625,7 @@ Public Class frmSummaryRpt
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         ' The report is built from the current combo text, so it reflects whatever is selected
         ' when Refresh is pressed.
-        rptHTML.DocumentText = CreateReport(cboSegment.Text, cboVariable.Text)
+        ShowReport(CreateReport(cboSegment.Text, cboVariable.Text))
         btnRefresh.Enabled = False
         btnCopy.Enabled = True
     End Sub
