@@ -6,8 +6,9 @@ Imports BMDUtil
 Imports Xunit
 
 ''' <summary>
-''' Drives the BMDUtil main window as a user would. A timer closes every other window as soon as it
-''' shows (the start-up file dialog, message boxes, About), noting its title in Dismissed.
+''' Drives the BMDUtil main window as a user would. A timer hands every other window to OnDialog
+''' (which closes it) once, as soon as it shows (the start-up file dialog, message boxes, About),
+''' noting its title in Dismissed. The test classes share one collection, so one window runs at a time.
 ''' </summary>
 Public MustInherit Class BMDUtilWindow
     Implements IDisposable
@@ -18,6 +19,7 @@ Public MustInherit Class BMDUtilWindow
     Private WithEvents Closer As New Timer With {.Interval = 100}
     Protected ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
     Protected ReadOnly Start As New Date(2020, 6, 1)
+    Private ReadOnly Seen As New HashSet(Of Form)
 
     Public Sub New()
         Closer.Start()
@@ -34,24 +36,30 @@ Public MustInherit Class BMDUtilWindow
 
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If f IsNot frm Then Dismissed.Add(f.Text) : OnDialog(f)
+            If f Is frm OrElse Not Seen.Add(f) Then Continue For
+            Dismissed.Add(f.Text)
+            Try
+                OnDialog(f)
+            Catch ex As Exception
+                Dismissed.Add(ex.Message) : f.Close()
+            End Try
         Next
     End Sub
 
     ''' <summary>
     ''' Segments Seg1..Seg3 and variables DO, Temp at NumTimes hourly times; the value at segment s,
-    ''' variable v and time t is 100 s + 10 v + t (0-based).
+    ''' variable v and hour h is (100 s + 10 v + h) * Scale (0-based), from hour First on.
     ''' </summary>
-    Protected Function WriteBmd(Name As String, NumTimes As Integer) As String
+    Protected Function WriteBmd(Name As String, NumTimes As Integer, Optional First As Integer = 0, Optional Scale As Single = 1) As String
         Dim f = Path.Combine(Folder, Name)
         Dim bmd As New clsBMD(f, True, 1970, False, NumTimes, 3, 2)
         bmd.BypassBoundsChecking = True
         For s = 0 To 2 : bmd.SegmentName(s) = "Seg" & s + 1 : Next
         bmd.VarName(0) = "DO" : bmd.VarUnits(0) = "mg/L" : bmd.VarName(1) = "Temp" : bmd.VarUnits(1) = "C"
         For t = 0 To NumTimes - 1
-            bmd.Time(t) = Start.AddHours(t)
+            bmd.Time(t) = Start.AddHours(First + t)
             Dim c(2, 1) As Single
-            For s = 0 To 2 : For v = 0 To 1 : c(s, v) = 100 * s + 10 * v + t : Next : Next
+            For s = 0 To 2 : For v = 0 To 1 : c(s, v) = (100 * s + 10 * v + First + t) * Scale : Next : Next
             bmd.Conc(t, True) = c
         Next
         bmd.Close()
@@ -79,6 +87,7 @@ Public MustInherit Class BMDUtilWindow
 
 End Class
 
+<Collection("BMDUtil window")>
 Public Class BMDUtilTests
     Inherits BMDUtilWindow
 
