@@ -125,7 +125,7 @@ Public Class BMDUtilJobsTests
     End Sub
 
     <Fact>
-    Public Sub DifferencesDatasetShowsSecondMinusFirstInInfoTableAndTwoFileSummary()
+    Public Sub DifferencesDatasetShowsSecondMinusFirstAndCompareDatasetsDrawsBoth()
         frm.OpenDta({WriteBmd("a.bmd", 3), WriteBmd("b.bmd", 3, 0, 3)})
         frm.mnuViewDifferences.PerformClick()
         Assert.Equal("(Difference between two BMD files)", frm.cboDta.Text)
@@ -148,6 +148,13 @@ Public Class BMDUtilJobsTests
         Assert.Contains(Row("Statistic", "a.bmd", "b.bmd"), Report)
         Assert.Contains(Row("Mean:", "210.500", "631.500"), Report)
         Assert.Contains(Row("Maximum Difference:", "424.000"), Report)
+
+        frm.TabControl1.SelectedIndex = 1
+        Dim Curve = frm.Zed.GraphPane.CurveList(0)
+        Assert.Equal({420.0, 422, 424}, Enumerable.Range(0, Curve.Points.Count).Select(Function(i) Curve.Points(i).Y))
+        frm.cboDta.SelectedIndex = 0
+        frm.mnuViewCompare.PerformClick()
+        Assert.Equal({"Seg3-Temp (a.bmd)", "Seg3-Temp (b.bmd)"}, frm.Zed.GraphPane.CurveList.Select(Function(c) c.Label.Text))
     End Sub
 
     <Fact>
