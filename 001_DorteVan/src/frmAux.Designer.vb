@@ -271,6 +271,7 @@ Partial Class frmAux
         Me.btnGraphConst.TabIndex = 4
         Me.btnGraphConst.Text = "&Graph..."
         Me.btnGraphConst.UseVisualStyleBackColor = True
+        Me.btnGraphConst.ContextMenuStrip = Me.mnuGraph
         '
         'btnResetConst
         '
@@ -347,6 +348,7 @@ Partial Class frmAux
         Me.btnGraphXSect.TabIndex = 4
         Me.btnGraphXSect.Text = "&Graph..."
         Me.btnGraphXSect.UseVisualStyleBackColor = False
+        Me.btnGraphXSect.ContextMenuStrip = Me.mnuGraph
         '
         'btnResetXSect
         '
@@ -1512,6 +1514,7 @@ Partial Class frmAux
         Me.ssTabMain.ItemSize = New System.Drawing.Size(100, 40)
         Me.ssTabMain.Location = New System.Drawing.Point(0, 49)
         Me.ssTabMain.Name = "ssTabMain"
+        Me.ssTabMain.ContextMenuStrip = Me.mnuGraph
         Me.ssTabMain.SelectedIndex = 1
         Me.ssTabMain.Size = New System.Drawing.Size(877, 410)
         Me.ssTabMain.TabIndex = 2

@@ -405,7 +405,7 @@ Partial Public Module modPreRiv1
                 nFields = IIf(bHydro, 2, 0)
 
                 'figure out number of fields to write
-                For iVar = 0 To IIf(FileExt = ".MET", 6, IIf(FileExt = ".BMD", 50, 18)) - 1
+                For iVar = 0 To IIf(FileExt = ".MET", 6, IIf(FileExt = ".BMD", 50, ConstDim)) - 1
                     If .ConstUsed(iVar) Then nFields += 1
                 Next
                 'create BMD file
@@ -421,7 +421,7 @@ Partial Public Module modPreRiv1
                             For iFirstField = 0 To Aux.XSect.Count - 1
                                 ' Segment names are filled once, while the first used variable is
                                 ' processed.
-                                If iField = 0 Then BMD.SegmentName(iFirstField) = Aux.XSect(iFirstField).Name
+                                If iField = 0 Then BMD.SegmentName(iFirstField) = Aux.XSect.Values(iFirstField).Name
                             Next
                             If FileExt = ".MET" Then
                                 BMD.VarName(iField) = arMeteorologicID(iVar)
@@ -445,7 +445,7 @@ Partial Public Module modPreRiv1
                     'if hydro, calculate river mile and branch for each segment in aux
                     If bHydro Then
                         For iFirstField = 0 To Aux.XSect.Count - 1
-                            xSect = Aux.XSect(iFirstField)
+                            xSect = Aux.XSect.Values(iFirstField)
                             i = 0
                             ' Node numbers count cross sections consecutively across all branches.
                             ' The river mile restarts at 0 for each branch.
@@ -490,7 +490,7 @@ Partial Public Module modPreRiv1
                             ' Result is indexed by field position, so the lists are expected in
                             ' the order of the used variables, without gaps.
                             For iVar = 0 To nFields - 1 - IIf(bHydro, 2, 0)
-                                Value(iFirstField, iVar) = Aux.XSect(iFirstField).Result(iVar)(iTime)
+                                Value(iFirstField, iVar) = Aux.XSect.Values(iFirstField).Result(iVar)(iTime)
                             Next iVar
                             If bHydro Then
                                 Value(iFirstField, nFields - 2) = vRiverMile(iFirstField)
