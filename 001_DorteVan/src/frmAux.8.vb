@@ -406,7 +406,7 @@ Partial Friend Class frmAux
         GraphIni.Save("")
 
         'Start graph.exe
-        Dim strEXEFN As String = "Graph.exe"
+        Dim strEXEFN As String = """" & Path.Combine(My.Application.Info.DirectoryPath, "Graph.exe") & """"
         ' With a debugger attached, a fixed local build of the graph program is used instead of
         ' the one found by name.
         If System.Diagnostics.Debugger.IsAttached Then

@@ -1,0 +1,551 @@
+Imports System.IO
+Imports System.Threading
+Imports DorteVan
+Imports DorteVan.modPreRiv1
+Imports Xunit
+
+''' <summary>
+''' Runs test bodies on one thread that owns every window, and answers the program's dialogs
+''' (message boxes, input boxes, file dialogs, its own dialog forms) from a timer, in the order given.
+''' A dialog that comes with no answer queued is noted and cancelled, so no test can hang on it.
+''' </summary>
+Friend Module UI
+    Private Host As Form
+    Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    Friend ReadOnly Seen As New List(Of String)
+
+    Sub Run(Body As Action)
+        If Host Is Nothing Then
+            Dim Ready As New ManualResetEvent(False)
+            Dim t As New Thread(
+                Sub()
+                    Host = New Form
+                    Dim h = Host.Handle
+                    Dim tmr As New Windows.Forms.Timer With {.Interval = 150}
+                    AddHandler tmr.Tick, AddressOf Answer
+                    tmr.Start()
+                    Ready.Set()
+                    Application.Run()
+                End Sub)
+            t.SetApartmentState(ApartmentState.STA) : t.IsBackground = True : t.Start()
+            Ready.WaitOne()
+        End If
+        Dim Err As Exception = Nothing
+        Host.Invoke(Sub()
+                        Answers.Clear() : Seen.Clear()
+                        Try
+                            Body()
+                        Catch ex As Exception
+                            Err = ex
+                        Finally
+                            CloseAll()
+                        End Try
+                    End Sub)
+        If Err IsNot Nothing Then Throw New Exception(Err.Message & " (dialogs: " & String.Join(" | ", Seen) & ")", Err)
+    End Sub
+
+    ''' <summary>Queues answers: a button's text ("OK", "Cancel", "Yes"...), or an action on the dialog.</summary>
+    Sub Reply(ParamArray Items() As Object)
+        For Each Item In Items
+            If TypeOf Item Is String Then
+                Dim Text As String = Item
+                Answers.Enqueue(Sub(f) Press(f, Text))
+            Else
+                Dim d As [Delegate] = Item
+                Answers.Enqueue(Sub(f) d.DynamicInvoke(f))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Types Text in the dialog's first text box (the file name box of a file dialog) and presses its default button.</summary>
+    Function Typed(Text As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim Box As Control = All(f).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                   Box.Text = Text
+                   Press(f, "OK", "Open", "Save")
+               End Sub
+    End Function
+
+    Sub Press(f As Form, ParamArray Texts() As String)
+        Dim b = All(f).OfType(Of Button).FirstOrDefault(Function(c) Texts.Contains(c.Text.Replace("&", "")))
+        If b IsNot Nothing Then b.PerformClick() Else f.DialogResult = DialogResult.Cancel
+    End Sub
+
+    Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
+    End Function
+
+    ''' <summary>Pumps messages until Done holds (at most Seconds).</summary>
+    Sub WaitFor(Done As Func(Of Boolean), Optional Seconds As Integer = 20)
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        Do Until Done() OrElse Now > Until
+            Application.DoEvents() : Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Pending As Boolean
+
+    ''' <summary>The answer runs from a posted message, not in the timer's tick, so that the timer can answer a dialog it opens.</summary>
+    Private Sub Answer(sender As Object, e As EventArgs)
+        If Pending Then Exit Sub
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If f Is Nothing Then Exit Sub
+        ' A message box draws its text: that is read from its fields.
+        Dim Texts = All(f).Where(Function(c) TypeOf c Is Label OrElse TypeOf c Is TextBoxBase).Select(Function(l) l.Text)
+        If f.GetType.Name = "MessageBoxForm" Then Texts = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
+        Dim Text = (f.Text & ": " & String.Join(" ", Texts)).Replace(vbCr, " ").Replace(vbLf, " ")
+        Seen.Add(Strings.Left(Text, 400))
+        If Answers.Count = 0 Then f.DialogResult = DialogResult.Cancel : Exit Sub
+        Dim Act = Answers.Dequeue()
+        Pending = True
+        Host.BeginInvoke(Sub()
+                             Pending = False
+                             Act(f)
+                         End Sub)
+    End Sub
+
+    ''' <summary>Closes the editors a test left open, saving nothing.</summary>
+    Private Sub CloseAll()
+        Answers.Clear()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Host).Reverse.ToList
+            Reply("No")
+            f.Close()
+            Answers.Clear()
+        Next
+    End Sub
+End Module
+
+''' <summary>
+''' The cross section library editor (frmXSect) and the auxiliary file editor (frmAux), opened with
+''' FileEdit as the project window opens them, on a project written here: one branch of four cross
+''' sections (HNP), a library of two sections (XSG), lateral inflows at the two inner sections (LAT)
+''' and meteorologic data (MET).
+''' </summary>
+Public Class EditorTests
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath, "EditorTests", Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        ' Mono's file dialogs start on the Desktop when given a file for a folder, and refuse to save from a missing one.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
+        Write("river.hnp", "DorteVan Version: 2.1.3", "Test river", "4 1 2020 1 1 0 2020 1 2 0 2020", "1 32.2 0 0.6 0.01 F F 1 60 0", "0", "0", "1", "Main", "Q", "H", "4 0 0 100 5 0",
+              "XS1", "S1", "1000 100 5 0 95 0 0 0 0.03 0 0 0 1", "XS2", "S1", "1000 100 5 0 95 0 0 0 0.03 0 0 0 1",
+              "XS3", "S2", "1000 100 5 0 90 0 0 0 0.03 0 0 0 1", "XS4", "S2", "1000 100 5 0 90 0 0 0 0.03 0 0 0 1")
+        Write("river.xsg", "DorteVan Version: 2.1.3", "Library", "", "", "2",
+              "S1      " & vbTab & "Upper" & vbTab & "95.00", "5", "0 0", "2 10", "6 20", "2 30", "0 40",
+              "S2      " & vbTab & "Lower" & vbTab & "90.00", "4", "0 0", "4 10", "4 20", "0 30")
+        Lat("river.lat", 0)
+    End Sub
+
+    Private Function Write(Name As String, ParamArray Lines() As String) As String
+        File.WriteAllLines(Path.Combine(Dir, Name), Lines.Select(Function(l) If(l.StartsWith("DorteVan") Or l.Contains(vbTab), l, l.Replace(" ", vbTab))))
+        Return Path.Combine(Dir, Name)
+    End Function
+
+    ''' <summary>Flow and temperature at XS2 and XS3, hourly for six hours from hour Start.</summary>
+    Private Function Lat(Name As String, Start As Integer) As String
+        Dim Lines As New List(Of String) From {"DorteVan Version: 2.1.3", "Lateral inflows", "", "", "6 2 1 1", "2 1", "3 2", "1", "TEMP",
+            "SCALE_FACTORS FLOW TEMP", "1 1", "1 1", "CONVERSION_FACTORS FLOW TEMP", "1 1", "1 1"}
+        For h As Integer = Start To Start + 5
+            Lines.AddRange({$"2020 1 1 {h}", $"{10 + h} 20", $"{30 + h} 21"})
+        Next
+        Lines.AddRange({"9999 1 1 0", "XS2", "XS3"})
+        Return Write(Name, Lines.ToArray)
+    End Function
+
+    ''' <summary>Starts the project window with the HNP and XSG of this project and opens File in its editor.</summary>
+    Private Sub Open(FileName As String, FileType As enumFileType)
+        SaveSetting(REGAPP, "General", "ShowGettingStarted", "False")
+        Dim frm As New frmProject
+        frm.Show()
+        Project.HNPFile = Path.Combine(Dir, "river.hnp")
+        Project.XSGFile = Path.Combine(Dir, "river.xsg")
+        HNPLoaded = False
+        FileEdit(Path.Combine(Dir, FileName), FileType)
+    End Sub
+
+    Private Function XSect() As frmXSect
+        Open("river.xsg", enumFileType.XSG)
+        Return XSectForm
+    End Function
+
+    Private Function Points(Name As String) As List(Of XSectPoint)
+        Return XSectLibrary.XSects(XSectIndex(Name)).Points
+    End Function
+
+    Private Function Saved(Name As String) As String
+        Return File.ReadAllText(Path.Combine(Dir, Name))
+    End Function
+
+    <Fact>
+    Public Sub AddSectionThenSaveKeepsIt()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(Sub(d As frmAddXSect)
+                                d.txtName.Text = "S3" : d.txtDescription.Text = "Added"
+                                UI.Press(d, "OK")
+                            End Sub)
+                   f.btnAdd.PerformClick()
+                   Assert.Equal(3, XSectLibrary.XSects.Count)
+                   Assert.Equal("S3 - Added", f.cboXSect.Text)
+                   f.mnuFileSave.PerformClick()
+                   Assert.Contains("S3      " & vbTab & "Added", Saved("river.xsg"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddingADuplicateSectionNameIsRefused()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(Sub(d As frmAddXSect)
+                                d.txtName.Text = "S1"
+                                UI.Press(d, "OK")
+                            End Sub, "OK", "Cancel")
+                   f.btnAdd.PerformClick()
+                   Assert.Contains(UI.Seen, Function(s) s.Contains("already exists"))
+                   Assert.Equal(2, XSectLibrary.XSects.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RenameSection()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.cboXSect.Text = "S2 - Lower"
+                   UI.Reply(Sub(d As frmAddXSect)
+                                Assert.Equal("S2", d.txtName.Text)
+                                d.txtName.Text = "S9" : d.txtDescription.Text = "Renamed"
+                                UI.Press(d, "OK")
+                            End Sub)
+                   f.btnRename.PerformClick()
+                   Assert.Equal(-1, XSectIndex("S2"))
+                   Assert.Equal(4, Points("S9").Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteSection()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.cboXSect.Text = "S1 - Upper"
+                   UI.Reply("OK")
+                   f.btnDelete.PerformClick()
+                   Assert.Equal(-1, XSectIndex("S1"))
+                   Assert.Equal(1, f.cboXSect.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PreviousAndNextWrapAround()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.btnNext.PerformClick()
+                   Assert.Equal("S2 - Lower", f.cboXSect.Text)
+                   f.btnNext.PerformClick()
+                   Assert.Equal("S1 - Upper", f.cboXSect.Text)
+                   f.btnPrev.PerformClick()
+                   Assert.Equal("S2 - Lower", f.cboXSect.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TableEditChangesThePointAndTheGraph()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   With f.dgXSect
+                       .CurrentCell = .Item(1, 2)
+                       .BeginEdit(True)
+                       .EditingControl.Text = "7.5"
+                       .EndEdit()
+                   End With
+                   Assert.Equal(7.5, Points("S1")(2).Depth)
+                   Assert.Equal(7.5, f.zgXSect.GraphPane.CurveList(0).Points(2).Y)
+               End Sub)
+    End Sub
+
+    ''' <summary>A point dragged down on the graph (Graphical Editing) takes its new depth in the table.</summary>
+    <Fact>
+    Public Sub DraggingAPointOnTheGraphEditsIt()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.TabControl2.SelectedIndex = 1
+                   f.mnuEditGraphicalEditing.PerformClick()
+                   Dim From = Pixel(f, 20, 6), Target = Pixel(f, 20, 8)
+                   Mouse(f.zgXSect, "OnMouseDown", From) : Mouse(f.zgXSect, "OnMouseMove", Target) : Mouse(f.zgXSect, "OnMouseUp", Target)
+                   Assert.InRange(CDbl(f.dgXSect(1, 2).Value), 7.5, 8.5)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeletePointsRemovesTheClickedPoint()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.TabControl2.SelectedIndex = 1
+                   f.mnuEditDeletePoints.PerformClick()
+                   UI.Reply("OK")
+                   Mouse(f.zgXSect, "OnMouseDown", Pixel(f, 20, 6))
+                   Assert.Equal({0.0, 10, 30, 40}, Points("S1").Select(Function(p) p.Station))
+               End Sub)
+    End Sub
+
+    Private Function Pixel(f As frmXSect, X As Double, Y As Double) As Point
+        f.zgXSect.AxisChange()
+        Dim p = f.zgXSect.GraphPane.GeneralTransform(X, Y, ZedGraph.CoordType.AxisXYScale)
+        Return New Point(CInt(p.X), CInt(p.Y))
+    End Function
+
+    Private Sub Mouse(c As Control, Name As String, At As Point)
+        GetType(Control).GetMethod(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, At.X, At.Y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub AdjustDepthsShiftsEveryInnerDepth()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(UI.Typed("1.5"))
+                   f.mnuEditAdjustDepths.PerformClick()
+                   Assert.Equal({0.0, 3.5, 7.5, 3.5, 0}, Points("S1").Select(Function(p) p.Depth))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AdjustStationsMultipliesThem()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(UI.Typed("2"))
+                   f.mnuEditAdjustStations.PerformClick()
+                   Assert.Equal({0.0, 20, 40, 60, 80}, Points("S1").Select(Function(p) p.Station))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FilterSectionDropsPointsWithinTolerance()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.cboXSect.Text = "S2 - Lower"
+                   UI.Reply(UI.Typed("0.5"), "OK")
+                   f.mnuEditFilterPoints.PerformClick()
+                   Assert.Equal(4, Points("S2").Count)
+                   UI.Reply(UI.Typed("5"), "OK")
+                   f.mnuEditFilterPoints.PerformClick()
+                   Assert.Equal({0.0, 10, 30}, Points("S2").Select(Function(p) p.Station))
+                   Assert.True(XSectLibrary.Modified)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FilterAllSections()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply("OK", UI.Typed("10"), "OK")
+                   f.mnuToolsFilterPoints.PerformClick()
+                   Assert.Equal(3, Points("S1").Count)
+                   Assert.Equal(3, Points("S2").Count)
+               End Sub)
+    End Sub
+
+    ''' <summary>A channel 4 ft wide, 2 ft below the deepest point, sides 1:1, is cut in every section.</summary>
+    <Fact>
+    Public Sub CreateLowFlowChannels()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(Sub(d As frmLowFlowChannel)
+                                d.txtWidth.Text = "4" : d.txtDepth.Text = "2" : d.txtSlope.Text = "1"
+                                UI.Press(d, "OK")
+                            End Sub, "OK")
+                   f.mnuToolsLowFlow.PerformClick()
+                   Dim S1 = Points("S1")
+                   Assert.Equal({0.0, 10, 16, 18, 20, 22, 24, 30, 40}, S1.Select(Function(p) p.Station))
+                   Assert.Equal({0.0, 2, 6, 8, 8, 8, 6, 2, 0}, S1.Select(Function(p) p.Depth))
+                   Assert.Equal(93.0, XSectLibrary.XSects(XSectIndex("S1")).InvertElev)
+                   Assert.Equal(6, Points("S2").Max(Function(p) p.Depth))
+                   Assert.Equal(S1.Count, f.dgXSect.RowCount)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintShowsTheListing()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   UI.Reply(Sub(d) d.Close())
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Contains(UI.Seen, Function(s) s.StartsWith("Print"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsWritesTheNewFileAndSaveAndCloseCloses()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   f.txtDescription1.Text = "Renamed library"
+                   Dim NewFile = Path.Combine(Dir, "copy.xsg")
+                   UI.Reply(UI.Typed(NewFile), "Cancel")
+                   f.mnuFileSaveAs.PerformClick()
+                   Assert.Contains("Renamed library", File.ReadAllText(NewFile))
+                   f.txtDescription2.Text = "Second line"
+                   f.mnuFileSaveClose.PerformClick()
+                   Assert.Contains("Second line", File.ReadAllText(NewFile))
+                   Assert.Null(XSectForm)
+               End Sub)
+    End Sub
+
+    ''' <summary>The chart's 'Send to Excel Chart' hands the section's stations and depths to Excel.</summary>
+    <Fact>
+    Public Sub SendToExcelChart()
+        UI.Run(Sub()
+                   Dim f = XSect()
+                   Dim Book = Path.Combine(Path.GetTempPath, "Excel", "Book1.txt")
+                   File.Delete(Book)
+                   f.SendToExcel()
+                   UI.WaitFor(Function() File.Exists(Book))
+                   Dim Lines = File.ReadAllLines(Book)
+                   Assert.Equal("20" & vbTab & "6", Lines(4))
+                   Assert.Contains(Lines, Function(l) l.StartsWith("[Chart] Type=74") AndAlso l.Contains("reversed"))
+               End Sub)
+    End Sub
+
+    Private Function Aux(Optional Name As String = "river.lat", Optional Type As enumFileType = enumFileType.LATH) As frmAux
+        Open(Name, Type)
+        Return AuxForm
+    End Function
+
+    Private Sub Edit(dg As DataGridView, Col As Integer, Row As Integer, Value As String)
+        dg.CurrentCell = dg(Col, Row)
+        dg.BeginEdit(True)
+        dg.EditingControl.Text = Value
+        dg.EndEdit()
+    End Sub
+
+    ''' <summary>General tab, data by cross section, data by constituent and scale factors, then Save.</summary>
+    <Fact>
+    Public Sub AuxEditEveryTabThenSave()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   f.txtDescription1.Text = "Edited inflows"
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   Edit(f.dgXSect, 1, 0, "99")
+                   Edit(f.dgScaleXSect, 1, 0, "2")
+                   f.ssTabMain.SelectedIndex = 2
+                   f.cboConstituent.SelectedIndex = 1
+                   Edit(f.dgConst, 3, 1, "25")
+                   f.mnuFileSave.PerformClick()
+                   Dim Lines = File.ReadAllLines(Path.Combine(Dir, "river.lat"))
+                   Assert.Equal("Edited inflows", Lines(1))
+                   Assert.Equal({"1" & vbTab & "2", "99" & vbTab & "20", "31" & vbTab & "25"}, {Lines(10), Lines(16), Lines(20)})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AppendFileJoinsTheRecords()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   UI.Reply(UI.Typed(Lat("later.lat", 6)))
+                   f.mnuFileAppend.PerformClick()
+                   Assert.Equal(12, f.Aux.DateTime.Count)
+                   Assert.Equal(New Date(2020, 1, 1, 11, 0, 0), f.Aux.DateTime(11))
+                   Assert.Equal(21.0, CDbl(f.Aux.XSect(2).Result(0)(11)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScaleFactorsDialogSetsTheFactors()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   UI.Reply(Sub(d As frmFactors)
+                                d.dgScale(1, 1).Value = 0.5
+                                UI.Press(d, "OK")
+                            End Sub)
+                   f.mnuEditFactors.PerformClick()
+                   Assert.Equal(0.5, CDbl(f.Aux.XSect(3).ScaleFactors(1)))
+                   Assert.True(f.Aux.Modified)
+               End Sub)
+    End Sub
+
+    ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
+    <Fact>
+    Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()
+        Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
+              "2020 1 1 0 0 0 80 50 29.92 100", "2020 1 1 1 0 0 70 90 29.92 100", "9999 1 1 0", "XS2", "XS3")
+        UI.Run(Sub()
+                   Dim f = Aux("river.met", enumFileType.MET)
+                   UI.Reply("OK", "Cancel")
+                   f.mnuConvertData.PerformClick()
+                   Assert.Equal(enumDewPoint.WetBulb, f.Aux.DewPointOption)
+                   Assert.InRange(f.Aux.XSect(0).Result(3)(0), 50, 79.9)
+                   Assert.InRange(f.Aux.XSect(0).Result(3)(1), 60, 69.9)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GraphButtonGraphsTheSelectedColumn()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   f.dgXSect.CurrentCell = f.dgXSect(2, 0)
+                   f.btnGraphXSect.PerformClick()
+                   Dim g = Application.OpenForms.OfType(Of frmGraph).Single
+                   Assert.Equal({20.0, 20, 20, 20, 20, 20}, Enumerable.Range(0, 6).Select(Function(i) g.Zed.GraphPane.CurveList(0).Points(i).Y))
+               End Sub)
+    End Sub
+
+    ''' <summary>Time Series exports the file to a BMD, writes the .Graph settings and starts Graph.exe on them.</summary>
+    <Fact>
+    Public Sub GraphMenuStartsTheGraphProgram()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   Dim GraphFile = Path.GetTempPath & "DorteVan 3.0\river.Graph"
+                   File.Delete(GraphFile)
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   f.mnuGraphTS.PerformClick()
+                   Dim Ini = File.ReadAllText(GraphFile)
+                   Assert.Contains("DataSource=" & Path.GetTempPath & "DorteVan 3.0\river.BMD", Ini)
+                   Assert.Contains("GraphType=0", Ini)
+                   Dim Started As Process = Nothing
+                   UI.WaitFor(Function()
+                                  Started = Process.GetProcesses.FirstOrDefault(Function(p) CommandLine(p).Contains("Graph.exe"))
+                                  Return Started IsNot Nothing
+                              End Function, 10)
+                   Assert.NotNull(Started)
+                   Assert.Contains(GraphFile, CommandLine(Started))
+                   Started.Kill()
+               End Sub)
+    End Sub
+
+    Private Function CommandLine(p As Process) As String
+        Try
+            Return File.ReadAllText($"/proc/{p.Id}/cmdline").Replace(vbNullChar, " ")
+        Catch
+            Return ""
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub AuxPrintShowsTheListing()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   UI.Reply(Sub(d) d.Close())
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Contains(UI.Seen, Function(s) s.StartsWith("Print"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AuxSaveAsThenSaveAndClose()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   f.txtDescription2.Text = "Copied"
+                   Dim NewFile = Path.Combine(Dir, "copy.lat")
+                   UI.Reply(UI.Typed(NewFile), "Cancel")
+                   f.mnuFileSaveAs.PerformClick()
+                   Assert.Equal("Copied", File.ReadAllLines(NewFile)(2))
+                   f.txtDescription3.Text = "Closed"
+                   f.mnuFileSaveClose.PerformClick()
+                   Assert.Equal("Closed", File.ReadAllLines(NewFile)(3))
+                   Assert.True(f.IsDisposed)
+               End Sub)
+    End Sub
+
+End Class
