@@ -94,6 +94,7 @@ Friend Module UI
         Dim Texts = All(f).Where(Function(c) TypeOf c Is Label OrElse TypeOf c Is TextBoxBase).Select(Function(l) l.Text)
         If f.GetType.Name = "MessageBoxForm" Then Texts = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
         Dim Text = (f.Text & ": " & String.Join(" ", Texts)).Replace(vbCr, " ").Replace(vbLf, " ")
+        If Text.Contains("Error Message:") Then Text = f.Text & ": " & Text.Substring(Text.IndexOf("Error Message:"))
         Seen.Add(Strings.Left(Text, 400))
         If Answers.Count = 0 Then f.DialogResult = DialogResult.Cancel : Exit Sub
         Dim Act = Answers.Dequeue()
@@ -116,8 +117,8 @@ Friend Module UI
 End Module
 
 ''' <summary>
-''' The cross section library editor (frmXSect) and the auxiliary file editor (frmAux), opened with
-''' FileEdit as the project window opens them, on a project written here: one branch of four cross
+''' The cross section library editor (frmXSect) and the auxiliary file editor (frmAux), opened from
+''' the project window's File | Open menu, on a project written here: one branch of four cross
 ''' sections (HNP), a library of two sections (XSG), lateral inflows at the two inner sections (LAT)
 ''' and meteorologic data (MET).
 ''' </summary>
@@ -135,6 +136,9 @@ Public Class EditorTests
               "S1      " & vbTab & "Upper" & vbTab & "95.00", "5", "0 0", "2 10", "6 20", "2 30", "0 40",
               "S2      " & vbTab & "Lower" & vbTab & "90.00", "4", "0 0", "4 10", "4 20", "0 30")
         Lat("river.lat", 0)
+        Write("river.prj", "DorteVan Version: 2.1.3", "HYDRODYNAMIC_INPUT_FILE: " & Path.Combine(Dir, "river.hnp"), "WATER_QUALITY_INPUT_FILE: NULL",
+              "RIV1H_AUXILLARY_FILES:", "0", Path.Combine(Dir, "river.lat"), "NULL", Path.Combine(Dir, "river.xsg"),
+              "RIV1Q_AUXILLARY_FILES:", "0", "0", "NULL", "NULL", "PROJECT_DESCRIPTION:", "Test project", "OTHER_FILES:", "0")
     End Sub
 
     Private Function Write(Name As String, ParamArray Lines() As String) As String
@@ -153,19 +157,19 @@ Public Class EditorTests
         Return Write(Name, Lines.ToArray)
     End Function
 
-    ''' <summary>Starts the project window with the HNP and XSG of this project and opens File in its editor.</summary>
-    Private Sub Open(FileName As String, FileType As enumFileType)
+    ''' <summary>Starts the project window, opens the project (File | Open) and then File in its editor (File | Open Input File).</summary>
+    Private Sub Open(FileName As String, Item As Func(Of frmProject, ToolStripMenuItem))
         SaveSetting(REGAPP, "General", "ShowGettingStarted", "False")
         Dim frm As New frmProject
         frm.Show()
-        Project.HNPFile = Path.Combine(Dir, "river.hnp")
-        Project.XSGFile = Path.Combine(Dir, "river.xsg")
-        HNPLoaded = False
-        FileEdit(Path.Combine(Dir, FileName), FileType)
+        UI.Reply(UI.Typed(Path.Combine(Dir, "river.prj")))
+        frm.mnuFileOpen.PerformClick()
+        UI.Reply(UI.Typed(Path.Combine(Dir, FileName)))
+        Item(frm).PerformClick()
     End Sub
 
     Private Function XSect() As frmXSect
-        Open("river.xsg", enumFileType.XSG)
+        Open("river.xsg", Function(p) p.mnuFileOpenXsg)
         Return XSectForm
     End Function
 
@@ -404,8 +408,8 @@ Public Class EditorTests
                End Sub)
     End Sub
 
-    Private Function Aux(Optional Name As String = "river.lat", Optional Type As enumFileType = enumFileType.LATH) As frmAux
-        Open(Name, Type)
+    Private Function Aux(Optional Name As String = "river.lat") As frmAux
+        Open(Name, Function(p) If(Name.EndsWith(".met"), p.mnuFileOpenMet, p.mnuFileOpenLat))
         Return AuxForm
     End Function
 
@@ -468,7 +472,7 @@ Public Class EditorTests
         Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
               "2020 1 1 0 0 0 80 50 29.92 100", "2020 1 1 1 0 0 70 90 29.92 100", "9999 1 1 0", "XS2", "XS3")
         UI.Run(Sub()
-                   Dim f = Aux("river.met", enumFileType.MET)
+                   Dim f = Aux("river.met")
                    UI.Reply("OK", "Cancel")
                    f.mnuConvertData.PerformClick()
                    Assert.Equal(enumDewPoint.WetBulb, f.Aux.DewPointOption)
