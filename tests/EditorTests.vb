@@ -5,7 +5,7 @@ Imports DorteVan.modPreRiv1
 Imports Xunit
 
 ''' <summary>
-''' Runs test bodies on one thread that owns every window, and answers the program's dialogs
+''' Runs a test body on the test's thread and answers the program's dialogs
 ''' (message boxes, input boxes, file dialogs, its own dialog forms) from a timer, in the order given.
 ''' A dialog that comes with no answer queued is noted and cancelled, so no test can hang on it.
 ''' </summary>
@@ -15,33 +15,20 @@ Friend Module UI
     Friend ReadOnly Seen As New List(Of String)
 
     Sub Run(Body As Action)
-        If Host Is Nothing Then
-            Dim Ready As New ManualResetEvent(False)
-            Dim t As New Thread(
-                Sub()
-                    Host = New Form
-                    Dim h = Host.Handle
-                    Dim tmr As New Windows.Forms.Timer With {.Interval = 150}
-                    AddHandler tmr.Tick, AddressOf Answer
-                    tmr.Start()
-                    Ready.Set()
-                    Application.Run()
-                End Sub)
-            t.SetApartmentState(ApartmentState.STA) : t.IsBackground = True : t.Start()
-            Ready.WaitOne()
-        End If
-        Dim Err As Exception = Nothing
-        Host.Invoke(Sub()
-                        Answers.Clear() : Seen.Clear()
-                        Try
-                            Body()
-                        Catch ex As Exception
-                            Err = ex
-                        Finally
-                            CloseAll()
-                        End Try
-                    End Sub)
-        If Err IsNot Nothing Then Throw New Exception(Err.Message & " (dialogs: " & String.Join(" | ", Seen) & ")", Err)
+        Host = New Form
+        Dim h = Host.Handle
+        Dim tmr As New Windows.Forms.Timer With {.Interval = 150}
+        AddHandler tmr.Tick, AddressOf Answer
+        tmr.Start()
+        Answers.Clear() : Seen.Clear()
+        Try
+            Body()
+        Catch ex As Exception
+            Throw New Exception(ex.Message & " (dialogs: " & String.Join(" | ", Seen) & ")", ex)
+        Finally
+            CloseAll()
+            tmr.Dispose() : Host.Dispose()
+        End Try
     End Sub
 
     ''' <summary>Queues answers: a button's text ("OK", "Cancel", "Yes"...), or an action on the dialog.</summary>

@@ -146,9 +146,13 @@ Namespace Controls
                 .Columns.Clear()
                 For Each Heading As String In Headings.Split("~"c)
                     .Columns.Add(New DataGridViewTextBoxColumn With {.Name = Heading.Split("|"c)(0), .HeaderText = Heading.Replace("|", vbCrLf), .SortMode = DataGridViewColumnSortMode.NotSortable})
+                    'a "Date/Time" column holds dates
+                    If Heading.StartsWith("Date") Then .Columns(.ColumnCount - 1).ValueType = GetType(Date)
                 Next
                 .ColumnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.True
                 AllowRowChange = AllowRowChanges
+                'a grid whose form supplies the values (CellValueNeeded) is virtual; its rows are the form's, so no new-row line
+                If FormSuppliesValues() Then .VirtualMode = True : .AllowUserToAddRows = False
                 If NumRows > 0 Then .Rows.Add(NumRows)
                 .AutoResizeColumnHeadersHeight()
             End With
@@ -156,6 +160,12 @@ Namespace Controls
             UndoList.Clear()
             AutoNumberRows = NumberRows
         End Sub
+
+        Private Function FormSuppliesValues() As Boolean
+            Dim Key = GetType(DataGridView).GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).FirstOrDefault(Function(f) f.Name.Replace("_", "").ToUpper.Contains("CELLVALUENEEDED"))
+            Dim Handlers = CType(GetType(Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dgv), EventHandlerList)
+            Return Key IsNot Nothing AndAlso Handlers(Key.GetValue(Nothing)) IsNot Nothing
+        End Function
 
         ''' <summary>
         ''' Turns column Col into a drop-down list of Items (Combobox, wrdStringList, DropDown), a link
