@@ -23,6 +23,7 @@ Friend Module UI
         Answers.Clear() : Seen.Clear()
         Try
             Body()
+            Assert.DoesNotContain(Seen, Function(s) s.StartsWith("DorteVan Error"))
         Catch ex As Exception
             Throw New Exception(ex.Message & " (dialogs: " & String.Join(" | ", Seen) & ")", ex)
         Finally
@@ -388,7 +389,7 @@ Public Class EditorTests
                    Dim Book = Path.Combine(Path.GetTempPath, "Excel", "Book1.txt")
                    File.Delete(Book)
                    f.SendToExcel()
-                   UI.WaitFor(Function() File.Exists(Book))
+                   UI.WaitFor(Function() File.Exists(Book) AndAlso Not Application.UseWaitCursor)
                    Dim Lines = File.ReadAllLines(Book)
                    Assert.Equal("20" & vbTab & "6", Lines(4))
                    Assert.Contains(Lines, Function(l) l.StartsWith("[Chart] Type=74") AndAlso l.Contains("reversed"))

@@ -251,7 +251,7 @@ Partial Friend Class frmAux
     Private Function ConvertMetData() As Boolean
         Try
             ssTabMain.SelectedIndex = 1
-            ProgressBar.Value = 0
+            ProgressBar.Maximum = 100 : ProgressBar.Value = 0
             ProgressBar.Visible = True
 
             With Aux

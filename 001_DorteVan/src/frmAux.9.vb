@@ -72,8 +72,8 @@ Partial Friend Class frmAux
     End Sub
 
     Private Sub UpdateAllColumnWidths()
-        'Convenience function for all the grid views
-        For i As Integer = 1 To 2
+        'Convenience function for all the grid views (MET and BCF files have no constituent tab)
+        For i As Integer = 1 To IIf(ssTabMain.TabCount = 2, 1, 2)
             Call UpdateColumnWidths(i)
         Next
     End Sub

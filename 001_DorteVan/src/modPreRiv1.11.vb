@@ -433,9 +433,9 @@ Partial Public Module modPreRiv1
                             iField += 1
                         End If
                         'Update progress bar
-                        If Not IsNothing(f) Then f.ProgressBar.Value = CInt(iField * 100 / nFields)
+                        If Not IsNothing(f) Then f.ProgressBar.Maximum = 100 : f.ProgressBar.Value = CInt(iField * 100 / nFields)
                         ' The nFields check avoids a division by zero when no field is used.
-                        If nFields > 0 Then ProjectForm.ProgressBar.Value = CInt(iField * 100 / nFields)
+                        If nFields > 0 Then ProjectForm.ProgressBar.Maximum = 100 : ProjectForm.ProgressBar.Value = CInt(iField * 100 / nFields)
                     Next
 
                     Dim vRiverMile(Aux.XSect.Count - 1) As Single

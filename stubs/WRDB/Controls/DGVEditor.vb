@@ -147,7 +147,7 @@ Namespace Controls
                 For Each Heading As String In Headings.Split("~"c)
                     .Columns.Add(New DataGridViewTextBoxColumn With {.Name = Heading.Split("|"c)(0), .HeaderText = Heading.Replace("|", vbCrLf), .SortMode = DataGridViewColumnSortMode.NotSortable})
                     'a "Date/Time" column holds dates
-                    If Heading.StartsWith("Date") Then .Columns(.ColumnCount - 1).ValueType = GetType(Date)
+                    If Heading.StartsWith("Date") Then .Columns(.ColumnCount - 1).ValueType = GetType(Date) : .Columns(.ColumnCount - 1).DefaultCellStyle.Format = "MM/dd/yyyy HH:mm"
                 Next
                 .ColumnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.True
                 AllowRowChange = AllowRowChanges
