@@ -161,6 +161,7 @@ Namespace Controls
             AutoNumberRows = NumberRows
         End Sub
 
+        ''' <summary>Whether the grid has a CellValueNeeded handler (the event's key is found by name: it differs between .NET and Mono).</summary>
         Private Function FormSuppliesValues() As Boolean
             Dim Key = GetType(DataGridView).GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).FirstOrDefault(Function(f) f.Name.Replace("_", "").ToUpper.Contains("CELLVALUENEEDED"))
             Dim Handlers = CType(GetType(Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dgv), EventHandlerList)
