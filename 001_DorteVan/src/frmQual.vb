@@ -191,5 +191,381 @@ Partial Friend Class frmQual
     Private VisibleGlobal As List(Of Integer())
     Private VisibleBranch As List(Of Integer())
 
+    ''' <summary>
+    ''' Opens the editor on the water quality data that LoadQNPFile has put in Qual. An empty file
+    ''' name (BuildQNP) builds new data from the hydrodynamic input instead.
+    ''' </summary>
+    Public Sub New(ByVal FName As String)
+        InitializeComponent()
+        Try
+            FileName = FName
+            Text = "Water Quality Input File - " & IIf(FName = "", "(Untitled)", GetShortFileName(FName))
+
+            ' All seven grid editors get the same font.
+            Dim Fnt As New Font("Tahoma", 8.25)
+            dgvPlotted = New DGVEditor(dgPlotted, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvGlobalKinetics = New DGVEditor(dgGlobalKinetics, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvBranchKinetics = New DGVEditor(dgBranchKinetics, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvXSectKinetics = New DGVEditor(dgXSectKinetics, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvInitialCond = New DGVEditor(dgInitialCond, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvLateralInflows = New DGVEditor(dgLateralInflows, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+            dgvBMPs = New DGVEditor(dgBMPs, Fnt, Color.Empty, Color.Empty, 0, Nothing)
+
+            dgvPlotted.SetHeadings("Date/Time~Time Step", True, 50, True)
+            dgvPlotted.AllowRowChange = True
+
+            arGlobalKinetics = SetKinetics(dgvGlobalKinetics, GlobalKinetics, cboCategoryGlobal, VisibleGlobal)
+            arBranchKinetics = SetKinetics(dgvBranchKinetics, BranchKinetics, cboCategoryBranch, VisibleBranch)
+            arXSectKinetics = SetKinetics(dgvXSectKinetics, XSectKinetics, cboCategoryXSect, VisibleXSect)
+
+            ' Constituents 1 to 16 (Temp to Arb) are the columns after the cross section name; slot 0
+            ' (Flow) is not used by the water quality arrays.
+            Dim S As String = "XSect"
+            For i As Integer = 1 To 16
+                S &= "~" & arConstituentID(i) & "|(" & arConstituentUnits(i) & ")"
+            Next
+            For Each dgv As DGVEditor In New DGVEditor() {dgvInitialCond, dgvLateralInflows, dgvBMPs}
+                dgv.SetHeadings(S, False, 0, True)
+                dgv.ReadOnlyColumn(0) = True
+            Next
+
+            If FName = "" Then BuildFromHydro()
+
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Splits one of the coefficient lists into (entry, field), in the list's order, which is the
+    ''' order of the Kinetics arrays. The grid shows the entries in the order of their numbers: as
+    ''' rows (global and branch lists) or as columns after the cross section names (XSect list).
+    ''' The categories are All, Coefficients and Options, an option being an entry whose units give
+    ''' the choices or whose keyword ends in OPT.
+    ''' </summary>
+    Private Function SetKinetics(ByVal dgv As DGVEditor, ByVal List As String, ByVal cbo As ComboBox, ByRef Visible As List(Of Integer())) As String(,)
+        Dim s() As String = List.Split(";"c)
+        Dim n As Integer = s.Length \ 7
+        Dim ar(n - 1, 6) As String, Num(n - 1) As Integer, Order(n - 1) As Integer
+        For i As Integer = 0 To n - 1
+            For j As Integer = 0 To 6
+                ar(i, j) = s(i * 7 + j).Trim
+            Next
+            Num(i) = CInt(ar(i, 0))
+            Order(i) = i
+        Next
+        Array.Sort(Num, Order)
+
+        Dim dg As DataGridView = dgv.DataGridView
+        Dim ByColumn As Boolean = dg Is dgXSectKinetics
+        If ByColumn Then
+            Dim h As String = "XSect"
+            For Each i As Integer In Order
+                h &= "~" & ar(i, 1) & "|" & ar(i, 2)
+            Next
+            dgv.SetHeadings(h, False, 0, True)
+            dgv.ReadOnlyColumn(0) = True
+        Else
+            dgv.SetHeadings("Coefficient~Units~Suggested~Value", False, n, False)
+            For c As Integer = 0 To 2
+                dgv.ReadOnlyColumn(c) = True
+            Next
+            dg.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
+            dg.Columns(3).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        End If
+
+        Dim Lists() As List(Of Integer) = {New List(Of Integer), New List(Of Integer), New List(Of Integer)}
+        For k As Integer = 0 To n - 1
+            Dim i As Integer = Order(k)
+            If ByColumn Then
+                dg.Columns(k + 1).Tag = i
+                dg.Columns(k + 1).HeaderCell.ToolTipText = ar(i, 6)
+            Else
+                dg.Rows(k).Tag = i
+                dg(0, k).Value = ar(i, 1) : dg(1, k).Value = ar(i, 2) : dg(2, k).Value = ar(i, 3)
+                dg(0, k).ToolTipText = ar(i, 6)
+            End If
+            Dim IsOption As Boolean = ar(i, 2).StartsWith("(") OrElse ar(i, 4).EndsWith("OPT")
+            Lists(0).Add(k + IIf(ByColumn, 1, 0))
+            Lists(IIf(IsOption, 2, 1)).Add(k + IIf(ByColumn, 1, 0))
+        Next
+        Visible = New List(Of Integer())
+        For Each l As List(Of Integer) In Lists
+            Visible.Add(l.ToArray)
+        Next
+        cbo.Items.AddRange(New Object() {"All", "Coefficients", "Options"})
+        cbo.SelectedIndex = 0
+        Return ar
+    End Function
+
+    ''' <summary>
+    ''' New water quality data for the hydrodynamic input: its dates and print steps, and its
+    ''' branches and cross sections, with the default kinetic coefficients of the tables.
+    ''' </summary>
+    Private Sub BuildFromHydro()
+        With Qual
+            .Initialize()
+            .FileName = ""
+            .Description = ""
+            .StartDate = Hydro.StartDate
+            .EndDate = Hydro.EndDate
+            .NumPlotSteps = Hydro.NumPrintSteps
+            For i As Integer = 0 To .NumPlotSteps - 1
+                .PlotSteps(i) = Hydro.PrintSteps(i)
+            Next
+            For i As Integer = 0 To arGlobalKinetics.GetUpperBound(0)
+                .Kinetics(i) = Val(arGlobalKinetics(i, 5))
+            Next
+            .NumBranches = Hydro.NumBranches
+            ReDim .Branch(BranchDim - 1)
+            ReDim Preserve Project.BranchQ(BranchDim - 1)
+            For b As Integer = 0 To .NumBranches - 1
+                With .Branch(b)
+                    .Initialize()
+                    .Name = Hydro.Branch(b).Name
+                    For i As Integer = 0 To arBranchKinetics.GetUpperBound(0)
+                        .Kinetics(i) = Val(arBranchKinetics(i, 5))
+                    Next
+                    .NumXSects = Hydro.Branch(b).NumXSects
+                    ReDim .XSect(.NumXSects - 1)
+                    For x As Integer = 0 To .NumXSects - 1
+                        .XSect(x).Initialize()
+                        .XSect(x).Name = Hydro.Branch(b).XSect(x).Name
+                        For i As Integer = 0 To arXSectKinetics.GetUpperBound(0)
+                            .XSect(x).Kinetics(i) = Val(arXSectKinetics(i, 5))
+                        Next
+                    Next
+                End With
+            Next
+            .Modified = True
+        End With
+        QNPLoaded = True
+    End Sub
+
+    ''' <summary>
+    ''' Fills the window from Qual. The auxiliary files are taken from the project, like the
+    ''' hydrodynamic editor does, so a reload shows files changed there.
+    ''' </summary>
+    Public Sub LoadForm()
+        Dim Modified As Boolean = Qual.Modified
+        Try
+            With Qual
+                txtDescriptionQ.Text = .Description
+                txtStartDateH.Text = Hydro.StartDate.ToString("MM/dd/yyyy HH:mm")
+                txtEndDateH.Text = Hydro.EndDate.ToString("MM/dd/yyyy HH:mm")
+                dtStartDateQ.Value = .StartDate
+                dtEndDateQ.Value = .EndDate
+
+                .LatFile = Project.LatFileQ
+                txtLatQ.Text = GetShortFileName(.LatFile)
+                .PowFile = Project.PowFile
+                txtPow.Text = GetShortFileName(.PowFile)
+                .NumMetFiles = Project.NumMetFiles
+                cboMet.Items.Clear()
+                For i As Integer = 0 To .NumMetFiles - 1
+                    .MetFile(i) = Project.MetFile(i)
+                    cboMet.Items.Add(GetShortFileName(.MetFile(i)))
+                Next
+                If cboMet.Items.Count > 0 Then cboMet.SelectedIndex = 0
+
+                chkSpinUp.Checked = .PerformSpinUp
+                Label2.Text = String.Format("(the spin-up period, {0} days, is set in the hydrodynamic input file)", Hydro.SpinUpPeriod)
+                ' Checked when any branch uses wind driven reaeration (branch coefficient 42).
+                Dim Wind As Boolean = False
+                For b As Integer = 0 To .NumBranches - 1
+                    Wind = Wind Or .Branch(b).Kinetics(42) <> 0
+                Next
+                chkWindReaer.Checked = Wind
+                lstModelParameters.Items.Clear()
+                For i As Integer = 1 To 16
+                    lstModelParameters.Items.Add(arConstituentDescr(i), .Bypass(i))
+                Next
+
+                'plotted times; at least 50 rows, so there are blank rows to type into
+                dgPlotted.Rows.Clear()
+                dgPlotted.RowCount = Math.Max(.NumPlotSteps, 50)
+                For i As Integer = 0 To .NumPlotSteps - 1
+                    dgPlotted(0, i).Value = .PlotSteps(i).DateTime
+                    dgPlotted(1, i).Value = .PlotSteps(i).TimeStep
+                Next
+                dgvPlotted.RenumberRows()
+
+                For Each row As DataGridViewRow In dgGlobalKinetics.Rows
+                    row.Cells(3).Value = .Kinetics(row.Tag)
+                Next
+
+                cboBranchQ.Items.Clear()
+                ComboBox1.Items.Clear()
+                For b As Integer = 0 To .NumBranches - 1
+                    cboBranchQ.Items.Add(.Branch(b).Name)
+                    ComboBox1.Items.Add(.Branch(b).Name)
+                Next
+                ' Reset before SelectedIndex is set, which loads the first branch.
+                PreviousBranch = ""
+                cboBranchQ.SelectedIndex = IIf(.NumBranches = 0, -1, 0)
+            End With
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        Finally
+            Qual.Modified = Modified
+        End Try
+    End Sub
+
+    ''' <summary> Index of the named branch, or -1. </summary>
+    Private Function BranchIndex(ByVal BranchName As String) As Integer
+        For b As Integer = 0 To Qual.NumBranches - 1
+            If Qual.Branch(b).Name = BranchName Then Return b
+        Next
+        Return -1
+    End Function
+
+    Private Sub LoadBranch(ByVal BranchName As String)
+        Try
+            Dim b As Integer = BranchIndex(BranchName)
+            If b = -1 Then Exit Sub
+            With Qual.Branch(b)
+                .USBCFile = Project.BranchQ(b).USBCFile
+                .DSBCFile = Project.BranchQ(b).DSBCFile
+                txtUSBcfQ.Text = GetShortFileName(.USBCFile)
+                txtDSBcfQ.Text = GetShortFileName(.DSBCFile)
+
+                For Each row As DataGridViewRow In dgBranchKinetics.Rows
+                    row.Cells(3).Value = .Kinetics(row.Tag)
+                Next
+
+                ' One row per cross section in each grid, and one item in the print list.
+                For Each dg As DataGridView In New DataGridView() {dgXSectKinetics, dgInitialCond, dgLateralInflows, dgBMPs}
+                    dg.Rows.Clear()
+                    dg.RowCount = .NumXSects
+                Next
+                lstPrint.Items.Clear()
+                For x As Integer = 0 To .NumXSects - 1
+                    With .XSect(x)
+                        dgXSectKinetics(0, x).Value = .Name
+                        For c As Integer = 1 To dgXSectKinetics.ColumnCount - 1
+                            dgXSectKinetics(c, x).Value = .Kinetics(dgXSectKinetics.Columns(c).Tag)
+                        Next
+                        dgInitialCond(0, x).Value = .Name
+                        dgLateralInflows(0, x).Value = .Name
+                        dgBMPs(0, x).Value = .Name
+                        For i As Integer = 1 To 16
+                            dgInitialCond(i, x).Value = .InitialCond(i)
+                            dgLateralInflows(i, x).Value = .LatInflows(i)
+                            dgBMPs(i, x).Value = .BMPs(i)
+                        Next
+                        lstPrint.Items.Add(.Name, .PrintIt)
+                    End With
+                Next
+            End With
+            For Each dgv As DGVEditor In New DGVEditor() {dgvXSectKinetics, dgvInitialCond, dgvLateralInflows, dgvBMPs}
+                dgv.RenumberRows()
+            Next
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+    End Sub
+
+    ''' <summary> The full name of the file in a text or combo box; a placeholder such as "(Not Specified)" gives "". </summary>
+    Private Function FileText(ByVal ctl As Control) As String
+        Return IIf(ctl.Text.StartsWith("("), "", GetLongFilename(ctl.Text))
+    End Function
+
+    Private Sub SaveBranch(ByVal BranchName As String)
+        Dim b As Integer = BranchIndex(BranchName)
+        If b = -1 Then Exit Sub
+        With Qual.Branch(b)
+            .USBCFile = FileText(txtUSBcfQ)
+            .DSBCFile = FileText(txtDSBcfQ)
+            ' The project is flagged as modified only when a file name actually changes.
+            If Project.BranchQ(b).USBCFile <> .USBCFile Or Project.BranchQ(b).DSBCFile <> .DSBCFile Then
+                Project.BranchQ(b).USBCFile = .USBCFile
+                Project.BranchQ(b).DSBCFile = .DSBCFile
+                Project.Modified = True
+            End If
+
+            For Each row As DataGridViewRow In dgBranchKinetics.Rows
+                .Kinetics(row.Tag) = Val(row.Cells(3).Value)
+            Next
+            For x As Integer = 0 To Math.Min(.NumXSects, dgXSectKinetics.RowCount) - 1
+                With .XSect(x)
+                    For c As Integer = 1 To dgXSectKinetics.ColumnCount - 1
+                        .Kinetics(dgXSectKinetics.Columns(c).Tag) = Val(dgXSectKinetics(c, x).Value)
+                    Next
+                    For i As Integer = 1 To 16
+                        .InitialCond(i) = Val(dgInitialCond(i, x).Value)
+                        .LatInflows(i) = Val(dgLateralInflows(i, x).Value)
+                        .BMPs(i) = Val(dgBMPs(i, x).Value)
+                    Next
+                    .PrintIt = lstPrint.GetItemChecked(x)
+                End With
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Copies the window into Qual. Returns False, saving nothing, when a grid edit cannot be
+    ''' committed.
+    ''' </summary>
+    Private Function SaveForm() As Boolean
+        Try
+            For Each dg As DataGridView In New DataGridView() {dgPlotted, dgGlobalKinetics, dgBranchKinetics, dgXSectKinetics, dgInitialCond, dgLateralInflows, dgBMPs}
+                If Not dg.EndEdit() Then Return False
+            Next
+            With Qual
+                .Description = txtDescriptionQ.Text
+                .StartDate = dtStartDateQ.Value
+                .EndDate = dtEndDateQ.Value
+                .PerformSpinUp = chkSpinUp.Checked
+                .LatFile = FileText(txtLatQ)
+                .PowFile = FileText(txtPow)
+                .NumMetFiles = cboMet.Items.Count
+                For i As Integer = 0 To .NumMetFiles - 1
+                    .MetFile(i) = GetLongFilename(cboMet.Items(i))
+                Next
+                ' Bypass is 1-based, like the constituent list it follows.
+                For i As Integer = 1 To 16
+                    .Bypass(i) = lstModelParameters.GetItemChecked(i - 1)
+                Next
+
+                ' The first row with an empty time step ends the list of plotted times.
+                Dim n As Integer
+                For n = 0 To dgPlotted.RowCount - 1
+                    If String.IsNullOrEmpty(dgPlotted(1, n).Value) Then Exit For
+                    .PlotSteps(n).DateTime = dgPlotted(0, n).Value
+                    .PlotSteps(n).TimeStep = Val(dgPlotted(1, n).Value)
+                Next
+                .NumPlotSteps = n
+
+                For Each row As DataGridViewRow In dgGlobalKinetics.Rows
+                    .Kinetics(row.Tag) = Val(row.Cells(3).Value)
+                Next
+            End With
+            SaveBranch(cboBranchQ.Text)
+            Return True
+        Catch ex As Exception
+            ErrorMsg("", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary> Saves the water quality input file, asking for a name when it has none or for Save As. </summary>
+    Friend Function FileSave(Optional ByVal SaveAs As Boolean = False) As Boolean
+        Try
+            If Not SaveForm() Then Return False
+            Dim Version As enumFileVersion = enumFileVersion.Version_2_1_3
+            If SaveAs OrElse String.IsNullOrEmpty(FileName) Then
+                Dim fname As String = SaveFileName(IIf(String.IsNullOrEmpty(FileName), "", IO.Path.GetDirectoryName(FileName)), arFileFilter(enumFileType.QNP), Nothing, "Save As", Version)
+                If String.IsNullOrEmpty(fname) Then Return False
+                FileName = fname
+                Text = "Water Quality Input File - " & GetShortFileName(FileName)
+            End If
+            Qual.FileName = FileName
+            Return SaveQNPFile(FileName, Version)
+        Catch ex As Exception
+            ErrorMsg("", ex)
+            Return False
+        End Try
+    End Function
+
 End Class
 End Namespace
