@@ -157,6 +157,7 @@ Partial Class frmQual
         Me.btnDSBcfQ = New WRDB.Controls.SplitButton() With {.Name = "btnDSBcfQ"}
         For Each btn As WRDB.Controls.SplitButton In New WRDB.Controls.SplitButton() {Me.btnLatQ, Me.btnPow, Me.btnMet, Me.btnUSBcfQ, Me.btnDSBcfQ}
             btn.Text = "Edit"
+            btn.MinimumSize = New Size(60, 25)
             btn.SplitMenuStrip = IIf(btn Is Me.btnMet, Me.mnuOpenMet, Me.mnuOpen)
             btn.ContextMenuStrip = btn.SplitMenuStrip
             Me.ToolTip1.SetToolTip(btn, "Edit file specified to the left (right-click for more choices)")
