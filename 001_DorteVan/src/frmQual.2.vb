@@ -235,6 +235,19 @@ Partial Friend Class frmQual
     End Sub
 
     ''' <summary>
+    ''' The split button whose file menu is open: the menu's SourceControl, which Mono leaves empty
+    ''' when the menu drops from the button's arrow, else the button under the mouse or with the focus.
+    ''' </summary>
+    Private MenuButton As Control
+
+    Private Sub mnuOpen_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuOpen.Opening
+        MenuButton = mnuOpen.SourceControl
+        For Each btn As Control In New Control() {btnLatQ, btnPow, btnUSBcfQ, btnDSBcfQ}
+            If MenuButton Is Nothing AndAlso (btn.RectangleToScreen(btn.ClientRectangle).Contains(MousePosition) OrElse btn.Focused) Then MenuButton = btn
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The split buttons' menus. mnuOpen serves the lateral inflow, head load and boundary files,
     ''' mnuOpenMet the list of meteorologic files.
     ''' </summary>
@@ -242,7 +255,7 @@ Partial Friend Class frmQual
             mnuOpenMetSelect.Click, mnuOpenMetReplace.Click, mnuOpenMetAdd.Click, mnuOpenMetCreate.Click, mnuOpenMetBuild.Click, mnuOpenMetRemove.Click
         Try
             Dim Item As ToolStripItem = sender
-            Dim btn As Control = IIf(Item.Owner Is mnuOpenMet, btnMet, mnuOpen.SourceControl)
+            Dim btn As Control = IIf(Item.Owner Is mnuOpenMet, btnMet, MenuButton)
             If btn Is Nothing Then Exit Sub
             Dim ctl As Control = FileControl(btn)
             Dim ft As enumFileType = FileType(btn)

@@ -212,6 +212,7 @@ Partial Friend Class frmQual
             dgvBMPs = New DGVEditor(dgBMPs, Fnt, Color.Empty, Color.Empty, 0, Nothing)
 
             dgvPlotted.SetHeadings("Date/Time~Time Step", True, 50, True)
+            dgvPlotted.SetColumnFormat(DGVEditor.enumColumnTypes.DateTimeString, 0)
             dgvPlotted.AllowRowChange = True
 
             arGlobalKinetics = SetKinetics(dgvGlobalKinetics, GlobalKinetics, cboCategoryGlobal, VisibleGlobal)
