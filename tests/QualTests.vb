@@ -7,7 +7,6 @@ Imports Xunit
 ''' The water quality editor as FileEdit and BuildQNP open it, beside the project window, on a
 ''' hydrodynamic network of one branch with three cross sections.
 ''' </summary>
-<Collection("DorteVan")>
 Public Class QualTests
     Implements IDisposable
 
