@@ -2,7 +2,7 @@ Namespace DorteVan
 Partial Class frmHydro
     Inherits System.Windows.Forms.Form
 
-    Private Sub mnuBranchCombine_Click(sender As Object, e As EventArgs)
+    Private Sub mnuBranchCombine_Click(sender As Object, e As EventArgs) Handles mnuBranchCombine.Click
         'Combine this branch and the next downstream branch
 
         Try
@@ -99,11 +99,11 @@ Partial Class frmHydro
     End Sub
 
 
-    Private Sub btnWit_Click(sender As Object, e As EventArgs)
+    Private Sub btnWit_Click(sender As Object, e As EventArgs) Handles btnWit.Click
         FileEdit(GetLongFilename(txtWit.Text), enumFileType.WIT, 0, 0, enumBCType.Unknown)
     End Sub
 
-    Private Sub btnXSG_Click(sender As Object, e As EventArgs)
+    Private Sub btnXSG_Click(sender As Object, e As EventArgs) Handles btnXsg.Click
         FileEdit(GetLongFilename(txtXSG.Text), enumFileType.XSG, 0, 0, enumBCType.Unknown)
     End Sub
 
@@ -111,7 +111,7 @@ Partial Class frmHydro
     ''' Switching branches alone never leaves the file marked modified. Saving and loading the
     ''' fields would otherwise set the flag.
     ''' </summary>
-    Private Sub cboBranchH_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboBranchH_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboBranchH.SelectedIndexChanged
         'Get current value of modified flag
         Dim Modified As Boolean = [Hydro].Modified
 
@@ -129,7 +129,7 @@ Partial Class frmHydro
         [Hydro].Modified = Modified
     End Sub
 
-    Private Sub cboDSBranch_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboDSBranch_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboDSBranch.SelectedIndexChanged
         Dim j, k As Integer
 
         Try
@@ -184,7 +184,7 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub cboDSBranch_SelectionChangeCommitted(sender As Object, e As EventArgs)
+    Private Sub cboDSBranch_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboDSBranch.SelectionChangeCommitted
         ' Static locals keep their value per form instance, so this notice is shown once per form.
         Static Confirmed As Boolean = False
 
@@ -197,7 +197,7 @@ Partial Class frmHydro
         End If
     End Sub
 
-    Private Sub cboDSType_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboDSType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboDSType.SelectedIndexChanged
         'Change interpretation of data fields depending on selected type of boundary condition
         Static i As Boolean
 
@@ -260,26 +260,27 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub cboXSectName_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboXSectName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboXSectName.SelectionChangeCommitted
         SetDSBCF()
         ' Stores the new confluence under the current branch right away, so the network diagram
-        ' draws it.
+        ' draws it. Joined to the user's choice only: LoadBranch sets the index before it fills the
+        ' grid, and a save then would store the previous branch's cross sections.
         SaveBranch(cboBranchH.Text)           'Save text based on previous selection
         ProjectForm.DrawNetwork(ProjectForm.picDiagram)        'Redraw river network diagram with new selected branch highlighted
     End Sub
 
-    Private Sub mnuOpen_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub mnuOpen_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles mnuOpen.Opening
         'Set focus to current control and enable/disable file edit command
         Controls.Find(mnuOpen.SourceControl.Name.Replace("btn", "txt"), True)(0).Focus()
         mnuOpen.Items(0).Enabled = txtDSBcfH.Text.StartsWith("(")
     End Sub
 
-    Private Sub dgResults_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub dgResults_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgResults.CellValidating
         Try
             With CType(sender, DataGridView)
                 ' Empty cells skip all checks here. The grid-level validation catches a missing
                 ' second entry.
-                If e.FormattedValue = "" Then Exit Sub
+                If CStr(e.FormattedValue) = "" Then Exit Sub
 
                 'Must be > 0, but special values -1 and 0 are ok also
                 If e.ColumnIndex = 1 AndAlso Val(e.FormattedValue) < 0 And Val(e.FormattedValue) <> -1 Then
@@ -303,7 +304,7 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub dgTimeSteps_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgTimeSteps_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dgTimeSteps.CellEndEdit
         With dgTimeSteps(e.ColumnIndex, e.RowIndex)
             ' CInt rounds to the nearest integer with halves to even. For example, 2.5 becomes 2
             ' and 3.5 becomes 4.
@@ -311,10 +312,10 @@ Partial Class frmHydro
         End With
     End Sub
 
-    Private Sub dgTimeSteps_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub dgTimeSteps_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgTimeSteps.CellValidating
         Try
             With CType(sender, DataGridView)
-                If e.FormattedValue = "" Then Exit Sub
+                If CStr(e.FormattedValue) = "" Then Exit Sub
 
                 'Must be > 0
                 If e.ColumnIndex = 1 AndAlso Val(e.FormattedValue) <= 0 Then
@@ -338,7 +339,7 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub dg_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub dg_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles dgTimeSteps.Validating, dgResults.Validating
         With CType(sender, DataGridView)
             Dim Prefix$ = IIf(.Name.Contains("Results"), "print", "computational")
             ' Row index 1 is the second entry. Both its date and its step must be filled in.
@@ -349,11 +350,11 @@ Partial Class frmHydro
         End With
     End Sub
 
-    Private Sub dgvXSect_AfterContextMenu(sender As Object, e As WRDB.Controls.ContextMenuEventArgs)
+    Private Sub dgvXSect_AfterContextMenu(sender As Object, e As WRDB.Controls.ContextMenuEventArgs) Handles dgvXSect.AfterContextMenu
 
     End Sub
 
-    Private Sub dgvXSect_BeforeContextMenu(sender As Object, e As WRDB.Controls.ContextMenuEventArgs)
+    Private Sub dgvXSect_BeforeContextMenu(sender As Object, e As WRDB.Controls.ContextMenuEventArgs) Handles dgvXSect.BeforeContextMenu
         Dim CmdTxt As String
 
         'If user wants to suppress the warning message, the following code
@@ -410,11 +411,11 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub dt_Change(sender As Object, e As EventArgs)
+    Private Sub dt_Change(sender As Object, e As EventArgs) Handles dtStartDateH.ValueChanged, dtEndDateH.ValueChanged
         txtSimPeriod.Text = String.Format("{0:MM/dd/yy HH:mm} to {1:MM/dd/yy HH:mm}", dtStartDateH.Value, dtEndDateH.Value)
     End Sub
 
-    Private Sub dtEndDateH_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub dtEndDateH_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles dtEndDateH.Validating
         ' An equal start and end is rejected too.
         If dtEndDateH.Value <= dtStartDateH.Value Then
             WarningMsg("You must set the ending date of the simulation to be later than the starting date.")
@@ -423,7 +424,7 @@ Partial Class frmHydro
     End Sub
 
 
-    Private Sub frmHydro_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frmHydro_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             If dgXSect.RowCount = 0 Then dgXSect.Rows.Add()
             SaveWindowPos("DorteVan 3.0", Me)
@@ -433,7 +434,7 @@ Partial Class frmHydro
         End Try
     End Sub
 
-    Private Sub frmHydro_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmHydro_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             'Make sure all subforms have been closed (otherwise they won't be saved and validation is bypassed)
             If Not (dgTimeSteps.EndEdit() And dgResults.EndEdit() And dgXSect.EndEdit()) Then

@@ -4,7 +4,7 @@ Partial Friend Class frmHydro
     Inherits System.Windows.Forms.Form
 
 #Region "Form Load, Unload, Resize"
-    Private Sub frmHydro_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmHydro_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Const ThisForm As String = "DorteVan 3.0"
         'load default SCREENS window coordinates and size
         GetWindowPos(ThisForm, Me)
@@ -324,25 +324,25 @@ Partial Friend Class frmHydro
 
 #Region "Main Form Menu"
 
-    Public Sub mnuEditCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuEditCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditCopy.Click
         SendKeys.Send("^C")
     End Sub
 
-    Public Sub mnuEditCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuEditCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditCut.Click
         SendKeys.Send("^X")
     End Sub
-    Public Sub mnuEditPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuEditPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditPaste.Click
         SendKeys.Send("^V")
     End Sub
-    Public Sub mnuFileClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuFileClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileClose.Click
         'close this form
         Me.Close()
     End Sub
-    Private Sub mnuFileImport_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFileImport_Click(sender As Object, e As EventArgs) Handles mnuFileImport.Click
         ImportGeometry(False)
     End Sub
 
-    Public Sub mnuFilePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuFilePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilePrint.Click
         Try
             ' Saves the form first so the report lists the values currently on screen.
             Call SaveForm()
@@ -484,24 +484,24 @@ Partial Friend Class frmHydro
         dg.Rows(dg.RowCount - 1).DefaultCellStyle.Font = New Font(dg.DefaultCellStyle.Font, Style)
     End Sub
 
-    Public Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click
         'save without asking name of file
         Call FileSave(False)
     End Sub
 
-    Public Sub mnuFileSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuFileSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSaveAs.Click
         'force to prompt for filename
         Call FileSave(True)
     End Sub
 
-    Public Sub mnuFileSaveClose_Click(sender As Object, e As EventArgs)
+    Public Sub mnuFileSaveClose_Click(sender As Object, e As EventArgs) Handles mnuFileSaveClose.Click
         If FileSave(False) Then Me.Close()
     End Sub
-    Public Sub mnuHelpContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub mnuHelpContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpContents.Click
         ShowHelp()
     End Sub
 
-    Private Sub mnuOpen_Click(sender As Object, e As EventArgs)
+    Private Sub mnuOpen_Click(sender As Object, e As EventArgs) Handles mnuOpenEdit.Click, mnuOpenSelect.Click, mnuOpenCreate.Click, mnuOpenBuild.Click, mnuOpenRemove.Click
         Try
             'force window to update
             Refresh()

@@ -412,12 +412,12 @@ Partial Friend Class frmHydro
 
 #Region "Event Handlers"
 
-    Private Sub txt_Enter(sender As Object, e As EventArgs)
+    Private Sub txt_Enter(sender As Object, e As EventArgs) Handles txtTheta.Enter, txtTolerance.Enter, txtBeta.Enter, txtMileAtBottom.Enter, txtAccelGravity.Enter, txtSeedYear.Enter, txtMaxTimeStep.Enter, txtUSValue.Enter, txtDSValue.Enter, txtDSAngle.Enter
         CType(sender, TextBox).SelectAll()
     End Sub
 
 
-    Private Sub txtDSBCFile_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtDSBCFile_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtDSBcfH.Validating
 
         ' SetDSBCF runs even when validation is cancelled.
         e.Cancel = Not TextValidated(txtDSBcfH, enumValidate.valFile)
@@ -425,7 +425,7 @@ Partial Friend Class frmHydro
 
     End Sub
 
-    Private Sub txtDSValue_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtDSValue_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtDSValue.Validating
 
         'changes 3.0.0.4
         If Val(txtDSValue.Text) < 0 Then
@@ -439,7 +439,7 @@ Partial Friend Class frmHydro
         SetDSBCF() 'in case user changes from zero to non-zero
     End Sub
 
-    Private Sub txtSeedYear_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtSeedYear_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtSeedYear.Validating
 
         If Not CheckSeedYear() Then e.Cancel = True
 
@@ -461,14 +461,14 @@ Partial Friend Class frmHydro
 
     End Function
 
-    Private Sub txtUSBCFile_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtUSBCFile_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtUSBcfH.Validating
 
         e.Cancel = Not TextValidated(txtUSBcfH, enumValidate.valFile)
         SetUSBCF() 'in case US value is non-zero and this value specified by user
 
     End Sub
 
-    Private Sub txtUSValue_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtUSValue_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtUSValue.Validating
 
         'changes 3.0.0.4
         If Val(txtUSValue.Text) < 0 Then
@@ -487,7 +487,7 @@ Partial Friend Class frmHydro
 
 #Region "Toolbar subroutines"
 
-    Private Sub mnuHelpWhatsThis_Click(sender As Object, e As EventArgs)
+    Private Sub mnuHelpWhatsThis_Click(sender As Object, e As EventArgs) Handles mnuHelpWhatsThis.Click
 
         ' status is the checked state before the click, and it is toggled below.
         Dim status As Boolean = CType(sender, ToolStripMenuItem).Checked
@@ -513,7 +513,7 @@ Partial Friend Class frmHydro
 
     End Sub
 
-    Private Sub Toolbar_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub Toolbar_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles Toolbar.ItemClicked
 
         ' Cases match item positions in Toolbar. Positions 2 and 7 do nothing, and reordering the
         ' items changes which command runs.
@@ -544,7 +544,7 @@ Partial Friend Class frmHydro
 
 #Region "Edit menu and Toolbar subroutines"
 
-    Private Sub mnuEditUndo_Click(sender As Object, e As EventArgs)
+    Private Sub mnuEditUndo_Click(sender As Object, e As EventArgs) Handles mnuEditUndo.Click
         If TypeOf ActiveControl Is TextBox Then
             CType(ActiveControl, TextBox).Undo()
         ElseIf TypeOf ActiveControl Is DataGridView Then
@@ -564,7 +564,7 @@ Partial Friend Class frmHydro
 
 #Region "Miscellaneous subroutines"
 
-    Private Sub cboCategory_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboCategory_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCategory.SelectedIndexChanged
 
         With dgXSect 'change the visible columns of the data grid
             ' Suspending layout avoids a relayout for each column change.

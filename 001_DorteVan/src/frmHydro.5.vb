@@ -2,7 +2,7 @@ Namespace DorteVan
 Partial Friend Class frmHydro
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnGraph_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnGraph_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGraph.Click
 
         Try
             Dim f As New frmGraph
@@ -41,14 +41,14 @@ Partial Friend Class frmHydro
         End Try
     End Sub
 
-    Private Sub dt_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dt_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles dtStartDateH.KeyDown, dtEndDateH.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter moves one cell right instead of down.
             SendKeys.Send("{RIGHT}")
         End If
     End Sub
 
-    Private Sub btnSelectAll_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSelectAll_Click(sender As System.Object, e As System.EventArgs) Handles btnSelectAll.Click
 
         lstPrint.ClearSelected()
 
@@ -57,7 +57,7 @@ Partial Friend Class frmHydro
         Next
     End Sub
 
-    Private Sub btnSelectNone_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSelectNone_Click(sender As System.Object, e As System.EventArgs) Handles btnSelectNone.Click
 
         lstPrint.ClearSelected()
 
@@ -66,7 +66,7 @@ Partial Friend Class frmHydro
         Next
     End Sub
 
-    Private Sub ContextMenuCopyPaste_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub ContextMenuCopyPaste_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuCopyPaste.ItemClicked
 
         Dim MenuSelected As Integer = ContextMenuCopyPaste.Items.IndexOf(e.ClickedItem)
         Dim CopyData As String
@@ -106,11 +106,11 @@ Partial Friend Class frmHydro
         End Select
     End Sub
 
-    Private Sub HasBeenModified(sender As System.Object, e As System.EventArgs)
+    Private Sub HasBeenModified(sender As System.Object, e As System.EventArgs) Handles dgvResults.HasBeenModified, dgvTimeSteps.HasBeenModified, dgvXSect.HasBeenModified
         Hydro.Modified = True
     End Sub
 
-    Private Sub dgXSect_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgXSect_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgXSect.EditingControlShowing
         If dgXSect.CurrentCellAddress.X = 1 Then
             Dim cmb As ComboBox = CType(e.Control, ComboBox)
             If cmb IsNot Nothing Then
@@ -141,7 +141,7 @@ Partial Friend Class frmHydro
             End If
         End With
     End Sub
-    Private Sub lnk_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnk_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDSBcfH.LinkClicked, lnkUSBcfH.LinkClicked, lnkXSG.LinkClicked, lnkWit.LinkClicked, lnkLatH.LinkClicked
 
         Dim s As String = CType(sender, LinkLabel).Name.Replace("lnk", "btn")
 
@@ -149,7 +149,7 @@ Partial Friend Class frmHydro
         CType(Controls.Find(s, True)(0), Button).PerformClick()
     End Sub
 
-    Private Sub cboTimeSlicing_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboTimeSlicing_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTimeSlicing.SelectedIndexChanged
         grpTimeSlicing.Visible = (cboTimeSlicing.SelectedIndex = 1)
     End Sub
 End Class

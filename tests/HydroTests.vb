@@ -1,0 +1,178 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports DorteVan
+Imports DorteVan.modPreRiv1
+Imports Xunit
+
+''' <summary>
+''' The hydrodynamic input editor (frmHydro) as the project window opens it (File | Open, then
+''' File | Open Input File | Hydrodynamic), on a project written here: one branch "Main" of four cross
+''' sections. Dialogs are answered from a timer in the order queued by Reply; one that comes with no
+''' answer queued is noted in Seen and cancelled, so no test waits for a user.
+''' </summary>
+Public Class HydroTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath, "HydroTests-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly Hnp As String = Path.Combine(Dir, "river.hnp")
+    Private ReadOnly Answers As New Queue(Of Action(Of Form)), Seen As New List(Of String)
+    Private WithEvents Tmr As New Timer With {.Interval = 100}
+    Private Prj As frmProject
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        ' Mono's file dialogs refuse to save from a missing folder.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
+        For Each Key As String In {"ShowGettingStarted", "AutoLoad", "CheckUpdates", "ExpertMode"}
+            SaveSetting(REGAPP, "General", Key, "False")
+        Next
+        Write(Hnp, "DorteVan Version: 2.1.3", "Test river", "4 1 2020 1 1 0 2020 1 3 0 2000", "1 32.2 0 0.6 0.01 F F 2 60 0",
+              "2", "2020 1 1 0 1", "2020 1 3 0 1", "2", "2020 1 1 0 3600", "2020 1 3 0 3600", "1", "Main", "Q", "H", "4 0 0 100 5 0",
+              "XS1", "NONE", "1000 100 5 0 95 1 0 0 0.03 0 0 0 1", "XS2", "NONE", "1100 100 5 0 94 1 0 0 0.03 0 0 0 1",
+              "XS3", "NONE", "1200 100 5 0 93 1 0 0 0.03 0 0 0 1", "XS4", "NONE", "0 100 5 0 92 1 0 0 0.03 0 0 0 1")
+        Write(Path.Combine(Dir, "river.prj"), "DorteVan Version: 2.1.3", "HYDRODYNAMIC_INPUT_FILE: " & Hnp, "WATER_QUALITY_INPUT_FILE: NULL",
+              "RIV1H_AUXILLARY_FILES:", "0", "NULL", "NULL", "NULL", "RIV1Q_AUXILLARY_FILES:", "0", "0", "NULL", "NULL",
+              "PROJECT_DESCRIPTION:", "Test project", "OTHER_FILES:", "0")
+        Tmr.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.AppendAllLines("/tmp/hydro_seen.txt", Seen.Prepend("----"))
+        Answers.Clear()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
+            Reply("No")
+            f.Close()
+            f.Dispose()
+        Next
+        Tmr.Dispose()
+        HydroForm = Nothing
+        Directory.Delete(Dir, True)
+        ' The program's error box means a job failed somewhere.
+        Assert.DoesNotContain(Seen, Function(s) s.Contains("Error Message"))
+    End Sub
+
+    Private Sub Write(FileName As String, ParamArray Lines() As String)
+        File.WriteAllLines(FileName, Lines)
+    End Sub
+
+    ''' <summary>Queues answers to the next dialogs: a button's text, or an action on the dialog.</summary>
+    Private Sub Reply(ParamArray Items() As Object)
+        For Each Item As Object In Items
+            If TypeOf Item Is String Then
+                Dim Text As String = Item
+                Answers.Enqueue(Sub(f) Press(f, Text))
+            Else
+                Answers.Enqueue(Item)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Types Text in the dialog's first text box (a file dialog's file name) and presses its default button.</summary>
+    Private Function Typed(Text As String) As Action(Of Form)
+        Return Sub(f)
+                   All(f).First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = Text
+                   Press(f, "OK", "Open", "Save")
+               End Sub
+    End Function
+
+    Private Sub Press(f As Form, ParamArray Texts() As String)
+        Dim b As Button = All(f).OfType(Of Button).FirstOrDefault(Function(c) Texts.Contains(c.Text.Replace("&", "")))
+        If b IsNot Nothing Then b.PerformClick() Else f.Close()
+    End Sub
+
+    Private Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
+    End Function
+
+    Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If f Is Nothing Then Exit Sub
+        Tmr.Stop()
+        ' A message box draws its text: that is read from its fields.
+        Dim Texts = All(f).Select(Function(c) c.Text)
+        If f.GetType.Name = "MessageBoxForm" Then Texts = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
+        Seen.Add(f.Text & ": " & String.Join(" ", Texts) & String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public).Where(Function(x) GetType(Exception).IsAssignableFrom(x.FieldType)).Select(Function(x) CStr(x.GetValue(f)?.ToString))))
+        If Answers.Count = 0 Then f.Close() Else Answers.Dequeue()(f)
+        Tmr.Start()
+    End Sub
+
+    ''' <summary>Starts the project window, opens the project and then its HNP in the editor.</summary>
+    Private Function Open() As frmHydro
+        If Prj Is Nothing Then
+            Prj = New frmProject
+            Prj.Show()
+            Reply(Typed(Path.Combine(Dir, "river.prj")))
+            Prj.mnuFileOpen.PerformClick()
+        End If
+        Reply(Typed(Hnp))
+        Prj.mnuFileOpenHnp.PerformClick()
+        Return HydroForm
+    End Function
+
+    ''' <summary>Types Text into a grid cell as the user does.</summary>
+    Private Sub Edit(dg As DataGridView, Col As Integer, Row As Integer, Text As String)
+        dg.CurrentCell = dg(Col, Row)
+        dg.BeginEdit(True)
+        dg.EditingControl.Text = Text
+        dg.EndEdit()
+    End Sub
+
+    Private Function XSects(b As Integer) As String()
+        Return Hydro.Branch(b).XSect.Take(Hydro.Branch(b).NumXSects).Select(Function(x) x.Name & " " & x.Length & " " & x.BedElevation).ToArray
+    End Function
+
+    <Fact>
+    Public Sub EditsSurviveSaveAndReload()
+        Dim f As frmHydro = Open()
+        f.txtDescriptionH.Text = "Edited river"
+        f.txtTheta.Text = "0.55"
+        Edit(f.dgTimeSteps, 1, 1, "1800")
+        f.cboUSType.SelectedIndex = 1
+        Edit(f.dgXSect, 3, 1, "123")
+        Assert.True(Hydro.Modified)
+        f.mnuFileSave.PerformClick()
+        f.Close()
+        Assert.Null(HydroForm)
+
+        f = Open()
+        Assert.Equal("Edited river", f.txtDescriptionH.Text)
+        Assert.Equal("0.55", f.txtTheta.Text)
+        Assert.Equal(1800.0F, f.dgTimeSteps(1, 1).Value)
+        Assert.Equal("Stage", f.cboUSType.Text)
+        Assert.Equal(123.0F, f.dgXSect(3, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub SplitThenCombineGivesBackTheCrossSections()
+        Dim f As frmHydro = Open()
+        Dim Before() As String = XSects(0)
+        f.dgXSect.CurrentCell = f.dgXSect(0, 2)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+        Assert.Equal({"Main", "Lower"}, f.cboBranchH.Items.Cast(Of String))
+        Assert.Equal(Before.Skip(2), XSects(1))
+        Assert.Equal(1, Hydro.Branch(0).DSBranch)
+        f.mnuFileSave.PerformClick()
+        Assert.Contains("Lower", File.ReadAllText(Hnp))
+
+        f.cboBranchH.SelectedIndex = 0
+        Reply("OK", "OK")
+        f.mnuBranchCombine.PerformClick()
+        Assert.Equal(1, Hydro.NumBranches)
+        Assert.Equal(Before, XSects(0))
+        Assert.Equal(4, f.dgXSect.RowCount - 1)
+    End Sub
+
+    <Fact>
+    Public Sub EndDateBeforeTheStartIsRefused()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 0
+        f.dtEndDateH.Focus()
+        f.dtEndDateH.Value = New Date(2019, 12, 1)
+        Reply("OK")
+        f.txtDescriptionH.Focus()
+        Assert.Contains(Seen, Function(s) s.Contains("ending date of the simulation to be later"))
+        Assert.Same(f.dtEndDateH, f.ActiveControl)
+    End Sub
+
+End Class
