@@ -62,7 +62,8 @@ Public Class HydroTests
                 Dim Text As String = Item
                 Answers.Enqueue(Sub(f) Press(f, Text))
             Else
-                Answers.Enqueue(Item)
+                Dim d As [Delegate] = Item
+                Answers.Enqueue(Sub(f) d.DynamicInvoke(f))
             End If
         Next
     End Sub
@@ -173,6 +174,74 @@ Public Class HydroTests
         f.txtDescriptionH.Focus()
         Assert.Contains(Seen, Function(s) s.Contains("ending date of the simulation to be later"))
         Assert.Same(f.dtEndDateH, f.ActiveControl)
+    End Sub
+
+    <Fact>
+    Public Sub AddInsertRenameAndDeleteBranches()
+        Dim f As frmHydro = Open()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        f.cboBranchH.SelectedIndex = 0
+        Reply(Typed("Head"))
+        f.mnuBranchInsert.PerformClick()
+        Reply(Typed("Upper"))
+        f.mnuBranchRename.PerformClick()
+        Assert.Equal({"Upper", "Main", "Trib"}, f.cboBranchH.Items.Cast(Of String))
+        f.cboBranchH.SelectedIndex = 2
+        Reply("OK")
+        f.mnuBranchDelete.PerformClick()
+        f.mnuFileSave.PerformClick()
+        f.Close()
+
+        f = Open()
+        Assert.Equal({"Upper", "Main"}, f.cboBranchH.Items.Cast(Of String))
+        Assert.Equal(4, Hydro.Branch(1).NumXSects)
+    End Sub
+
+    <Fact>
+    Public Sub GraphPlotsTheSelectedColumn()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.SSTabBranchH.SelectedIndex = 1
+        f.dgXSect.CurrentCell = f.dgXSect(6, 0)
+        f.btnGraph.PerformClick()
+        Dim g As frmGraph = Application.OpenForms.OfType(Of frmGraph).Single
+        Assert.Equal({95.0, 94, 93, 92}, Enumerable.Range(0, 4).Select(Function(i) g.Zed.GraphPane.CurveList(0).Points(i).Y))
+    End Sub
+
+    <Fact>
+    Public Sub PrintShowsTheListing()
+        Dim f As frmHydro = Open()
+        Reply(Sub(d As Form) d.Close())
+        f.mnuFilePrint.PerformClick()
+        Assert.Contains(Seen, Function(s) s.StartsWith("Print Preview"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsPointsTheProjectAtTheNewFileAndSaveAndCloseCloses()
+        Dim f As frmHydro = Open()
+        Dim NewFile As String = Path.Combine(Dir, "copy.hnp")
+        f.txtDescriptionH.Text = "Copy"
+        Reply(Typed(NewFile), "OK")
+        f.mnuFileSaveAs.PerformClick()
+        Assert.Contains("Copy", File.ReadAllText(NewFile))
+        Assert.Equal(NewFile, Project.HNPFile)
+        Assert.EndsWith("copy.hnp", Prj.txtHnp.Text)
+        f.txtDescriptionH.Text = "Copy again"
+        f.mnuFileSaveClose.PerformClick()
+        Assert.Null(HydroForm)
+        Assert.Contains("Copy again", File.ReadAllText(NewFile))
+    End Sub
+
+    <Fact>
+    Public Sub UndoPutsBackAGridEdit()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.SSTabBranchH.SelectedIndex = 1
+        Edit(f.dgXSect, 2, 1, "555")
+        f.ActiveControl = f.dgXSect
+        f.mnuEditUndo.PerformClick()
+        Assert.Equal(1100.0F, f.dgXSect(2, 1).Value)
     End Sub
 
 End Class

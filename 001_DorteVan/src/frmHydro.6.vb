@@ -37,6 +37,7 @@ Partial Friend Class frmHydro
             For Each col As DataGridViewColumn In dgXSect.Columns
                 col.ValueType = IIf(col.Index < 2, GetType(String), GetType(Single))
             Next
+            dgXSect.SelectionMode = DataGridViewSelectionMode.ColumnHeaderSelect
 
             ' Columns shown for each category (column 0, the name, is always shown).
             VisibleColumns = New List(Of Integer()) From {
