@@ -244,4 +244,21 @@ Public Class HydroTests
         Assert.Equal(1100.0F, f.dgXSect(2, 1).Value)
     End Sub
 
+    ''' <summary>File | Import Geometry builds a new HNP and XSG from a HEC-RAS geometry file and reopens the editor on it.</summary>
+    <Fact>
+    Public Sub ImportGeometryFromHecRas()
+        Dim f As frmHydro = Open()
+        Dim Ras As String = Path.Combine(Dir, "creek.g01")
+        Write(Ras, "Geom Title=Creek", "River Reach=Creek           ,Upper",
+              "Type RM Length L Ch R = 1 ,200     ,1000,1000,1000", "#Sta/Elev= 3", "       0     105      10     100      20     105",
+              "Type RM Length L Ch R = 1 ,100     ,0,0,0", "#Sta/Elev= 3", "       0     104      10      99      20     104")
+        XSectLibrary.Initialize()
+        Reply("OK", Typed(Ras), "OK", Typed("A"), Typed(Path.Combine(Dir, "creek.hnp")), Typed(Path.Combine(Dir, "creek.xsg")))
+        f.mnuFileImport.PerformClick()
+        Assert.True(f.IsDisposed)
+        Assert.Equal({"Upper (A)"}, HydroForm.cboBranchH.Items.Cast(Of String))
+        Assert.Equal({"XSECT A-1 1000 100", "XSECT A-2 0 99"}, XSects(0))
+        Assert.Contains("A100", File.ReadAllText(Path.Combine(Dir, "creek.hnp")))
+    End Sub
+
 End Class

@@ -670,6 +670,8 @@ Partial Public Module modPreRiv1
 
                 'Save Hydrodynamic Input to specified file
                 SaveHNPFile(FilePath, enumFileVersion.Version_2_1_3)
+                ' Hydro now holds this file, so editing the XSG below does not reload the project's old one.
+                HNPLoaded = True
 
                 'Close Hydro and XSect forms
                 CloseForm(My.Forms.frmHydro.Name)
