@@ -37,7 +37,6 @@ Public Class HydroTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.AppendAllLines("/tmp/hydro_seen.txt", Seen.Prepend("----"))
         Answers.Clear()
         For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
             Reply("No")
@@ -92,9 +91,15 @@ Public Class HydroTests
         ' A message box draws its text: that is read from its fields.
         Dim Texts = All(f).Select(Function(c) c.Text)
         If f.GetType.Name = "MessageBoxForm" Then Texts = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
-        Seen.Add(f.Text & ": " & String.Join(" ", Texts) & String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public).Where(Function(x) GetType(Exception).IsAssignableFrom(x.FieldType)).Select(Function(x) CStr(x.GetValue(f)?.ToString))))
-        If Answers.Count = 0 Then f.Close() Else Answers.Dequeue()(f)
-        Tmr.Start()
+        Seen.Add(f.Text & ": " & String.Join(" ", Texts))
+        Try
+            If Answers.Count = 0 Then f.Close() Else Answers.Dequeue()(f)
+        Catch ex As Exception
+            Seen.Add("Answer failed: " & ex.Message)
+            f.Close()
+        Finally
+            Tmr.Start()
+        End Try
     End Sub
 
     ''' <summary>Starts the project window, opens the project and then its HNP in the editor.</summary>
@@ -259,6 +264,30 @@ Public Class HydroTests
         Assert.Equal({"Upper (A)"}, HydroForm.cboBranchH.Items.Cast(Of String))
         Assert.Equal({"XSECT A-1 1000 100", "XSECT A-2 0 99"}, XSects(0))
         Assert.Contains("A100", File.ReadAllText(Path.Combine(Dir, "creek.hnp")))
+    End Sub
+
+    <Fact>
+    Public Sub AnHnpMadeInTheEditorSavesAndReopens()
+        Prj = New frmProject
+        Prj.Show()
+        Prj.mnuFileCreateHnp.PerformClick()
+        Dim f As frmHydro = HydroForm
+        f.txtDescriptionH.Text = "New river"
+        Reply(Typed("Creek"))
+        f.mnuBranchAdd.PerformClick()
+        Edit(f.dgXSect, 0, 0, "A1")
+        Edit(f.dgXSect, 2, 0, "500")
+        Edit(f.dgXSect, 0, 1, "A2")
+        Dim NewFile As String = Path.Combine(Dir, "new.hnp")
+        Reply(Typed(NewFile), "OK")
+        f.mnuFileSaveClose.PerformClick()
+        Assert.Null(HydroForm)
+
+        Reply(Typed(NewFile))
+        Prj.mnuFileOpenHnp.PerformClick()
+        Assert.Equal("New river", HydroForm.txtDescriptionH.Text)
+        Assert.Equal({"Creek"}, HydroForm.cboBranchH.Items.Cast(Of String))
+        Assert.Equal({"A1 500 0", "A2 0 0"}, XSects(0))
     End Sub
 
 End Class

@@ -95,7 +95,8 @@ Partial Friend Class frmHydro
             Dim Name As String = NewBranchName("Enter the name of the new branch:", "Branch " & Hydro.NumBranches + 1)
             If Name = "" Then Exit Sub
 
-            SaveBranch(cboBranchH.Text)
+            ' The form is stored first, as the reload below shows only what Hydro holds.
+            SaveForm()
             ShiftBranches(k, True, Name)
             ProjectForm.Reload()
             cboBranchH.SelectedIndex = k
@@ -113,6 +114,7 @@ Partial Friend Class frmHydro
             If i < 0 Then Exit Sub
             If WarningMsg("Are you sure you want to delete the branch {0} and all of its cross sections? This is a DESTRUCTIVE operation which cannot be undone; branches which discharge into it will become downstream-most branches.", Hydro.Branch(i).Name) = vbCancel Then Exit Sub
 
+            SaveForm()
             ShiftBranches(i, False)
             ProjectForm.Reload()
             cboBranchH.SelectedIndex = Math.Min(i, cboBranchH.Items.Count - 1)
@@ -130,7 +132,7 @@ Partial Friend Class frmHydro
             If Name = "" Then Exit Sub
 
             ' The grid is stored under the old name before the branch takes the new one.
-            SaveBranch(cboBranchH.Text)
+            SaveForm()
             Hydro.Branch(i).Name = Name
             Hydro.Modified = True
             If QNPLoaded Then
@@ -152,9 +154,10 @@ Partial Friend Class frmHydro
         Try
             Dim i As Integer = cboBranchH.SelectedIndex
             If i < 0 Then Exit Sub
-            SaveBranch(cboBranchH.Text)
-            Dim n As Integer = Hydro.Branch(i).NumXSects
+            ' The selected row is read before saving the form reloads the grid.
             Dim r As Integer = dgXSect.CurrentCellAddress.Y
+            SaveForm()
+            Dim n As Integer = Hydro.Branch(i).NumXSects
             If r < 1 Or r >= n Then
                 WarningMsg("Please select the cross section (other than the first) at which the new downstream branch is to begin.")
                 Exit Sub
