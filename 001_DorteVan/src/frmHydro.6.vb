@@ -26,8 +26,7 @@ Partial Friend Class frmHydro
             dgvXSect = New DGVEditor(dgXSect, New Font("Tahoma", 8.25), Color.Empty, Color.Empty, 0, printDoc)
 
             dgvTimeSteps.SetHeadings("Starting Date/Time~Time Step|(sec)", True, 0)
-            dgvResults.SetHeadings("Starting Date/Time~Print Interval|(steps)", True, 0)
-            ' No value types here: the validation handlers compare the typed text.
+            dgvResults.SetHeadings("Starting Date/Time~Time Step", True, 0)
             dgTimeSteps.Columns(0).DefaultCellStyle.Format = "MM/dd/yyyy HH:mm"
             dgResults.Columns(0).DefaultCellStyle.Format = "MM/dd/yyyy HH:mm"
 
