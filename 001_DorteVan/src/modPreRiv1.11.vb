@@ -49,7 +49,7 @@ Partial Public Module modPreRiv1
                 FileIO = New clsFileIO(.FileName, clsFileIO.enumFileMode.Write)
 
                 'Write to New File
-                If SaveAsVersion > enumFileVersion.Version_1_0_0 Then FileIO.WriteLine($"DorteVan Version: {VersionText(SaveAsVersion)}")
+                If SaveAsVersion > enumFileVersion.Version_1_2 Then FileIO.WriteLine($"DorteVan Version: {VersionText(SaveAsVersion)}")
 
                 ' This prompt comes after the old file has been renamed and the new one opened.
                 ' Cancelling returns False, and the Finally block still closes the new file.
@@ -289,7 +289,7 @@ Partial Public Module modPreRiv1
                             With theXSect.Value
                                 ' Version 1.0.0 files have no TempOption column on the
                                 ' cross-section lines.
-                                If SaveAsVersion > enumFileVersion.Version_1_0_0 Then
+                                If SaveAsVersion > enumFileVersion.Version_1_2 Then
                                     FileIO.WriteLine(.Node, .ScaleFactors(0), .ConvFactors(0), .ScaleFactors(1), _
                                                      .ConvFactors(1), .NodeIntake, .TempOption)
                                 Else
@@ -405,7 +405,7 @@ Partial Public Module modPreRiv1
                 nFields = IIf(bHydro, 2, 0)
 
                 'figure out number of fields to write
-                For iVar = 0 To IIf(FileExt = ".MET", 6, IIf(FileExt = ".BMD", 50, 18)) - 1
+                For iVar = 0 To IIf(FileExt = ".MET", 6, IIf(FileExt = ".BMD", 50, ConstDim)) - 1
                     If .ConstUsed(iVar) Then nFields += 1
                 Next
                 'create BMD file
@@ -421,7 +421,7 @@ Partial Public Module modPreRiv1
                             For iFirstField = 0 To Aux.XSect.Count - 1
                                 ' Segment names are filled once, while the first used variable is
                                 ' processed.
-                                If iField = 0 Then BMD.SegmentName(iFirstField) = Aux.XSect(iFirstField).Name
+                                If iField = 0 Then BMD.SegmentName(iFirstField) = Aux.XSect.Values(iFirstField).Name
                             Next
                             If FileExt = ".MET" Then
                                 BMD.VarName(iField) = arMeteorologicID(iVar)
@@ -433,9 +433,9 @@ Partial Public Module modPreRiv1
                             iField += 1
                         End If
                         'Update progress bar
-                        If Not IsNothing(f) Then f.ProgressBar.Value = CInt(iField * 100 / nFields)
+                        If Not IsNothing(f) Then f.ProgressBar.Maximum = 100 : f.ProgressBar.Value = CInt(iField * 100 / nFields)
                         ' The nFields check avoids a division by zero when no field is used.
-                        If nFields > 0 Then ProjectForm.ProgressBar.Value = CInt(iField * 100 / nFields)
+                        If nFields > 0 Then ProjectForm.ProgressBar.Maximum = 100 : ProjectForm.ProgressBar.Value = CInt(iField * 100 / nFields)
                     Next
 
                     Dim vRiverMile(Aux.XSect.Count - 1) As Single
@@ -445,7 +445,7 @@ Partial Public Module modPreRiv1
                     'if hydro, calculate river mile and branch for each segment in aux
                     If bHydro Then
                         For iFirstField = 0 To Aux.XSect.Count - 1
-                            xSect = Aux.XSect(iFirstField)
+                            xSect = Aux.XSect.Values(iFirstField)
                             i = 0
                             ' Node numbers count cross sections consecutively across all branches.
                             ' The river mile restarts at 0 for each branch.
@@ -490,7 +490,7 @@ Partial Public Module modPreRiv1
                             ' Result is indexed by field position, so the lists are expected in
                             ' the order of the used variables, without gaps.
                             For iVar = 0 To nFields - 1 - IIf(bHydro, 2, 0)
-                                Value(iFirstField, iVar) = Aux.XSect(iFirstField).Result(iVar)(iTime)
+                                Value(iFirstField, iVar) = Aux.XSect.Values(iFirstField).Result(iVar)(iTime)
                             Next iVar
                             If bHydro Then
                                 Value(iFirstField, nFields - 2) = vRiverMile(iFirstField)
