@@ -17,9 +17,9 @@ Public Class frmCalcAggregate
 
     Friend WithEvents cboSettings As New ComboBox With {.Width = 200}
     Friend WithEvents btnSaveSettings As New Button With {.Text = "Save Settings", .AutoSize = True}
-    Friend WithEvents dgSegments As New DataGridView With {.Name = "dgSegments", .Dock = DockStyle.Fill}
-    Friend WithEvents dgVariables As New DataGridView With {.Name = "dgVariables", .Dock = DockStyle.Fill}
-    Friend WithEvents cboWeightingVar, cboAggregation, cboMonth1, cboDay1, cboMonth2, cboDay2, cboAssignedDateTime As ComboBox
+    Friend dgSegments As New DataGridView With {.Name = "dgSegments", .Dock = DockStyle.Fill}
+    Friend dgVariables As New DataGridView With {.Name = "dgVariables", .Dock = DockStyle.Fill}
+    Friend cboWeightingVar, cboAggregation, cboMonth1, cboDay1, cboMonth2, cboDay2, cboAssignedDateTime As ComboBox
     Friend WithEvents btnOK As New Button With {.Text = "OK"}
     Friend WithEvents btnCancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
 
@@ -44,20 +44,18 @@ Public Class frmCalcAggregate
         cboAssignedDateTime = NewCombo("cboAssignedDateTime", {"Beginning of period", "Middle of period", "End of period"})
         cboAggregation.Text = "Day" : cboMonth1.Text = MonthName(4) : cboMonth2.Text = MonthName(10) : cboDay2.Text = "31"
 
-        Dim tbl As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2}
-        tbl.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50)) : tbl.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
-        Dim NamedSettings As Control = Row("Named settings:", cboSettings, btnSaveSettings)
-        tbl.Controls.Add(NamedSettings, 0, 0) : tbl.SetColumnSpan(NamedSettings, 2)
-        tbl.Controls.Add(dgSegments, 0, 1) : tbl.Controls.Add(dgVariables, 1, 1)
-        tbl.RowStyles.Add(New RowStyle) : tbl.RowStyles.Add(New RowStyle(SizeType.Percent, 100))
-        For Each r As Control In {Row("Weighting variable:", cboWeightingVar), Row("Time aggregation:", cboAggregation),
-                                  Row("Growing season:", cboMonth1, cboDay1, New Label With {.Text = "to", .AutoSize = True}, cboMonth2, cboDay2),
+        Dim Grids As New SplitContainer With {.Dock = DockStyle.Fill, .Width = 590, .SplitterDistance = 295}
+        Grids.Panel1.Controls.Add(dgSegments) : Grids.Panel2.Controls.Add(dgVariables)
+        Dim tbl As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 1}
+        For Each r As Control In {Row("Named settings:", cboSettings, btnSaveSettings), Grids, Row("Weighting variable:", cboWeightingVar),
+                                  Row("Time aggregation:", cboAggregation), Row("Growing season:", cboMonth1, cboDay1, New Label With {.Text = "to", .AutoSize = True, .Anchor = AnchorStyles.Left}, cboMonth2, cboDay2),
                                   Row("Assign date-time to:", cboAssignedDateTime), Row("", btnOK, btnCancel)}
-            tbl.Controls.Add(r, 0, tbl.RowStyles.Count) : tbl.SetColumnSpan(r, 2) : tbl.RowStyles.Add(New RowStyle)
+            tbl.Controls.Add(r, 0, tbl.RowStyles.Count)
+            tbl.RowStyles.Add(If(r Is Grids, New RowStyle(SizeType.Percent, 100), New RowStyle))
         Next
         Controls.Add(tbl)
         Text = "Aggregate Data"
-        ClientSize = New Size(600, 520)
+        ClientSize = New Size(600, 480)
         AcceptButton = btnOK : CancelButton = btnCancel
         MinimizeBox = False : ShowInTaskbar = False : StartPosition = FormStartPosition.CenterParent
 
@@ -84,13 +82,13 @@ Public Class frmCalcAggregate
     End Sub
 
     Private Shared Function NewCombo(Name As String, Items As IEnumerable(Of String)) As ComboBox
-        NewCombo = New ComboBox With {.Name = Name, .DropDownStyle = ComboBoxStyle.DropDownList}
+        NewCombo = New ComboBox With {.Name = Name, .DropDownStyle = ComboBoxStyle.DropDownList, .Width = If(Name.StartsWith("cboDay"), 50, 150)}
         NewCombo.Items.AddRange(Items.ToArray)
         NewCombo.SelectedIndex = 0
     End Function
 
     Private Shared Function Row(Caption As String, ParamArray Ctls() As Control) As FlowLayoutPanel
-        Row = New FlowLayoutPanel With {.AutoSize = True, .Dock = DockStyle.Fill}
+        Row = New FlowLayoutPanel With {.AutoSize = True, .Dock = DockStyle.Fill, .WrapContents = False}
         Row.Controls.Add(New Label With {.Text = Caption, .Width = 130, .TextAlign = ContentAlignment.MiddleLeft})
         Row.Controls.AddRange(Ctls)
     End Function
