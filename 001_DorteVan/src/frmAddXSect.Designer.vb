@@ -33,58 +33,53 @@ Partial Class frmAddXSect
         Me.lblName.AutoSize = True
         Me.lblName.Location = New System.Drawing.Point(12, 15)
         Me.lblName.Name = "lblName"
-        Me.lblName.Text = "&Name:"
+        Me.lblName.Text = "&Name (up to 8 characters):"
         '
         'txtName
         '
-        Me.txtName.Location = New System.Drawing.Point(90, 12)
-        Me.txtName.MaxLength = 12
+        Me.txtName.Location = New System.Drawing.Point(170, 12)
+        Me.txtName.MaxLength = 8
         Me.txtName.Name = "txtName"
-        Me.txtName.Size = New System.Drawing.Size(120, 20)
-        Me.txtName.TabIndex = 0
+        Me.txtName.Size = New System.Drawing.Size(100, 20)
+        Me.txtName.TabIndex = 1
         '
         'lblDescription
         '
         Me.lblDescription.AutoSize = True
-        Me.lblDescription.Location = New System.Drawing.Point(12, 41)
+        Me.lblDescription.Location = New System.Drawing.Point(12, 45)
         Me.lblDescription.Name = "lblDescription"
         Me.lblDescription.Text = "&Description:"
         '
         'txtDescription
         '
-        Me.txtDescription.Location = New System.Drawing.Point(90, 38)
+        Me.txtDescription.Location = New System.Drawing.Point(170, 42)
         Me.txtDescription.Name = "txtDescription"
         Me.txtDescription.Size = New System.Drawing.Size(250, 20)
-        Me.txtDescription.TabIndex = 1
+        Me.txtDescription.TabIndex = 3
         '
         'OK_Button
         '
-        Me.OK_Button.Location = New System.Drawing.Point(181, 72)
+        Me.OK_Button.Location = New System.Drawing.Point(264, 78)
         Me.OK_Button.Name = "OK_Button"
-        Me.OK_Button.Size = New System.Drawing.Size(78, 27)
-        Me.OK_Button.TabIndex = 2
+        Me.OK_Button.Size = New System.Drawing.Size(75, 25)
+        Me.OK_Button.TabIndex = 4
         Me.OK_Button.Text = "OK"
         '
         'Cancel_Button
         '
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Cancel_Button.Location = New System.Drawing.Point(262, 72)
+        Me.Cancel_Button.Location = New System.Drawing.Point(345, 78)
         Me.Cancel_Button.Name = "Cancel_Button"
-        Me.Cancel_Button.Size = New System.Drawing.Size(78, 27)
-        Me.Cancel_Button.TabIndex = 3
+        Me.Cancel_Button.Size = New System.Drawing.Size(75, 25)
+        Me.Cancel_Button.TabIndex = 5
         Me.Cancel_Button.Text = "Cancel"
         '
         'frmAddXSect
         '
         Me.AcceptButton = Me.OK_Button
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(352, 111)
-        Me.Controls.Add(Me.lblName)
-        Me.Controls.Add(Me.txtName)
-        Me.Controls.Add(Me.lblDescription)
-        Me.Controls.Add(Me.txtDescription)
-        Me.Controls.Add(Me.OK_Button)
-        Me.Controls.Add(Me.Cancel_Button)
+        Me.ClientSize = New System.Drawing.Size(434, 115)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblName, Me.txtName, Me.lblDescription, Me.txtDescription, Me.OK_Button, Me.Cancel_Button})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -96,11 +91,10 @@ Partial Class frmAddXSect
         Me.PerformLayout()
 
     End Sub
-
     Friend WithEvents lblName As System.Windows.Forms.Label
-    Public WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
     Friend WithEvents lblDescription As System.Windows.Forms.Label
-    Public WithEvents txtDescription As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
 End Class
