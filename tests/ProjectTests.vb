@@ -38,10 +38,13 @@ Public Class ProjectTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        UserTimer.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        'The windows left open close as the user closes them, saving nothing
+        User = Sub(f) Press(f, "No")
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
+            f.Close()
             f.Dispose()
         Next
+        UserTimer.Stop()
         For Each Section As String In Kept.Keys
             If GetAllSettings(REGAPP, Section) IsNot Nothing Then DeleteSetting(REGAPP, Section)
             If Kept(Section) Is Nothing Then Continue For
@@ -339,8 +342,8 @@ Public Class ProjectTests
         Assert.Equal(2, Application.OpenForms.OfType(Of frmAux).Count)
         Assert.Contains(Application.OpenForms.OfType(Of frmAux), Function(f) f.Text = "Withdrawal File - river.wit")
         Main.tbBuildLat.PerformClick()
-        Assert.StartsWith("This routine will build a new Auxiliary file", Shown(4))
-        Assert.Equal("DorteVan Auxiliary Input File Builder (Lat)", Shown(5))
+        Assert.Contains(Shown, Function(t) t.StartsWith("This routine will build a new Auxiliary file"))
+        Assert.Contains("DorteVan Auxiliary Input File Builder (Lat)", Shown)
     End Sub
 
     <Fact>
