@@ -8,7 +8,8 @@ Imports Xunit
 ''' The jobs of the project window, run from its menus, buttons, links and lists on a project
 ''' written here (river.prj with HNP, XSG, LAT, WIT and BCF files). A timer stands in for the user:
 ''' it notes each window that shows in Shown (a message box by its text) and hands it to User,
-''' which by default types the next of Files into a file dialog and answers anything else with OK.
+''' which by default types the next of Typed into a file dialog or input box and answers anything
+''' else with OK.
 ''' </summary>
 Public Class ProjectTests
     Implements IDisposable
