@@ -273,6 +273,9 @@ Partial Friend Class frmProject
             ' can grow xmin, xmax and ymax. The second redraws with those measured extents. Only
             ' the second pass's image survives.
             For i As Integer = 1 To 2
+                ' A Graphics must go before its bitmap: libgdiplus fails when a finalizer deletes
+                ' one whose bitmap is already disposed.
+                If g IsNot Nothing Then g.Dispose()
                 If Not bmpNetwork Is Nothing Then bmpNetwork.Dispose()
                 Dim w As Integer = CInt(picNetwork.Width * Zoom)
                 ' On the first pass ymax is still 1, so the bitmap is 51 pixels high.
@@ -368,11 +371,13 @@ Partial Friend Class frmProject
             ' converted from user units to pixels, while the vertical value is used as pixels.
             Dim slideBitmap As Bitmap
             slideBitmap = New Bitmap(picNetwork.Width, picNetwork.Height)
+            g.Dispose()
             g = Graphics.FromImage(slideBitmap)
             g.DrawImage(bmpNetwork,
                      0, 0,
                      New Rectangle(CInt(ScaledPicture.ScaleX(hsNetwork.Value, clsScaledPicture.ScaleUnits.UserToPixels)),
                                  vsNetwork.Value, slideBitmap.Width, slideBitmap.Height), GraphicsUnit.Pixel)
+            g.Dispose()
             picNetwork.Image = slideBitmap
         Catch ex As Exception
             ErrorMsg("", ex)
