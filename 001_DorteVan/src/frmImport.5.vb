@@ -182,7 +182,7 @@ Partial Friend Class frmImport
         ' A cancelled selection leaves table as Nothing, so no rows are added.
         If table IsNot Nothing Then
             With New frmAddRows(table, Import)
-                .ShowDialog()
+                .ShowDialog(Me)
                 .Dispose()
             End With
         End If

@@ -18,6 +18,7 @@ Partial Class frmImportProblem
 		MyBase.New()
         ''This call is required by the Windows Form Designer.
         InitializeComponent()
+        frmImportProblem_Load(Me, EventArgs.Empty)
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

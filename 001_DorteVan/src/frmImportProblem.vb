@@ -40,9 +40,9 @@ Friend Class frmImportProblem
             e.Handled = True
         End If
     End Sub
-    Private Sub frmImportProblem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmImportProblem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Fills in order 0 to 3 so each list index equals the action number; the index lookups
-        ' rely on this order and on Load having run.
+        ' rely on this order. Called from New, because ImportIt sets the options before the form is shown.
         Me.optAction.AddRange({Me._optAction_0, Me._optAction_1, Me._optAction_2, Me._optAction_3})
     End Sub
 End Class
