@@ -30,8 +30,8 @@ Partial Friend Class frmImport
 
             With Import
                 Dim SW As New StreamWriter(FileName, False)
-                ' The first line holds the application version with three components.
-                SW.WriteLine(String.Format("DorteVan Version: {0}", My.Application.Info.Version.ToString(3)))
+                ' The first line holds the current file version, which LoadIMPFile recognises.
+                SW.WriteLine(String.Format("DorteVan Version: {0}", VersionText(enumFileVersion.Version_2_1_3)))
                 ' VB has no escape sequences, so "\n" and "\t" in this format string are literal
                 ' text. They become CRLF and tab only after formatting. CR in the description
                 ' becomes "; " and LF is dropped so the description stays on one line; the dates
