@@ -345,7 +345,7 @@ Partial Friend Class frmImport
                     End Select
 
                     ' only need X-Sect info if a normal cross section import
-                    If FileType = enumFileType.BCFH Or FileType = enumFileType.BCFQ Or FileType = enumFileType.POW Then
+                    If FileType <> enumFileType.BCFH And FileType <> enumFileType.BCFQ And FileType <> enumFileType.MET Then
                         dgXSect.Item(0, i).Value = .Name
                         dgScale.Item(0, i).Value = .Name
                         dgConversion.Item(0, i).Value = .Name
