@@ -8,9 +8,9 @@ Imports Xunit
 ''' Auxiliary Input File Builder (frmImport): Build File from WRDB tables and data files, the
 ''' problem dialog, Add Mapped Rows; and the graph settings the Run menu writes.
 ''' </summary>
-<Collection("UI")>
 Public Class ImportTests
 
+    Private Shared ReadOnly Main As New frmProject
     Private ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, "ImportTests", Guid.NewGuid.ToString("N"))).FullName
 
     ''' <summary>
@@ -26,7 +26,7 @@ Public Class ImportTests
         Hydro.Branch(0).NumXSects = 2
         Hydro.Branch(0).XSect(0).Name = "XS1" : Hydro.Branch(0).XSect(1).Name = "XS2"
         HNPLoaded = True
-        If ProjectForm Is Nothing Then ProjectForm = New frmProject
+        ProjectForm = Main
         Dim f As New frmImport
         Assert.True(Guarded(Function() f.Initialize("", enumFileType.LATH)))
         Return f

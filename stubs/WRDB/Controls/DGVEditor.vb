@@ -92,14 +92,17 @@ Namespace Controls
 
         Public Property IsModified As Boolean
 
-        ''' <summary>Whether rows may be added and deleted (by the user and through the menu).</summary>
+        ''' <summary>
+        ''' Whether rows may be inserted, appended and deleted (through the menu and the Delete key). The
+        ''' grid keeps no new-row placeholder: callers treat every row up to RowCount as data.
+        ''' </summary>
         Public Property AllowRowChange As Boolean
             Get
                 Return _AllowRowChange
             End Get
             Set(value As Boolean)
                 _AllowRowChange = value
-                dgv.AllowUserToAddRows = value
+                dgv.AllowUserToAddRows = False
                 dgv.AllowUserToDeleteRows = value
             End Set
         End Property
