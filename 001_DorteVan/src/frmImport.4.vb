@@ -38,9 +38,7 @@ Partial Friend Class frmImport
 
             report.AddDataGridView(dv, True, False, True, New Single() {3})
             dv.Rows.Add("Filename:", .FileName)
-            dv.Rows.Add("Description:", .Description(0))
-            dv.Rows.Add("", .Description(1))
-            dv.Rows.Add("", .Description(2))
+            dv.Rows.Add("Description:", .Description)
             dv.Rows.Add("Start Date:", .StartDate.ToString("MM/dd/yyyy HH:mm"))
             dv.Rows.Add("End Date:", .EndDate.ToString("MM/dd/yyyy HH:mm"))
             dv.Rows.Add("Interpolation Interval (hr):", .InterpInterval)

@@ -113,7 +113,7 @@ Partial Class frmPreferences
         Me.SSTabMain.ItemSize = New System.Drawing.Size(42, 18)
         Me.SSTabMain.Location = New System.Drawing.Point(14, 13)
         Me.SSTabMain.Name = "SSTabMain"
-        Me.SSTabMain.SelectedIndex = 3
+        Me.SSTabMain.SelectedIndex = 0
         Me.SSTabMain.Size = New System.Drawing.Size(500, 320)
         Me.SSTabMain.TabIndex = 0
         '

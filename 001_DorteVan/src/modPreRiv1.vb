@@ -531,9 +531,10 @@ Partial Public Module modPreRiv1
         Finally
             ' Finally runs after OK, cancel and errors alike, so FileNames(0) can be the preset
             ' DefaultName rather than a picked file. The "(" and "..." tests keep prompts such as
-            ' "(SELECT FILE...)" out of the per-extension BrowseDir setting.
+            ' "(SELECT FILE...)", and the extension test presets such as "Default", out of the
+            ' per-extension BrowseDir setting.
             If OpenDialog.FileNames.Length > 0 AndAlso Not String.IsNullOrEmpty(OpenDialog.FileNames(0)) AndAlso
-               Not OpenDialog.FileNames(0).StartsWith("(") AndAlso Not OpenDialog.FileNames(0).EndsWith("...") Then
+               Not OpenDialog.FileNames(0).StartsWith("(") AndAlso Not OpenDialog.FileNames(0).EndsWith("...") AndAlso Path.HasExtension(OpenDialog.FileNames(0)) Then
                 SaveSetting(REGAPP, "BrowseDir", Path.GetExtension(OpenDialog.FileNames(0)), Path.GetDirectoryName(OpenDialog.FileNames(0)))
             End If
         End Try
