@@ -30,7 +30,7 @@ Partial Friend Class frmImport
             Dim Names As New List(Of String)
             For b As Integer = 0 To Hydro.NumBranches - 1
                 For x As Integer = 0 To Hydro.Branch(b).NumXSects - 1
-                    Names.Add(Hydro.Branch(b).XSect(x).Name.ToUpper)
+                    Names.Add(Hydro.Branch(b).XSect(x).Name)
                 Next
             Next
             Dim NumConst As Integer = 17
@@ -68,7 +68,8 @@ Partial Friend Class frmImport
 
             For i As Integer = 0 To Import.NumXSects - 1
                 With Import.XSect(i)
-                    Dim Node As Integer = Names.IndexOf(Trim(.Name).ToUpper) + 1, Key As Integer = Node
+                    Dim XSName As String = Trim(.Name)
+                    Dim Node As Integer = Names.FindIndex(Function(n) String.Equals(n, XSName, StringComparison.OrdinalIgnoreCase)) + 1, Key As Integer = Node
                     If FileType = enumFileType.BCFH Or FileType = enumFileType.MET Then
                         Key = 0
                         If FileType = enumFileType.MET Then Node = 1
@@ -80,9 +81,10 @@ Partial Friend Class frmImport
                         WarningMsg("Only the first row for cross section ""{0}"" is imported.", .Name)
                         Continue For
                     End If
-                    Dim XS As New clsXSectAux(.Name, Node)
+                    Dim XS As New clsXSectAux(If(Node > 0, Names(Node - 1), .Name), Node)
                     If FileType = enumFileType.MET Then XS.NodeIntake = Names.Count
-                    If FileType = enumFileType.POW Then XS.NodeIntake = Math.Max(1, Node - 1) : XS.NameIntake = Names(XS.NodeIntake - 1)
+                    If FileType = enumFileType.POW Then XS.NodeIntake = Math.Max(1, Node - 1)
+                    If XS.NodeIntake > 0 Then XS.NameIntake = Names(XS.NodeIntake - 1)
                     Aux.XSect.Add(Key, XS)
                     dlgProgress.lblXSect.Text = .Name
                     dlgProgress.lblTable.Text = .TableName
