@@ -6,18 +6,20 @@ Imports BMDUtil
 Imports Xunit
 
 ''' <summary>
-''' Drives the BMDUtil main window as a user would. A timer closes every other window as soon as it
-''' shows (the start-up file dialog, message boxes, About), noting its title in Dismissed.
+''' Drives the BMDUtil main window as a user would. A timer hands every other window to OnDialog
+''' (which closes it) once, as soon as it shows (the start-up file dialog, message boxes, About),
+''' noting its title in Dismissed. The test classes share one collection, so one window runs at a time.
 ''' </summary>
-Public Class BMDUtilTests
+Public MustInherit Class BMDUtilWindow
     Implements IDisposable
 
-    Private ReadOnly frm As New frmBMDUtil
-    Private ReadOnly Dismissed As New List(Of String)
-    Private OnDialog As Action(Of Form) = Sub(f) f.Close()
+    Protected ReadOnly frm As New frmBMDUtil
+    Protected ReadOnly Dismissed As New List(Of String)
+    Protected OnDialog As Action(Of Form) = Sub(f) f.Close()
     Private WithEvents Closer As New Timer With {.Interval = 100}
-    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
-    Private ReadOnly Start As New Date(2020, 6, 1)
+    Protected ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
+    Protected ReadOnly Start As New Date(2020, 6, 1)
+    Private ReadOnly Seen As New HashSet(Of Form)
 
     Public Sub New()
         Closer.Start()
@@ -34,31 +36,37 @@ Public Class BMDUtilTests
 
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If f IsNot frm Then Dismissed.Add(f.Text) : OnDialog(f)
+            If f Is frm OrElse Not Seen.Add(f) Then Continue For
+            Dismissed.Add(f.Text)
+            Try
+                OnDialog(f)
+            Catch ex As Exception
+                Dismissed.Add(ex.Message) : f.Close()
+            End Try
         Next
     End Sub
 
     ''' <summary>
     ''' Segments Seg1..Seg3 and variables DO, Temp at NumTimes hourly times; the value at segment s,
-    ''' variable v and time t is 100 s + 10 v + t (0-based).
+    ''' variable v and hour h is (100 s + 10 v + h) * Scale (0-based), from hour First on.
     ''' </summary>
-    Private Function WriteBmd(Name As String, NumTimes As Integer) As String
+    Protected Function WriteBmd(Name As String, NumTimes As Integer, Optional First As Integer = 0, Optional Scale As Single = 1) As String
         Dim f = Path.Combine(Folder, Name)
         Dim bmd As New clsBMD(f, True, 1970, False, NumTimes, 3, 2)
         bmd.BypassBoundsChecking = True
         For s = 0 To 2 : bmd.SegmentName(s) = "Seg" & s + 1 : Next
         bmd.VarName(0) = "DO" : bmd.VarUnits(0) = "mg/L" : bmd.VarName(1) = "Temp" : bmd.VarUnits(1) = "C"
         For t = 0 To NumTimes - 1
-            bmd.Time(t) = Start.AddHours(t)
+            bmd.Time(t) = Start.AddHours(First + t)
             Dim c(2, 1) As Single
-            For s = 0 To 2 : For v = 0 To 1 : c(s, v) = 100 * s + 10 * v + t : Next : Next
+            For s = 0 To 2 : For v = 0 To 1 : c(s, v) = (100 * s + 10 * v + First + t) * Scale : Next : Next
             bmd.Conc(t, True) = c
         Next
         bmd.Close()
         Return f
     End Function
 
-    Private Function WriteBmd2(Name As String) As String
+    Protected Function WriteBmd2(Name As String) As String
         Dim f = Path.Combine(Folder, Name)
         Dim bmd As New clsBMD2(f, 2, 1, 3, Start, clsBMD2.enumOptimization.None)
         bmd.SegmentName(0) = "Upper" : bmd.SegmentName(1) = "Lower" : bmd.VariableName(0) = "Flow" : bmd.VariableUnits(0) = "cfs"
@@ -69,13 +77,19 @@ Public Class BMDUtilTests
         Return f
     End Function
 
-    Private Sub Raise(Method As String, e As EventArgs)
+    Protected Sub Raise(Method As String, e As EventArgs)
         GetType(Control).GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {e})
     End Sub
 
-    Private Function Items(lst As ListBox) As String()
+    Protected Function Items(lst As ListBox) As String()
         Return lst.Items.Cast(Of String).ToArray
     End Function
+
+End Class
+
+<Collection("BMDUtil window")>
+Public Class BMDUtilTests
+    Inherits BMDUtilWindow
 
     <Fact>
     Public Sub OpeningSeveralFilesListsEachDatasetsNamesAndDates()
