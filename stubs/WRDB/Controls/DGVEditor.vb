@@ -92,17 +92,14 @@ Namespace Controls
 
         Public Property IsModified As Boolean
 
-        ''' <summary>
-        ''' Whether rows may be inserted, appended and deleted (through the menu and the Delete key). The
-        ''' grid keeps no new-row placeholder: callers treat every row up to RowCount as data.
-        ''' </summary>
+        ''' <summary>Whether rows may be added and deleted (by the user and through the menu).</summary>
         Public Property AllowRowChange As Boolean
             Get
                 Return _AllowRowChange
             End Get
             Set(value As Boolean)
                 _AllowRowChange = value
-                dgv.AllowUserToAddRows = False
+                dgv.AllowUserToAddRows = value
                 dgv.AllowUserToDeleteRows = value
             End Set
         End Property
@@ -156,7 +153,8 @@ Namespace Controls
                 AllowRowChange = AllowRowChanges
                 'a grid whose form supplies the values (CellValueNeeded) is virtual; its rows are the form's, so no new-row line
                 If FormSuppliesValues() Then .VirtualMode = True : .AllowUserToAddRows = False
-                If NumRows > 0 Then .Rows.Add(NumRows)
+                'a grid given its rows keeps that many (rows are inserted and appended from the menu); an empty one grows by its new-row line
+                If NumRows > 0 Then .Rows.Add(NumRows) : .AllowUserToAddRows = False
                 .AutoResizeColumnHeadersHeight()
             End With
             Rules.Clear()
