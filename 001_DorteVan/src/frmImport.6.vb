@@ -8,8 +8,8 @@ Partial Friend Class frmImport
     ''' Build File: asks for the auxiliary file to write and builds it from the specification.
     ''' </summary>
     Friend Sub DoImport()
-        Dim sDefault As String = IIf(Import.FileName = "", "", Path.ChangeExtension(Path.GetFileName(Import.FileName), FileExtension(FileType).ToLower))
-        Dim AuxFile As String = SaveFileName(Path.GetDirectoryName(Project.FileName), arFileFilter(FileType), sDefault, "Save " & Proper(FileExtension(FileType)) & " File As")
+        Dim sDefault As String = If(Import.FileName = "", "", Path.ChangeExtension(Path.GetFileName(Import.FileName), FileExtension(FileType).ToLower))
+        Dim AuxFile As String = SaveFileName(If(Project.FileName = "", "", Path.GetDirectoryName(Project.FileName)), arFileFilter(FileType), sDefault, "Save " & Proper(FileExtension(FileType)) & " File As")
         If AuxFile = "" Then Exit Sub
         If BuildAuxFile(AuxFile) Then MessageBox.Show(String.Format("The file {0} has been built.", AuxFile), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
