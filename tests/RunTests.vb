@@ -18,16 +18,15 @@ Public Class RunTests
     ''' Writes the project files and opens the project as File Open does.
     ''' </summary>
     Private Shared Sub OpenProject(Optional HydType As Integer = 1, Optional Timestep As Integer = 300, Optional Days As Integer = 3)
-        IO.File.AppendAllText("/tmp/runtrace.txt", "open" & vbLf)
         Dir = Path.Combine(Path.GetTempPath(), "runs" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Dir)
         Dim V = "DorteVan Version: 2.1.3" & vbLf, F = Function(n As String) Path.Combine(Dir, n)
         Dim Names = {"M1", "M2", "M3", "M4", "T1", "T2", "T3"}
         Dim Bed = {110, 109, 108, 107, 112, 111, 110}
-        Dim hnp = V & "Test river" & vbLf & $"7 2 2020 6 1 0 2020 6 {1 + Days} 0 2000" & vbLf & "1 32.174 0 0.75 0.01 F F 2 60 0" & vbLf &
+        Dim hnp = V & "Test river" & vbLf & $"7 2 2020 6 1 0 {New Date(2020, 6, 1).AddDays(Days):yyyy M d} 0 2000" & vbLf & "1 32.174 0 0.75 0.01 F F 2 60 0" & vbLf &
                   "1" & vbLf & "2020 6 1 0 1" & vbLf & "1" & vbLf & "2020 6 1 0 300" & vbLf
         Dim xsg = V & "Sections" & vbLf & vbLf & vbLf & "7" & vbLf
-        Dim qnp = V & "Test river" & vbLf & $"2020 6 1 0 2020 6 {1 + Days} 0 F" & vbLf & String.Concat(Enumerable.Repeat("1" & vbLf, 12)) &
+        Dim qnp = V & "Test river" & vbLf & $"2020 6 1 0 {New Date(2020, 6, 1).AddDays(Days):yyyy M d} 0 F" & vbLf & String.Concat(Enumerable.Repeat("1" & vbLf, 12)) &
                   "1" & vbLf & "2020 6 1 0 1" & vbLf & String.Join(" ", Enumerable.Repeat("0", 16)) & vbLf
         For x As Integer = 0 To 6
             If x = 0 Then hnp &= "1" & vbLf & "Main" & vbLf & "Q" & vbLf & "R" & vbLf & "4 0 0 100 0.5 0.5" & vbLf
@@ -54,9 +53,7 @@ Public Class RunTests
                           "BMD_OUTPUT_NAMES: (ROUTE,HYD,QUAL,HEAT,ALGAE,QUALDA,HYDDA)" & vbLf & Outs & vbLf & "HOTSTART_FILE: NULL" & vbLf)
         If ProjectForm Is Nothing Then ProjectForm = New frmProject
         Assert.True(LoadPRJFile(F("river.prj")))
-        IO.File.AppendAllText("/tmp/runtrace.txt", "prj" & vbLf)
         Assert.True(LoadHNPFile(Project.HNPFile))
-        IO.File.AppendAllText("/tmp/runtrace.txt", "hnp" & vbLf)
     End Sub
 
     ''' <summary>
@@ -77,7 +74,6 @@ Public Class RunTests
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick,
             Sub()
-                IO.File.AppendAllText("/tmp/runtrace.txt", Now.ToString("HH:mm:ss.fff") & " " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & "/" & x.Visible)) & vbLf)
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                     If TypeOf f Is frmRunOptions AndAlso f.Tag Is Nothing Then
                         f.Tag = True
@@ -94,7 +90,6 @@ Public Class RunTests
                     ElseIf f IsNot ProjectForm AndAlso Not TypeOf f Is frmRunOptions Then
                         For Each fi In f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String) OrElse x.FieldType Is GetType(Exception))
                             Seen.AppendLine(fi.GetValue(f)?.ToString)
-                            IO.File.AppendAllText("/tmp/runtrace.txt", fi.GetValue(f)?.ToString & vbLf)
                         Next
                         f.Close()
                     End If
@@ -103,7 +98,6 @@ Public Class RunTests
         tmr.Start()
         Dialog.ShowDialog()
         tmr.Dispose()
-        IO.File.AppendAllText("/tmp/runtrace.txt", Seen.ToString)
         Return Seen.ToString
     End Function
 
@@ -145,8 +139,8 @@ Public Class RunTests
     <Fact>
     Public Sub HydrodynamicRun()
         OpenProject()
-        Dim Msgs = RunModel(enumRiv1Type.Riv1H)
-        Assert.Contains("Riv1H completed normally after 73 print steps.", Msgs)
+        Assert.Equal("", RunModel(enumRiv1Type.Riv1H))
+        Assert.Contains("73 print steps computed; completed normally.", File.ReadAllText(Path.Combine(Dir, "river-H.mes")))
         Dim BMD = OpenBMD("river-H.bmd")
         Assert.Equal(170, Value(BMD, "Flow", "M4"), 2)
         BMD.Close()
@@ -201,8 +195,8 @@ Public Class RunTests
     <Fact>
     Public Sub CancelStopsRun()
         OpenProject(Timestep:=1, Days:=60)
-        Dim Msgs = RunModel(enumRiv1Type.Riv1R, CancelRun:=True)
-        Assert.Contains("Routing was cancelled by the user", Msgs)
+        RunModel(enumRiv1Type.Riv1R, CancelRun:=True)
+        Assert.Contains(Routing.lstError, Function(m) m.StartsWith("Routing was cancelled by the user"))
         Dim BMD As New BMDUtil.clsBMD(Path.Combine(Dir, "river-R.bmd"), False)
         Assert.InRange(BMD.NumTimes, 1, 60 * 24)
         BMD.Close()

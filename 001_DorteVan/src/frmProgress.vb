@@ -107,9 +107,8 @@ Friend Class frmProgress
 
             'initialize graph
             With zgData
-                ' The graph stays hidden until the first update made while the Graphical tab is
-                ' selected.
-                .Visible = False
+                ' The graph is not hidden until the first update: on Mono a ZedGraph control
+                ' that starts hidden never paints once shown.
                 With .GraphPane
                     'xaxis
                     With .XAxis

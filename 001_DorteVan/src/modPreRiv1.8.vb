@@ -84,7 +84,7 @@ Partial Public Module modPreRiv1
                         ' Even in 2.1+ files the spin-up flag is optional, as a ninth item on the
                         ' date line.
                         If F.ItemCount >= 9 Then
-                            .PerformSpinUp = TF(F.GetItem())
+                            .PerformSpinUp = TF(CStr(F.GetItem()))
                         End If
                     End If
 

@@ -196,7 +196,7 @@ void Riv1Q_Initialize(int *prj, int *err)
     for (i = 0; i < 4; i++)
         if (P.txt[i]) { outname(name, P.qnp, ext[i]); txt[i] = fopen(name, "w"); }
     if (txt[0]) fprintf(txt[0], "Riv1Q 1.0.0 stand-in\nProject: %s\nWater quality input: %s\nFlows: %s\n", prjname, P.qnp, nhyd ? P.hyd : P.hnp);
-    if (txt[3]) fprintf(txt[3], "Date\tCBODu1 load in (lb/d)\tCBODu1 load out (lb/d)\n");
+    if (txt[3]) fprintf(txt[3], "Date\tLateral CBODu1 load (lb/d)\tOutflow CBODu1 load (lb/d)\n");
     now = t0;
     snprintf(activity, sizeof activity, "%s", datestr(now));
     *err = 0;
