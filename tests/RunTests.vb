@@ -51,7 +51,7 @@ Public Class RunTests
                           "TEXT_OUTPUT_OPTIONS: (MSG,ERR,TV,MBL)" & vbLf & "T T T T" & vbLf &
                           "BMD_OUTPUT_OPTIONS: (ROUTE,HYD,QUAL,HEAT,ALGAE,QUALDA,HYDDA)" & vbLf & "T T T T T T T" & vbLf &
                           "BMD_OUTPUT_NAMES: (ROUTE,HYD,QUAL,HEAT,ALGAE,QUALDA,HYDDA)" & vbLf & Outs & vbLf & "HOTSTART_FILE: NULL" & vbLf)
-        If ProjectForm Is Nothing Then ProjectForm = New frmProject
+        If ProjectForm Is Nothing OrElse ProjectForm.IsDisposed Then ProjectForm = New frmProject
         Assert.True(LoadPRJFile(F("river.prj")))
         Assert.True(LoadHNPFile(Project.HNPFile))
     End Sub

@@ -137,7 +137,7 @@ Friend Class clsRouting
                 CurrentActivity = "Writing BMD file..."
                 WriteBMD(Times, Results, Reaches)
             End If
-            If Not String.IsNullOrEmpty(HYDFilename) Then
+            If Not String.IsNullOrEmpty(HYDFilename) AndAlso Results.Count > 0 Then
                 CurrentActivity = "Writing HYD file..."
                 WriteHYD(Times, Results)
             End If
