@@ -2,14 +2,15 @@ Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
 Namespace DorteVan
-Module modExtensions
+Friend Module modExtensions
 
     ''' <summary>
-    ''' Sets a control's protected DoubleBuffered property, e.g. to stop a grid flickering.
+    ''' Turns double buffering of a control (a grid, say) on or off from outside it: Control.DoubleBuffered
+    ''' is Protected, so it is set through reflection.
     ''' </summary>
     <Extension()>
-    Friend Sub DoubleBuffered(ByVal ctl As Control, ByVal Value As Boolean)
-        GetType(Control).GetProperty("DoubleBuffered", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ctl, Value, Nothing)
+    Friend Sub DoubleBuffered(ByVal Ctl As Control, ByVal Setting As Boolean)
+        GetType(Control).GetProperty("DoubleBuffered", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Ctl, Setting, Nothing)
     End Sub
 
 End Module
