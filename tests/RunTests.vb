@@ -149,6 +149,24 @@ Public Class RunTests
     End Sub
 
     <Fact>
+    Public Sub HydrodynamicRunWritesWaspLinkage()
+        OpenProject(HydType:=enumHydType.Wasp)
+        Assert.Equal("", RunModel(enumRiv1Type.Riv1H))
+        Dim Hyd As New BMDUtil.clsDataSource(Path.Combine(Dir, "river.hyd"))
+        Assert.Equal({"M1", "M2", "M3", "M4", "T1", "T2", "T3"}, Hyd.SegmentNames)
+        Assert.Equal({"Volume", "Depth", "Velocity"}, Hyd.VarNames)
+        Assert.Equal(73, Hyd.NumTimes)
+        Assert.Equal(New Date(2020, 6, 1, 1, 0, 0), Hyd.Time(1))
+        Hyd.HydOption = BMDUtil.clsDataSource.enumHydOption.FlowPaths
+        ' Three paths down the main branch, two down the tributary, then its junction at M2.
+        Assert.Equal(6, Hyd.NumSegments)
+        Assert.Equal("From 7 to 2; Dir 1", Hyd.SegmentName(5))
+        Assert.Equal(170, Hyd.Conc(0, 2, 72), 2)
+        Assert.Equal(20, Hyd.Conc(0, 5, 72), 2)
+        Hyd.Close()
+    End Sub
+
+    <Fact>
     Public Sub WaterQualityRun()
         OpenProject(HydType:=0)
         Dim Msgs = RunModel(enumRiv1Type.Riv1Q)

@@ -43,6 +43,7 @@ Friend Class clsRouting
     Friend StartingDate As Date
     Friend BMDFilename As String = ""
     Friend HYDFilename As String = ""
+    Friend HYDType As enumHydType = enumHydType.DorteVan
     Friend ProjectFilename As String = ""
     Friend DoBackwater As Boolean = True
     Friend PrintAllXSects As Boolean
@@ -139,7 +140,7 @@ Friend Class clsRouting
             End If
             If Not String.IsNullOrEmpty(HYDFilename) AndAlso Results.Count > 0 Then
                 CurrentActivity = "Writing HYD file..."
-                WriteHYD(Times, Results)
+                If HYDType = enumHydType.Wasp Then WriteWaspHYD(Times, Results, Reaches) Else WriteHYD(Times, Results)
             End If
             CurrentActivity = If(IsCancelled, "Routing cancelled.", "Routing complete.")
             Progress = 100
@@ -268,6 +269,53 @@ Friend Class clsRouting
                         r(i) = Results(k)(x, Choose(i + 1, enumVariables.Outflow, enumVariables.Velocity, enumVariables.Depth, enumVariables.Area, enumVariables.Topwidth)).ToString(Globalization.CultureInfo.InvariantCulture)
                     Next
                     sw.WriteLine(String.Join(vbTab, r))
+                Next
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The WASP-type linkage file, in the layout hydrolink.dll reads: the cross sections as segments
+    ''' with volume, depth and velocity, flow paths from each cross section to the next one downstream
+    ''' with its outflow, and one moment per print time from a seed at the start of the run.
+    ''' </summary>
+    Private Sub WriteWaspHYD(Times As List(Of Date), Results As List(Of Single(,)), Reaches As List(Of clsBranch.clsReach))
+        Dim Paths As New List(Of Integer())
+        For x As Integer = 0 To Reaches.Count - 1
+            Dim br = Reaches(x).Branch, r As Integer = br.Reaches.IndexOf(Reaches(x))
+            Dim NextReach = If(r < br.Reaches.Count - 1, br.Reaches(r + 1), br.DSReach)
+            If NextReach IsNot Nothing Then Paths.Add({x, Reaches.IndexOf(NextReach)})
+        Next
+        Using bw As New IO.BinaryWriter(IO.File.Create(HYDFilename))
+            Dim WriteString = Sub(s As String)
+                                  bw.Write(CUInt(s.Length))
+                                  bw.Write(Text.Encoding.ASCII.GetBytes(s))
+                              End Sub
+            bw.Write(Text.Encoding.ASCII.GetBytes("HYDSTUB1"))
+            ' Creator (Riv1H), counts, layers, variable time step, ratio, descriptions, moments, seed
+            For Each w In {3, Reaches.Count, Paths.Count, 3, 1, 1, 1, 1, 1, Times.Count, StartingDate.Month, StartingDate.Day, StartingDate.Year, StartingDate.Hour, StartingDate.Minute, StartingDate.Second}
+                bw.Write(CUInt(w))
+            Next
+            bw.Write(CSng(PrintT)) : bw.Write(CSng(PrintT))
+            bw.Write(0UI) : WriteString("Riv1R")
+            For Each rch In Reaches
+                WriteString(rch.Name)
+            Next
+            For Each w In {0, 1, 2, 0}    'volume, depth, velocity; flow
+                bw.Write(CUInt(w))
+            Next
+            For Each p In Paths
+                bw.Write(CUInt(p(0) + 1)) : bw.Write(CUInt(p(1) + 1)) : bw.Write(1UI)
+            Next
+            For k As Integer = 0 To Times.Count - 1
+                bw.Write((Times(k) - StartingDate).TotalDays) : bw.Write(CSng(PrintT))
+                For Each v In {enumVariables.Volume, enumVariables.Depth, enumVariables.Velocity}
+                    For x As Integer = 0 To Reaches.Count - 1
+                        bw.Write(Results(k)(x, v))
+                    Next
+                Next
+                For Each p In Paths
+                    bw.Write(Results(k)(p(0), enumVariables.Outflow))
                 Next
             Next
         End Using

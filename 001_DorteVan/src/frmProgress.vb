@@ -739,6 +739,7 @@ Friend Class frmProgress
                 .BottomRiverMile = Hydro.MileAtBottom
                 If Project.RunOptions.BMDMainR Then .BMDFilename = Project.RunOptions.FileMainR
                 If Project.RunOptions.HydType Then .HYDFilename = Project.RunOptions.HydName
+                .HYDType = Project.RunOptions.HydType
                 .DoBackwater = Project.RunOptions.DoBackwater 'should fall year compression be modeled?
                 .MaxSubreachLength = Project.RunOptions.MaxSubreachLength  'max length of bottom branch of reach with downstream boundary in feet
                 .ReachTableSize = Project.RunOptions.NumTableEntries

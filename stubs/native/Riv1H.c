@@ -27,8 +27,7 @@ static void values(void)
 static void finish(const char *how)
 {
     int i, ok = bmd_close(&bmdh) & bmd_close(&bmdhda);
-    if (hydf) fclose(hydf);
-    hydf = NULL;
+    hyd_close();
     if (txt[0]) fprintf(txt[0], "%d print steps computed; %s.\n", steps, how);
     if (txt[1]) fprintf(txt[1], ok ? "No errors.\n" : "%s\n", errmsg);
     for (i = 0; i < 4; i++) if (txt[i]) fclose(txt[i]);

@@ -387,21 +387,65 @@ static void hydraulics(double t)
     }
 }
 
-/* ---- HYD linkage file: a header, then per time a date line and one line per cross section of
- *      flow, velocity, depth, area and top width. ---------------------------------------------- */
+/* ---- HYD linkage file. DorteVan type: a header, then per time a date line and one line per cross
+ *      section of flow, velocity, depth, area and top width. WASP type: the layout hydrolink.dll
+ *      reads (see hydrolink.c): cross sections as segments with volume, depth and velocity, flow
+ *      paths from each section to the next one downstream with its flow, one moment per print
+ *      step from a seed at the start of the run. ------------------------------------------------ */
 static FILE *hydf;
+static int hydwasp, hydnfp, hydmom, *hydfp;
 static void hyd_open(const char *path, const char *source)
 {
-    hydf = fopen(path, "w");
-    if (hydf) fprintf(hydf, "DorteVan HYD linkage file (%s)\n%d\n", source, H.nxs);
+    unsigned h[16] = {3, H.nxs, 0, 3, 1, 1, 1, 1, 1, 0}, n;
+    int i, j, k, y, m, d, off[NB];
+    double hr; float step = (float)(printstep(H.t0) * 3600);
+    hydwasp = P.hydtype == 2; hydnfp = hydmom = 0;
+    hydf = fopen(path, hydwasp ? "wb" : "w");
+    if (hydf && !hydwasp) fprintf(hydf, "DorteVan HYD linkage file (%s)\n%d\n", source, H.nxs);
+    if (!hydf || !hydwasp) return;
+    free(hydfp); hydfp = malloc(sizeof(int) * 2 * (H.nxs + 1));
+    for (i = k = 0; i < H.nbr; k += H.b[i++].nxs) off[i] = k;
+    for (i = 0; i < H.nbr; i++)
+        for (j = 0; j < H.b[i].nxs; j++) {
+            BRANCH *b = &H.b[i];
+            k = j + 1 < b->nxs ? off[i] + j + 1 : b->dsbr >= 0 ? off[b->dsbr] + (b->dsnode > 1 ? b->dsnode - 1 : 0) : -1;
+            if (k >= 0) { hydfp[2 * hydnfp] = off[i] + j; hydfp[2 * hydnfp++ + 1] = k; }
+        }
+    civil(H.t0, &y, &m, &d, &hr);
+    n = (unsigned)lround(hr * 3600);
+    h[2] = hydnfp; h[10] = m; h[11] = d; h[12] = y; h[13] = n / 3600; h[14] = n / 60 % 60; h[15] = n % 60;
+    fwrite("HYDSTUB1", 1, 8, hydf); fwrite(h, 4, 16, hydf); fwrite(&step, 4, 1, hydf); fwrite(&step, 4, 1, hydf);
+    n = (unsigned)strlen(source); k = 0;
+    fwrite(&k, 4, 1, hydf); fwrite(&n, 4, 1, hydf); fwrite(source, 1, n, hydf);
+    for (i = 0; i < H.nxs; i++) { n = (unsigned)strlen(X[i]->name); fwrite(&n, 4, 1, hydf); fwrite(X[i]->name, 1, n, hydf); }
+    for (i = 0; i < 4; i++) { n = i < 3 ? i : 0; fwrite(&n, 4, 1, hydf); }    /* volume, depth, velocity; flow */
+    for (i = 0; i < hydnfp; i++) { unsigned p[3] = {hydfp[2 * i] + 1, hydfp[2 * i + 1] + 1, 1}; fwrite(p, 4, 3, hydf); }
 }
 static void hyd_write(double t)
 {
     int i, y, m, d; double h;
     if (!hydf) return;
+    if (hydwasp) {
+        double days = t - H.t0;
+        float step = (float)(printstep(t) * 3600), v;
+        fwrite(&days, 8, 1, hydf); fwrite(&step, 4, 1, hydf);
+        for (i = 0; i < H.nxs; i++) { v = (float)(X[i]->a * X[i]->len); fwrite(&v, 4, 1, hydf); }
+        for (i = 0; i < H.nxs; i++) { v = (float)X[i]->h; fwrite(&v, 4, 1, hydf); }
+        for (i = 0; i < H.nxs; i++) { v = (float)X[i]->v; fwrite(&v, 4, 1, hydf); }
+        for (i = 0; i < hydnfp; i++) { v = (float)X[hydfp[2 * i]]->q; fwrite(&v, 4, 1, hydf); }
+        hydmom++;
+        return;
+    }
     civil(t, &y, &m, &d, &h);
     fprintf(hydf, "%d\t%d\t%d\t%.6f\n", y, m, d, h);
     for (i = 0; i < H.nxs; i++) fprintf(hydf, "%g\t%g\t%g\t%g\t%g\n", X[i]->q, X[i]->v, X[i]->h, X[i]->a, X[i]->w);
+}
+/* A WASP-type file takes its moment count (header word 10) once all are written. */
+static void hyd_close(void)
+{
+    if (hydf && hydwasp) { fseek(hydf, 8 + 4 * 9, SEEK_SET); fwrite(&hydmom, 4, 1, hydf); }
+    if (hydf) fclose(hydf);
+    hydf = NULL;
 }
 
 /* ---- BMD output: header, variable names and units, values [time][segment][variable], times,
