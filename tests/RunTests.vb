@@ -149,9 +149,9 @@ Public Class RunTests
     End Sub
 
     <Fact>
-    Public Sub HydrodynamicRunWritesWaspLinkage()
+    Public Sub HydrodynamicAndQualityRunWithWaspLinkage()
         OpenProject(HydType:=enumHydType.Wasp)
-        Assert.Equal("", RunModel(enumRiv1Type.Riv1H))
+        Assert.Contains("Riv1Q completed normally", RunModel(enumRiv1Type.Riv1HQ))
         Dim Hyd As New BMDUtil.clsDataSource(Path.Combine(Dir, "river.hyd"))
         Assert.Equal({"M1", "M2", "M3", "M4", "T1", "T2", "T3"}, Hyd.SegmentNames)
         Assert.Equal({"Volume", "Depth", "Velocity"}, Hyd.VarNames)
@@ -164,6 +164,11 @@ Public Class RunTests
         Assert.Equal(170, Hyd.Conc(0, 2, 72), 2)
         Assert.Equal(20, Hyd.Conc(0, 5, 72), 2)
         Hyd.Close()
+        ' Riv1Q took its flows from the linkage: the outlet's from velocity and volume.
+        Dim BMD = OpenBMD("river-Q.bmd")
+        Assert.Equal(170, Value(BMD, "Flow", "M4"), 1)
+        Assert.Equal(5 + 50 * 20 / 170, Value(BMD, "CBODu1", "M3"), 2)
+        BMD.Close()
     End Sub
 
     <Fact>

@@ -1,8 +1,8 @@
 /* Stand-in for Riv1Q.dll, the water-quality model engine (Mono maps Riv1Q.dll to libRiv1Q.so beside
  * DorteVan.exe). A plain model, not the real solver: Riv1Q_Initialize reads the project file it is
  * handed, the HNP and the QNP it names and, when the project names a linkage type, the HYD file
- * that Riv1H or the routing wrote (otherwise flows come from the HNP as in the Riv1H stand-in). Each
- * Riv1Q_Compute takes one QNP plot step: the constituents travel downstream, mixing with tributaries
+ * of that type that Riv1H or the routing wrote (otherwise flows come from the HNP as in the Riv1H
+ * stand-in). Each Riv1Q_Compute takes one QNP plot step: the constituents travel downstream, mixing with tributaries
  * and lateral inflows (QNP lateral concentrations); a section keeps its QNP initial condition until
  * water from the branch top has reached it. At the end it writes the Q, daily-average, heat and
  * nutrient BMDs and the text files (-Q.mes, -Q.err, -Q.out, -Q.mbl) the project switches on. */
@@ -86,11 +86,50 @@ bad:
     errcode = 1;
     return 0;
 }
+/* A WASP-type linkage file (hydrolink.c's layout) as the records read_hyd keeps: the segments are
+ * the cross sections in order; volume over length gives the area; a section's flow is that of the
+ * flow path leaving it, or velocity times area where none leaves (the outlet). */
+static int read_wasphyd(void)
+{
+    static const int slot[3] = {3, 2, 1};    /* volume, depth, velocity to area, depth, velocity */
+    FILE *f = fopen(P.hyd, "rb");
+    unsigned h[16], n, c, k, *typ = NULL, *fp = NULL;
+    char magic[8];
+    float hs[2], step, *fr = NULL;
+    double days, seed;
+    int i, ok;
+    if (!f) return fail("Unable to open HYD linkage file %s", P.hyd);
+    ok = fread(magic, 1, 8, f) == 8 && !memcmp(magic, "HYDSTUB1", 8) && fread(h, 4, 16, f) == 16
+        && h[1] == (unsigned)H.nxs && fread(hs, 4, 2, f) == 2;
+    for (c = 0; ok && c < h[8]; c++) ok = fread(&n, 4, 1, f) && fread(&n, 4, 1, f) && !fseek(f, n, SEEK_CUR);
+    for (c = 0; ok && c < h[1]; c++) ok = fread(&n, 4, 1, f) && !fseek(f, n, SEEK_CUR);
+    if (ok) {
+        typ = malloc(4 * (h[3] + h[4] + 1)); fp = malloc(12 * (h[2] + 1));
+        k = h[3] * h[1] + h[4] * h[2]; fr = malloc(4 * (k + 1));
+        ok = fread(typ, 4, h[3] + h[4], f) == h[3] + h[4] && fread(fp, 12, h[2], f) == h[2];
+        seed = jd(h[12], h[10], h[11], h[13] + h[14] / 60.0 + h[15] / 3600.0);
+        hydt = malloc(sizeof(double) * (h[9] + 1));
+        hydv = calloc((size_t)5 * H.nxs * (h[9] + 1), sizeof(double));
+        for (nhyd = 0; ok && nhyd < (int)h[9]; nhyd++) {
+            double *r = hydv + (size_t)nhyd * H.nxs * 5;
+            if (fread(&days, 8, 1, f) != 1 || fread(&step, 4, 1, f) != 1 || fread(fr, 4, k, f) != k) break;
+            hydt[nhyd] = seed + days;
+            for (c = 0; c < h[3]; c++) for (i = 0; typ[c] < 3 && i < H.nxs; i++) r[i * 5 + slot[typ[c]]] = fr[c * h[1] + i];
+            for (i = 0; i < H.nxs; i++) { r[i * 5 + 3] = X[i]->len > 0 ? r[i * 5 + 3] / X[i]->len : 0; r[i * 5] = r[i * 5 + 1] * r[i * 5 + 3]; }
+            for (c = 0; h[4] && c < h[2]; c++) if (fp[3 * c] >= 1 && fp[3 * c] <= (unsigned)H.nxs) r[(fp[3 * c] - 1) * 5] = fr[h[3] * h[1] + c];
+        }
+    }
+    fclose(f); free(typ); free(fp); free(fr);
+    if (!ok) return fail("HYD linkage file %s does not match the cross sections of the hydrodynamic input file.", P.hyd);
+    if (!nhyd) return fail("HYD linkage file %s holds no results.", P.hyd);
+    return 1;
+}
 static int read_hyd(void)
 {
     TXT t;
     int i, n, y, m, d;
     double h;
+    if (P.hydtype == 2) return read_wasphyd();
     if (!txt_read(&t, P.hyd)) return fail("Unable to open HYD linkage file %s", P.hyd);
     nextl(&t);
     if (atoi(nextl(&t)) != H.nxs) { txt_free(&t); return fail("HYD linkage file %s does not match the cross sections of the hydrodynamic input file.", P.hyd); }
