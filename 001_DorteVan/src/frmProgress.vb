@@ -107,9 +107,8 @@ Friend Class frmProgress
 
             'initialize graph
             With zgData
-                ' The graph stays hidden until the first update made while the Graphical tab is
-                ' selected.
-                .Visible = False
+                ' The graph is not hidden until the first update: on Mono a ZedGraph control
+                ' that starts hidden never paints once shown.
                 With .GraphPane
                     'xaxis
                     With .XAxis
@@ -740,6 +739,7 @@ Friend Class frmProgress
                 .BottomRiverMile = Hydro.MileAtBottom
                 If Project.RunOptions.BMDMainR Then .BMDFilename = Project.RunOptions.FileMainR
                 If Project.RunOptions.HydType Then .HYDFilename = Project.RunOptions.HydName
+                .HYDType = Project.RunOptions.HydType
                 .DoBackwater = Project.RunOptions.DoBackwater 'should fall year compression be modeled?
                 .MaxSubreachLength = Project.RunOptions.MaxSubreachLength  'max length of bottom branch of reach with downstream boundary in feet
                 .ReachTableSize = Project.RunOptions.NumTableEntries

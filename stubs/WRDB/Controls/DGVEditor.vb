@@ -153,7 +153,8 @@ Namespace Controls
                 AllowRowChange = AllowRowChanges
                 'a grid whose form supplies the values (CellValueNeeded) is virtual; its rows are the form's, so no new-row line
                 If FormSuppliesValues() Then .VirtualMode = True : .AllowUserToAddRows = False
-                If NumRows > 0 Then .Rows.Add(NumRows)
+                'a grid given its rows keeps that many (rows are inserted and appended from the menu); an empty one grows by its new-row line
+                If NumRows > 0 Then .Rows.Add(NumRows) : .AllowUserToAddRows = False
                 .AutoResizeColumnHeadersHeight()
             End With
             Rules.Clear()
