@@ -390,6 +390,7 @@ Public Class ProjectTests
         Main.mnuHelpAbout.PerformClick()
         Assert.StartsWith("DorteVan Version: 3.0.0.0", Versions)
         Assert.Contains("Riv1H Version:", Versions)
+        Assert.DoesNotContain("Unknown", Versions)
         Project.UpdateLocation = Folder
         Main.mnuHelpUpdates.PerformClick()
         Assert.StartsWith("No DorteVan versions were found", Shown.Last)
