@@ -345,6 +345,7 @@ Public Class ProjectTests
         Main.tbBuildLat.PerformClick()
         Assert.Contains(Shown, Function(t) t.StartsWith("This routine will build a new Auxiliary file"))
         Assert.Contains("DorteVan Auxiliary Input File Builder (Lat)", Shown)
+        Assert.DoesNotContain("DorteVan Error", Shown)
     End Sub
 
     <Fact>

@@ -90,7 +90,8 @@ Partial Friend Class frmAux
             If dgvEdit Is Nothing Then Exit Sub
             With dgvEdit
                 .DataGridView.SuspendLayout()
-                .DataGridView.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
+                'Mono sizes the row headers of a grid with no rows (a new file) to zero width, which it then refuses
+                If .DataGridView.RowCount > 0 Then .DataGridView.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
                 .DataGridView.AutoResizeColumn(0)
                 .AutoResizeColumnsEqual(1, .DataGridView.ColumnCount - 1, DataGridViewAutoSizeColumnMode.DisplayedCells, "")
                 .DataGridView.ResumeLayout()
