@@ -325,7 +325,7 @@ Friend Class clsRouting
     ''' A time series whose values are held between points (StairStep) or interpolated (Linear).
     ''' </summary>
     Friend Class InterpTimeSeries
-        Inherits Global.InterpTimeSeries
+        Inherits BMDUtil.InterpTimeSeries
 
         Friend Enum enumInterpOption
             StairStep
