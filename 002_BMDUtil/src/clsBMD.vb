@@ -1191,10 +1191,17 @@ Public Class clsBMD
     ''' <summary>
     ''' Rewrites the grid as one contiguous time series per variable and segment at locOptimized, so
     ''' DataOverTime can fetch a series with one seek. It reads the grid from disk and writes
-    ''' through _BW, which only the CreateFile path opens. That means it needs a created instance
-    ''' whose grid is already on disk; in RAM mode the grid reaches the disk only in Close.
+    ''' through _BW; an opened file is first reopened for writing. A created instance needs its
+    ''' grid already on disk; in RAM mode the grid reaches the disk only in Close.
     ''' </summary>
     Public Sub Optimize()
+
+        If Not _CreateFile Then
+            _File.Close()
+            _File = New FileStream(_FileName, FileMode.Open, FileAccess.ReadWrite, FileShare.Read, BufferSize_Large, FileOptions.RandomAccess)
+            _BR = New BinaryReader(_File, System.Text.Encoding.ASCII)
+            _BW = New BinaryWriter(_File, System.Text.Encoding.ASCII)
+        End If
 
         Dim gridSize_Bytes As Long
 
