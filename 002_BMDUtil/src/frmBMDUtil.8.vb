@@ -24,7 +24,7 @@ Partial Public Class frmBMDUtil
                 Exit Sub
             End If
             If cboHydOption.SelectedIndex = -1 Then cboHydOption.SelectedIndex = 0
-            OpenDta(Input)
+            If cboDta.Items.Contains(Input) Then cboDta.Text = Input Else OpenDta(Input)
 
             Dim Segments As New List(Of String)(Key("Segments").Split(","c))
             For i As Integer = 1 To CInt(Val(Key("NumSegments")))
@@ -51,6 +51,7 @@ Partial Public Class frmBMDUtil
         Catch ex As Exception
             If IsCommandLine Then Console.Error.WriteLine(ex.Message) Else frmError.ErrorMsg(, ex)
         Finally
+            UpdateStatus("")
             If IsCommandLine Then BeginInvoke(New MethodInvoker(AddressOf Close))
         End Try
     End Sub
