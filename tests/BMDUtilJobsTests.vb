@@ -276,4 +276,46 @@ Public Class BMDUtilJobsTests
         Assert.True(p.WaitForExit(60000))
         Assert.Equal({"Date_Time,Lower-Volume,Lower-Depth", Hour(0) & ",2000,2", Hour(1) & ",2001,3", Hour(2) & ",2002,4"}, Lines("hyd.csv"))
     End Sub
+    <Fact>
+    Public Sub UnoptimisedFileIsOptimisedOnOpenAndBrowsesAsBefore()
+        frm.OpenDta(WriteBmd("a.bmd", 5))
+        frm.Options.CheckOptimizationOnOpen = True : frm.Options.BMD_Optimization = True : frm.Options.SetProperties()
+        Dim b = WriteBmd("b.bmd", 3, 0, 3)
+        Answer(Sub(f) f.DialogResult = DialogResult.OK)
+        frm.OpenDta(b)
+        clsBMD.Optimization = False
+        Assert.Equal({"WRDB Warning"}, Dismissed)
+        Assert.Equal(b, frm.cboDta.Text)
+        Assert.Equal("File is Optimized: Yes", frm.tvInfo.Nodes(2).Text)
+        frm.TabControl1.SelectedIndex = 1
+        Pick({2}, {1}, 0, 2)
+        Dim Curve = frm.Zed.GraphPane.CurveList(0)
+        Assert.Equal({630.0, 633, 636}, Enumerable.Range(0, Curve.Points.Count).Select(Function(i) Curve.Points(i).Y))
+    End Sub
+
+    <Fact>
+    Public Sub RunBatchFromTheWindowUsesTheOpenInputAndClearsTheStatus()
+        Dim a = WriteBmd("a.bmd", 5)
+        frm.OpenDta(a)
+        File.WriteAllLines(Path.Combine(Folder, "j.BMDUtil"), {"[General]", "INPUT=" & a, "OUTPUT=" & Path.Combine(Folder, "j.csv")})
+        Answer(FileAs("j.BMDUtil"))
+        frm.mnuFileRunBatch.PerformClick()
+        Assert.Equal({a}, frm.cboDta.Items.Cast(Of String))
+        Assert.StartsWith("Selected ", frm.StatusText.Text)
+        Assert.Equal("Select All", frm.lnkSelectAll.Text)
+    End Sub
+
+    <Fact>
+    Public Sub VersionHistoryIsShippedWhereHelpLooksForIt()
+        Dim Dir = Path.GetDirectoryName(GetType(frmBMDUtil).Assembly.Location)
+        Assert.StartsWith("BMDUtil Version History", File.ReadAllText(Path.Combine(Dir, "Help", "VersionHistory.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsFolderIsNamedWithThePlainVersion()
+        'bmdutil.ini and the other settings sit under a folder named with the product version
+        For Each Program In {GetType(frmBMDUtil).Assembly, GetType(DorteVan.frmProject).Assembly}
+            Assert.Equal(Program.GetName.Version.ToString(3), Program.GetCustomAttribute(Of AssemblyInformationalVersionAttribute).InformationalVersion)
+        Next
+    End Sub
 End Class
