@@ -1198,7 +1198,12 @@ Public Class clsBMD
 
         If Not _CreateFile Then
             _File.Close()
-            _File = New FileStream(_FileName, FileMode.Open, FileAccess.ReadWrite, FileShare.Read, BufferSize_Large, FileOptions.RandomAccess)
+            Try
+                _File = New FileStream(_FileName, FileMode.Open, FileAccess.ReadWrite, FileShare.Read, BufferSize_Large, FileOptions.RandomAccess)
+            Catch
+                'another program has it open: it stays open for reading
+                IsFileOpen = False : Reopen() : Throw
+            End Try
             _BR = New BinaryReader(_File, System.Text.Encoding.ASCII)
             _BW = New BinaryWriter(_File, System.Text.Encoding.ASCII)
         End If

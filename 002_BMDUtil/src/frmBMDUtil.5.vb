@@ -372,6 +372,7 @@ Partial Public Class frmBMDUtil
                     Exit Sub
                 End If
 
+                cboDta.Items.Add(FileName)
                 'Otherwise register the progress handler for this dataset
                 AddHandler lstDta.Last.Progress, AddressOf ProgressHandler
 
@@ -379,7 +380,6 @@ Partial Public Class frmBMDUtil
                 lstDta.Last.HydOption = cboHydOption.SelectedIndex
                 ModCommon.WriteProgress(Me)
 
-                cboDta.Items.Add(FileName)
                 cboDta.Text = FileName
             Next
             If TabControl1.SelectedIndex <> 0 Then TabControl1.SelectedIndex = 0
