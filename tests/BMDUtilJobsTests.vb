@@ -294,6 +294,20 @@ Public Class BMDUtilJobsTests
     End Sub
 
     <Fact>
+    Public Sub FileThatFailsToOptimiseKeepsTheDatasetListInStep()
+        frm.Options.CheckOptimizationOnOpen = True : frm.Options.BMD_Optimization = True : frm.Options.SetProperties()
+        Dim b = WriteBmd("b.bmd", 3), c = WriteBmd("c.bmd", 4)
+        'another program reading b lets no one write it
+        Using Reader = File.Open(b, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Answer(Sub(f) f.DialogResult = DialogResult.OK)
+            frm.OpenDta(b)
+        End Using
+        clsBMD.Optimization = False
+        frm.OpenDta(c)
+        Assert.Equal("Filename: " & c, frm.tvInfo.Nodes(0).Text)
+    End Sub
+
+    <Fact>
     Public Sub RunBatchFromTheWindowUsesTheOpenInputAndClearsTheStatus()
         Dim a = WriteBmd("a.bmd", 5)
         frm.OpenDta(a)
