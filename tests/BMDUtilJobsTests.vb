@@ -279,12 +279,17 @@ Public Class BMDUtilJobsTests
     <Fact>
     Public Sub UnoptimisedFileIsOptimisedOnOpenAndBrowsesAsBefore()
         frm.OpenDta(WriteBmd("a.bmd", 5))
-        frm.Options.CheckOptimizationOnOpen = True : frm.Options.BMD_Optimization = True : frm.Options.SetProperties()
         Dim b = WriteBmd("b.bmd", 3, 0, 3)
-        Answer(Sub(f) f.DialogResult = DialogResult.OK)
-        frm.OpenDta(b)
+        Answer(Sub(f)
+                   CType(f, frmOptions).Options.CheckOptimizationOnOpen = True : CType(f, frmOptions).Options.BMD_Optimization = True
+                   CType(f, frmOptions).btnOK.PerformClick()
+               End Sub)
+        frm.mnuFileOptions.PerformClick()
+        'File > Open, then OK on the prompt to optimise
+        Answer(FileAs("b.bmd"), Sub(f) f.DialogResult = DialogResult.OK)
+        frm.mnuFileOpen.PerformClick()
         clsBMD.Optimization = False
-        Assert.Equal({"WRDB Warning"}, Dismissed)
+        Assert.Equal("WRDB Warning", Dismissed.Last)
         Assert.Equal(b, frm.cboDta.Text)
         Assert.Equal("File is Optimized: Yes", frm.tvInfo.Nodes(2).Text)
         frm.TabControl1.SelectedIndex = 1
