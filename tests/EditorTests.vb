@@ -454,6 +454,24 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>After an edit, OK asks whether to save; Yes closes the dialog and keeps the edit.</summary>
+    <Fact>
+    Public Sub ScaleFactorsDialogClosesOnTheSaveAnswer()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   UI.Reply(Sub(d As frmFactors)
+                                Edit(d.dgScale, 1, 1, "0.5")
+                                UI.Press(d, "OK")
+                            End Sub, "Yes", Sub(d As frmFactors) ' still open: dropping the edit lets Cancel close it
+                                                d.dgvScale.IsModified = False
+                                                UI.Press(d, "Cancel")
+                                            End Sub)
+                   f.mnuEditFactors.PerformClick()
+                   Assert.Single(UI.Seen, Function(s) s.StartsWith("Edit Factors"))
+                   Assert.Equal(0.5, CDbl(f.Aux.XSect(3).ScaleFactors(1)))
+               End Sub)
+    End Sub
+
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()

@@ -36,7 +36,6 @@ Friend Class frmFactors
             Else
                 DialogResult = System.Windows.Forms.DialogResult.Cancel
             End If
-            e.Cancel = True
         End If
     End Sub
 
