@@ -542,6 +542,21 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>Each section's last five steps are the file's last five (01:00 to 05:00).</summary>
+    <Fact>
+    Public Sub AuxPrintEndsEachSectionOnTheLastStep()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   Dim Printed As String = ""
+                   UI.Reply(Sub(d As Form)
+                                Printed = d.AccessibleDescription
+                                d.Close()
+                            End Sub)
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Equal(2, Printed.Split(vbLf).Count(Function(l) l = "01/01/20 05:00"))
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub AuxSaveAsThenSaveAndClose()
         UI.Run(Sub()

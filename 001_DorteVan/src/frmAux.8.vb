@@ -156,9 +156,9 @@ Partial Friend Class frmAux
                                     'Fill first and last 5 rows of data
                                     For iOtherRow As Integer = 0 To 4
                                         ' The tail rows count back from the end of the series.
-                                        ' With 100 time steps, they take indices 94 to 98. Fewer
-                                        ' than six time steps makes this index negative.
-                                        Dim iTSRowR As Integer = Aux.DateTime.Count - 5 - 1 + iOtherRow
+                                        ' With 100 time steps, they take indices 95 to 99. Fewer
+                                        ' than five time steps makes this index negative.
+                                        Dim iTSRowR As Integer = Aux.DateTime.Count - 5 + iOtherRow
                                         ' The "R" row holds the head of the series and the "L" row
                                         ' holds the tail.
                                         Dim iDGVRowR As Integer = arStartRow + 4 + iOtherRow
@@ -192,9 +192,9 @@ Partial Friend Class frmAux
                             Next
                         End With
 
-                        ' Trims the last two rows of the final 16-row block. Every earlier block
-                        ' keeps its blank spacer row.
-                        DGV.RowCount -= 2
+                        ' Trims the blank spacer row of the final 16-row block. Every earlier block
+                        ' keeps its own.
+                        DGV.RowCount -= 1
 
                         'Right align all columns
                         For iColIndex As Integer = 0 To DGV.ColumnCount - 1

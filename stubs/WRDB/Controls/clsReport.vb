@@ -295,6 +295,8 @@ Namespace Controls
         ''' </summary>
         Private Sub ShowPreview()
             Using frm As New Form With {.Text = "Print Preview", .Width = 850, .Height = 900, .StartPosition = FormStartPosition.CenterScreen}
+                'for screen readers: the report's text, a line per text or cell
+                frm.AccessibleDescription = String.Join(vbLf, From p In Pages, d In p Where d.Text IsNot Nothing Select d.Text)
                 Dim pic As New PictureBox With {.SizeMode = PictureBoxSizeMode.AutoSize}
                 Dim pnl As New Panel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = SystemColors.AppWorkspace}
                 Dim bar As New ToolStrip, lbl As New ToolStripLabel, Page As Integer = 0
