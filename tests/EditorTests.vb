@@ -472,6 +472,32 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>Import… at XS2 from a WRDB project's table (hourly flow and temperature at S1): a row per step.</summary>
+    <Fact>
+    Public Sub ImportFromAWRDBTableShowsEveryStep()
+        Dim DB As String = Path.Combine(Dir, "Rivers.sqlite")
+        Using Conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DB), Cmd = Conn.CreateCommand
+            Conn.Open()
+            Cmd.CommandText = "CREATE TABLE Obs (Station_ID TEXT, Date_Time DATETIME, PCode TEXT, Result REAL); INSERT INTO Obs VALUES " &
+                String.Join(",", Enumerable.Range(0, 7).Select(Function(h) $"('S1','2020-01-01 0{h}:00:00','FLOWCFS',{50 + h}),('S1','2020-01-01 0{h}:00:00','TEMP',{h})"))
+            Cmd.ExecuteNonQuery()
+        End Using
+        SaveSetting(REGAPP, "Water Quality Mapping", "Flow", "FLOWCFS") : SaveSetting(REGAPP, "Water Quality Mapping", "Temp", "TEMP")
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   UI.Reply("OK", Sub(d As WRDB.Graph.frmSelectTable)
+                                Dim Projects = UI.All(d).OfType(Of ComboBox).Single
+                                Projects.SelectedIndex = Projects.Items.Add(DB)
+                                UI.Press(d, "OK")
+                            End Sub, UI.Typed("S1"))
+                   f.btnImportXSect.PerformClick()
+                   Assert.Equal(55.0F, f.Aux.XSect(2).Result(0)(5))
+                   Assert.Equal(6, f.dgXSect.RowCount)
+               End Sub)
+    End Sub
+
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()

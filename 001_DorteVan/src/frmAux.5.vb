@@ -189,7 +189,7 @@ Partial Friend Class frmAux
                         Next ii
                     End If
                 Next i
-                dgXSect.RowCount = UBound(sglResults)
+                dgXSect.RowCount = UBound(sglResults) + 1
                 '   Force a redraw
 
                 .Modified = True
