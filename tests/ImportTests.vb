@@ -131,6 +131,31 @@ Public Class ImportTests
         Assert.Equal({11.0F, 11, 11, 12, 13}, Aux.XSect(2).Result(1))
     End Sub
 
+    ''' <summary>Data from 04:00: the steps before it take the typed value, the step at 04:00 its observation.</summary>
+    <Fact>
+    Public Sub StepOnTheFirstObservationTakesIt()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS", "01/01/2000 04:00" & vbTab & "7", "01/01/2000 10:00" & vbTab & "10"})
+        Dim Aux As clsAux = Build(WriteSpec(1, {"XS2", Data, "Gauge"}),
+                                  Function(f)
+                                      Dim p = TryCast(f, frmImportProblem)
+                                      If p Is Nothing Then Return False
+                                      p.txtNewValue.Text = "3"
+                                      p.optAction(3).Checked = True
+                                      Return Click(p.btnOKAll)
+                                  End Function)
+        Assert.Equal({3.0F, 3, 7, 8, 9}, Aux.XSect(2).Result(0))
+    End Sub
+
+    ''' <summary>Data up to 08:00, the model's end: no gap, the last step takes the last observation.</summary>
+    <Fact>
+    Public Sub StepOnTheLastObservationTakesIt()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "10" & vbTab & "5", "01/01/2000 08:00" & vbTab & "40" & vbTab & "9"})
+        Dim Aux As clsAux = Build(WriteSpec(1, {"XS2", Data, "Gauge"}))
+        Assert.Equal({10.0F, 17.5F, 25, 32.5F, 40}, Aux.XSect(2).Result(0))
+    End Sub
+
     <Fact>
     Public Sub StationWithNoDataTakesTheValueTypedInTheProblemDialog()
         Dim Shown As Integer = 0

@@ -422,9 +422,9 @@ Namespace DorteVan
                                 nToProcess = AllDate(0)
                             End If
 
-                            ' The comparison is inclusive, so a step falling exactly on the first
-                            ' observation gets the fill value rather than the observation.
-                            Do While CurrDate <= IIf(EndDate < nToProcess, EndDate, nToProcess)
+                            ' Only steps before the first observation are filled; a step falling
+                            ' exactly on it takes the observation.
+                            Do While CurrDate <= EndDate AndAlso (CurrDate < nToProcess OrElse AllDate.Count = 0)
                                 Interpolated(nInterpolated) = ValueToEcho
                                 nInterpolated += 1
                                 CurrDate = StartDate.AddHours(nInterpolated * Interval)
@@ -450,9 +450,15 @@ Namespace DorteVan
                         Do While AllDate(nFound) <= CurrDate
                             nFound += 1
                             ' CurrDate is at or past the last observation, so no upper bracket
-                            ' exists. A step equal to the last observation's date also takes the
-                            ' trailing fill value.
+                            ' exists. A step equal to the last observation's date takes its value;
+                            ' the trailing fill starts at the next step.
                             If nFound > AllValue.Count - 1 And AllValue.Count <> 0 Then
+                                If CurrDate = AllDate(nFound - 1) Then
+                                    Interpolated(nInterpolated) = AllValue(nFound - 1)
+                                    nInterpolated += 1
+                                    CurrDate = StartDate.AddHours(nInterpolated * Interval)
+                                    If CurrDate > EndDate Then Exit Sub
+                                End If
                                 With frmProblem
                                     .optAction(ProblemAction(2)).Checked = True
                                     .optAction(2).Enabled = True
