@@ -16,7 +16,7 @@ Public Class ImportTests
     ''' <summary>
     ''' A project with one branch of cross sections XS1 and XS2, and the builder for a LAT file.
     ''' </summary>
-    Private Function NewBuilder() As frmImport
+    Private Function NewBuilder(Optional Type As enumFileType = enumFileType.LATH) As frmImport
         InitializeConstants()
         Project.FileName = Path.Combine(Dir, "test.prj")
         Hydro.Initialize()
@@ -28,7 +28,7 @@ Public Class ImportTests
         HNPLoaded = True
         ProjectForm = Main
         Dim f As New frmImport
-        Assert.True(Guarded(Function() f.Initialize("", enumFileType.LATH)))
+        Assert.True(Guarded(Function() f.Initialize("", Type)))
         Return f
     End Function
 
@@ -80,10 +80,10 @@ Public Class ImportTests
     ''' Builds the LAT file from the spec (opened as File | Open does) and reads it back as the
     ''' auxiliary editor does.
     ''' </summary>
-    Private Function Build(Spec As String, Optional Answer As Func(Of Form, Boolean) = Nothing) As clsAux
-        Using f As frmImport = NewBuilder()
-            Dim Lat As String = Path.Combine(Dir, "test.lat")
-            Build = New clsAux(Lat, enumFileType.LATH)
+    Private Function Build(Spec As String, Optional Answer As Func(Of Form, Boolean) = Nothing, Optional Type As enumFileType = enumFileType.LATH) As clsAux
+        Using f As frmImport = NewBuilder(Type)
+            Dim Lat As String = Path.Combine(Dir, "test." & FileExtension(Type))
+            Build = New clsAux(Lat, Type)
             Dim Aux As clsAux = Build
             Assert.True(Guarded(Function()
                                     If f.LoadIMPFile(Spec) Then f.LoadForm()
@@ -154,6 +154,18 @@ Public Class ImportTests
         File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "10" & vbTab & "5", "01/01/2000 08:00" & vbTab & "40" & vbTab & "9"})
         Dim Aux As clsAux = Build(WriteSpec(1, {"XS2", Data, "Gauge"}))
         Assert.Equal({10.0F, 17.5F, 25, 32.5F, 40}, Aux.XSect(2).Result(0))
+    End Sub
+
+    ''' <summary>A BCF built with Water Depth chosen (the spec's last line) takes the station's depth, not its flow.</summary>
+    <Fact>
+    Public Sub WaterDepthBoundaryTakesTheDepth()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "DEPTH" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "299" & vbTab & "6" & vbTab & "20", "01/01/2000 08:00" & vbTab & "269" & vbTab & "6" & vbTab & "20"})
+        Dim Spec As String = WriteSpec(1, {"XS1", Data, "Gauge"})
+        File.AppendAllLines(Spec, {"1"})
+        Dim Aux As clsAux = Build(Spec, Function(f) f.Text = "Warning" AndAlso Click(UI.All(f).OfType(Of Button).Single), enumFileType.BCFH) ' no branch names this BCF
+        Assert.Equal(enumBCType.Depth, Aux.BCType)
+        Assert.Equal(Enumerable.Repeat(6.0F, 5), Aux.XSect(0).Result(0))
     End Sub
 
     <Fact>

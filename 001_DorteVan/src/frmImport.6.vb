@@ -99,7 +99,7 @@ Partial Friend Class frmImport
                             XS.Result(c).AddRange(New Single(NumSteps - 1) {})
                             Continue For
                         End If
-                        Dim ID As String = arConstituentID(c)
+                        Dim ID As String = arConstituentID(If(c = 0 And Aux.BCType = enumBCType.Depth, enumConstituent.Depth, c))
                         If FileType = enumFileType.MET Then
                             ID = arMeteorologicID(c)
                             If c = enumMeteorologic.Wet_Bulb Then ID = arMeteorologicID(Choose(cboTemperature.SelectedIndex + 1, enumMeteorologic.Wet_Bulb, enumMeteorologic.Dew_Point, enumMeteorologic.Rel_Hum))
