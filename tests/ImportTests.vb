@@ -185,6 +185,23 @@ Public Class ImportTests
         Assert.Equal(Enumerable.Repeat(7.0F, 5), Aux.XSect(1).Result(1))
     End Sub
 
+    ''' <summary>File | Print lists the header block (file name, dates, specification lines) once.</summary>
+    <Fact>
+    Public Sub PrintListsTheHeaderOnce()
+        Dim Printed As String = ""
+        Using f As frmImport = NewBuilder()
+            Guarded(Function()
+                        f.mnuFilePrint.PerformClick()
+                        Return True
+                    End Function, Function(d)
+                                      Printed = d.AccessibleDescription
+                                      d.Close()
+                                      Return True
+                                  End Function)
+        End Using
+        Assert.Single(Printed.Split(vbLf), "Filename:")
+    End Sub
+
     <Fact>
     Public Sub AddMappedRowsGivesARowPerStationOfACrossSection()
         File.WriteAllLines(Path.Combine(Dir, "xs2.csv"), {"Station_ID,Date_Time,PCode,Result", "XS2,01/01/2000,TEMP,1", "S7,01/01/2000,TEMP,1"})

@@ -10,9 +10,10 @@ Namespace Controls
 
     ''' <summary>
     ''' The report is laid out when it is printed, so grids added before their rows are filled print
-    ''' with those rows. In text, "\n" starts a new line, "\t" splits a line into left, centred and
-    ''' right parts, %d is the date and %p the page number. A repeated text box added before any other
-    ''' item heads every page; one added later is every page's footer.
+    ''' with those rows; a grid that is added again prints at each earlier addition as it was then.
+    ''' In text, "\n" starts a new line, "\t" splits a line into left, centred and right parts, %d is
+    ''' the date and %p the page number. A repeated text box added before any other item heads every
+    ''' page; one added later is every page's footer.
     ''' </summary>
     Public Class clsReport
 
@@ -30,7 +31,7 @@ Namespace Controls
         End Class
 
         Private Class GridItem
-            Public Grid As DataGridView, ScaleToFit As Boolean, NoHeadings As Boolean, Widths As Single()
+            Public Grid As DataGridView, Copy As DataGridView, ScaleToFit As Boolean, NoHeadings As Boolean, Widths As Single()
         End Class
 
         ''' <summary>A string at X, Y, or a line to X2, Y2 when Text is Nothing; in points.</summary>
@@ -76,7 +77,7 @@ Namespace Controls
         ''' Landscape turns the report's pages; ColumnWidths (inches) fix the widths of the first columns.
         ''' </summary>
         Public Sub AddDataGridView(Grid As DataGridView, Optional ScaleToFit As Boolean = True, Optional Landscape As Boolean = False, Optional NoHeadings As Boolean = False, Optional ColumnWidths As Single() = Nothing)
-            Items.Add(New GridItem With {.Grid = Grid, .ScaleToFit = ScaleToFit, .NoHeadings = NoHeadings, .Widths = ColumnWidths})
+            Items.Add(New GridItem With {.Grid = Grid, .Copy = Snapshot(Grid), .ScaleToFit = ScaleToFit, .NoHeadings = NoHeadings, .Widths = ColumnWidths})
             If Landscape Then ForceLandscape = True
         End Sub
 
@@ -155,8 +156,25 @@ Namespace Controls
             Next
         End Sub
 
+        ''' <summary>The grid as it is now: its styles, columns, rows and their values.</summary>
+        Private Shared Function Snapshot(Grid As DataGridView) As DataGridView
+            Dim s As New DataGridView With {.AllowUserToAddRows = False, .Font = Grid.Font, .ColumnHeadersVisible = Grid.ColumnHeadersVisible, .CellBorderStyle = Grid.CellBorderStyle,
+                .DefaultCellStyle = Grid.DefaultCellStyle.Clone, .RowsDefaultCellStyle = Grid.RowsDefaultCellStyle.Clone, .AlternatingRowsDefaultCellStyle = Grid.AlternatingRowsDefaultCellStyle.Clone}
+            For Each c As DataGridViewColumn In Grid.Columns
+                s.Columns.Add(CType(c.Clone, DataGridViewColumn))
+            Next
+            For Each r As DataGridViewRow In Grid.Rows
+                If r.IsNewRow Then Continue For
+                Dim i As Integer = s.Rows.Add(CType(r.Clone, DataGridViewRow))
+                For Each Cell As DataGridViewCell In r.Cells
+                    s(Cell.ColumnIndex, i).Value = Cell.Value
+                Next
+            Next
+            Return s
+        End Function
+
         Private Sub PutGrid(gi As GridItem)
-            Dim dgv As DataGridView = gi.Grid
+            Dim dgv As DataGridView = If(Items.Skip(Items.IndexOf(gi) + 1).OfType(Of GridItem).Any(Function(g) g.Grid Is gi.Grid), gi.Copy, gi.Grid)
             Dim Cols As List(Of DataGridViewColumn) = (From c As DataGridViewColumn In dgv.Columns Where c.Visible Order By c.DisplayIndex).ToList
             Dim Rows As List(Of DataGridViewRow) = (From r As DataGridViewRow In dgv.Rows Where r.Visible AndAlso Not r.IsNewRow).ToList
             If Cols.Count = 0 Then Exit Sub
