@@ -454,6 +454,50 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>After an edit, OK asks whether to save; Yes closes the dialog and keeps the edit.</summary>
+    <Fact>
+    Public Sub ScaleFactorsDialogClosesOnTheSaveAnswer()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   UI.Reply(Sub(d As frmFactors)
+                                Edit(d.dgScale, 1, 1, "0.5")
+                                UI.Press(d, "OK")
+                            End Sub, "Yes", Sub(d As frmFactors) ' still open: dropping the edit lets Cancel close it
+                                                d.dgvScale.IsModified = False
+                                                UI.Press(d, "Cancel")
+                                            End Sub)
+                   f.mnuEditFactors.PerformClick()
+                   Assert.Single(UI.Seen, Function(s) s.StartsWith("Edit Factors"))
+                   Assert.Equal(0.5, CDbl(f.Aux.XSect(3).ScaleFactors(1)))
+               End Sub)
+    End Sub
+
+    ''' <summary>Import… at XS2 from a WRDB project's table (hourly flow and temperature at S1): a row per step.</summary>
+    <Fact>
+    Public Sub ImportFromAWRDBTableShowsEveryStep()
+        Dim DB As String = Path.Combine(Dir, "Rivers.sqlite")
+        Using Conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DB), Cmd = Conn.CreateCommand
+            Conn.Open()
+            Cmd.CommandText = "CREATE TABLE Obs (Station_ID TEXT, Date_Time DATETIME, PCode TEXT, Result REAL); INSERT INTO Obs VALUES " &
+                String.Join(",", Enumerable.Range(0, 7).Select(Function(h) $"('S1','2020-01-01 0{h}:00:00','FLOWCFS',{50 + h}),('S1','2020-01-01 0{h}:00:00','TEMP',{h})"))
+            Cmd.ExecuteNonQuery()
+        End Using
+        SaveSetting(REGAPP, "Water Quality Mapping", "Flow", "FLOWCFS") : SaveSetting(REGAPP, "Water Quality Mapping", "Temp", "TEMP")
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   UI.Reply("OK", Sub(d As WRDB.Graph.frmSelectTable)
+                                Dim Projects = UI.All(d).OfType(Of ComboBox).Single
+                                Projects.SelectedIndex = Projects.Items.Add(DB)
+                                UI.Press(d, "OK")
+                            End Sub, UI.Typed("S1"))
+                   f.btnImportXSect.PerformClick()
+                   Assert.Equal(55.0F, f.Aux.XSect(2).Result(0)(5))
+                   Assert.Equal(6, f.dgXSect.RowCount)
+               End Sub)
+    End Sub
+
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()
@@ -521,6 +565,21 @@ Public Class EditorTests
                    UI.Reply(Sub(d) d.Close())
                    f.mnuFilePrint.PerformClick()
                    Assert.Contains(UI.Seen, Function(s) s.StartsWith("Print"))
+               End Sub)
+    End Sub
+
+    ''' <summary>Each section's last five steps are the file's last five (01:00 to 05:00).</summary>
+    <Fact>
+    Public Sub AuxPrintEndsEachSectionOnTheLastStep()
+        UI.Run(Sub()
+                   Dim f = Aux()
+                   Dim Printed As String = ""
+                   UI.Reply(Sub(d As Form)
+                                Printed = d.AccessibleDescription
+                                d.Close()
+                            End Sub)
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Equal(2, Printed.Split(vbLf).Count(Function(l) l = "01/01/20 05:00"))
                End Sub)
     End Sub
 

@@ -16,7 +16,7 @@ Public Class ImportTests
     ''' <summary>
     ''' A project with one branch of cross sections XS1 and XS2, and the builder for a LAT file.
     ''' </summary>
-    Private Function NewBuilder() As frmImport
+    Private Function NewBuilder(Optional Type As enumFileType = enumFileType.LATH) As frmImport
         InitializeConstants()
         Project.FileName = Path.Combine(Dir, "test.prj")
         Hydro.Initialize()
@@ -28,7 +28,7 @@ Public Class ImportTests
         HNPLoaded = True
         ProjectForm = Main
         Dim f As New frmImport
-        Assert.True(Guarded(Function() f.Initialize("", enumFileType.LATH)))
+        Assert.True(Guarded(Function() f.Initialize("", Type)))
         Return f
     End Function
 
@@ -80,10 +80,10 @@ Public Class ImportTests
     ''' Builds the LAT file from the spec (opened as File | Open does) and reads it back as the
     ''' auxiliary editor does.
     ''' </summary>
-    Private Function Build(Spec As String, Optional Answer As Func(Of Form, Boolean) = Nothing) As clsAux
-        Using f As frmImport = NewBuilder()
-            Dim Lat As String = Path.Combine(Dir, "test.lat")
-            Build = New clsAux(Lat, enumFileType.LATH)
+    Private Function Build(Spec As String, Optional Answer As Func(Of Form, Boolean) = Nothing, Optional Type As enumFileType = enumFileType.LATH) As clsAux
+        Using f As frmImport = NewBuilder(Type)
+            Dim Lat As String = Path.Combine(Dir, "test." & FileExtension(Type))
+            Build = New clsAux(Lat, Type)
             Dim Aux As clsAux = Build
             Assert.True(Guarded(Function()
                                     If f.LoadIMPFile(Spec) Then f.LoadForm()
@@ -131,6 +131,43 @@ Public Class ImportTests
         Assert.Equal({11.0F, 11, 11, 12, 13}, Aux.XSect(2).Result(1))
     End Sub
 
+    ''' <summary>Data from 04:00: the steps before it take the typed value, the step at 04:00 its observation.</summary>
+    <Fact>
+    Public Sub StepOnTheFirstObservationTakesIt()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS", "01/01/2000 04:00" & vbTab & "7", "01/01/2000 10:00" & vbTab & "10"})
+        Dim Aux As clsAux = Build(WriteSpec(1, {"XS2", Data, "Gauge"}),
+                                  Function(f)
+                                      Dim p = TryCast(f, frmImportProblem)
+                                      If p Is Nothing Then Return False
+                                      p.txtNewValue.Text = "3"
+                                      p.optAction(3).Checked = True
+                                      Return Click(p.btnOKAll)
+                                  End Function)
+        Assert.Equal({3.0F, 3, 7, 8, 9}, Aux.XSect(2).Result(0))
+    End Sub
+
+    ''' <summary>Data up to 08:00, the model's end: no gap, the last step takes the last observation.</summary>
+    <Fact>
+    Public Sub StepOnTheLastObservationTakesIt()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "10" & vbTab & "5", "01/01/2000 08:00" & vbTab & "40" & vbTab & "9"})
+        Dim Aux As clsAux = Build(WriteSpec(1, {"XS2", Data, "Gauge"}))
+        Assert.Equal({10.0F, 17.5F, 25, 32.5F, 40}, Aux.XSect(2).Result(0))
+    End Sub
+
+    ''' <summary>A BCF built with Water Depth chosen (the spec's last line) takes the station's depth, not its flow.</summary>
+    <Fact>
+    Public Sub WaterDepthBoundaryTakesTheDepth()
+        Dim Data As String = Path.Combine(Dir, "Gauge.out")
+        File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "DEPTH" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "299" & vbTab & "6" & vbTab & "20", "01/01/2000 08:00" & vbTab & "269" & vbTab & "6" & vbTab & "20"})
+        Dim Spec As String = WriteSpec(1, {"XS1", Data, "Gauge"})
+        File.AppendAllLines(Spec, {"1"})
+        Dim Aux As clsAux = Build(Spec, Function(f) f.Text = "Warning" AndAlso Click(UI.All(f).OfType(Of Button).Single), enumFileType.BCFH) ' no branch names this BCF
+        Assert.Equal(enumBCType.Depth, Aux.BCType)
+        Assert.Equal(Enumerable.Repeat(6.0F, 5), Aux.XSect(0).Result(0))
+    End Sub
+
     <Fact>
     Public Sub StationWithNoDataTakesTheValueTypedInTheProblemDialog()
         Dim Shown As Integer = 0
@@ -146,6 +183,23 @@ Public Class ImportTests
         Assert.Equal(1, Shown)
         Assert.Equal(Enumerable.Repeat(7.0F, 5), Aux.XSect(1).Result(0))
         Assert.Equal(Enumerable.Repeat(7.0F, 5), Aux.XSect(1).Result(1))
+    End Sub
+
+    ''' <summary>File | Print lists the header block (file name, dates, specification lines) once.</summary>
+    <Fact>
+    Public Sub PrintListsTheHeaderOnce()
+        Dim Printed As String = ""
+        Using f As frmImport = NewBuilder()
+            Guarded(Function()
+                        f.mnuFilePrint.PerformClick()
+                        Return True
+                    End Function, Function(d)
+                                      Printed = d.AccessibleDescription
+                                      d.Close()
+                                      Return True
+                                  End Function)
+        End Using
+        Assert.Single(Printed.Split(vbLf), "Filename:")
     End Sub
 
     <Fact>
