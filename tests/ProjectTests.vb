@@ -313,6 +313,17 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub DiagramDrawsAtEveryZoom()
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        'Setting the scroll bars' ranges raised their ValueChanged, and so a redraw, inside the one drawing
+        For Each Item As ToolStripMenuItem In {Main.mnuDiagramZoom300, Main.mnuDiagramZoom500, Main.mnuDiagramZoom1000}
+            Item.PerformClick()
+        Next
+        Assert.Equal({"Open"}, Shown)
+    End Sub
+
+    <Fact>
     Public Sub OtherFilesAreAddedDroppedViewedRemovedAndSaved()
         OpenProject()
         Dim Notes As String = InFolder("notes.txt")

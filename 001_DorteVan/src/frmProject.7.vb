@@ -216,8 +216,11 @@ Partial Friend Class frmProject
 
     Friend Sub DrawNetwork(ByVal picNetwork As PictureBox)
         'Draws the system layout diagram
+        Static InitG As Boolean = False
+        ' A redraw asked for while one runs (the scroll bars' ValueChanged as their ranges are set)
+        ' is left to the running one, whose Graphics is on bmpNetwork.
+        If InitG Then Exit Sub Else InitG = True
         Try
-            Static InitG As Boolean = False
             Dim g As Graphics = Nothing
             Dim Zoom As Single
             If Project.NumBranchesH = 0 Then
@@ -325,8 +328,6 @@ Partial Friend Class frmProject
                 .LargeChange = CInt((xmax - xmin) / 5)
                 .SmallChange = CInt(.LargeChange / 10)
                 .Visible = (.Minimum <> .Maximum) And Not mnuDiagramZoomAuto.Checked
-                ' Changing Value raises ValueChanged, whose handler calls DrawNetwork again before
-                ' this call returns.
                 If Not .Visible Then .Value = .Minimum
             End With
 
@@ -381,6 +382,8 @@ Partial Friend Class frmProject
             picNetwork.Image = slideBitmap
         Catch ex As Exception
             ErrorMsg("", ex)
+        Finally
+            InitG = False
         End Try
     End Sub
 
