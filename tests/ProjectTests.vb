@@ -324,6 +324,16 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub DiagramDrawsTheWithdrawals()
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        Dim Plain As Byte() = Picture()
+        Main.chkWithdrawals.Checked = True
+        Assert.True(Main.chkWithdrawals.Checked)
+        Assert.NotEqual(Plain, Picture())
+    End Sub
+
+    <Fact>
     Public Sub OtherFilesAreAddedDroppedViewedRemovedAndSaved()
         OpenProject()
         Dim Notes As String = InFolder("notes.txt")

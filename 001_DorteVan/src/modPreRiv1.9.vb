@@ -437,7 +437,7 @@ Partial Public Module modPreRiv1
             If HeaderOnly Then
               ' If only the header is desired, don't do this whole loop
               File.CloseFile()
-              Return False
+              Return True
             End If
 
             Do While Not File.EndOfFile
