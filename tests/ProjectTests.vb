@@ -289,6 +289,16 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub SelectExistingFileReplacesAFileWithNoBranch()
+        OpenProject()
+        File.Copy(InFolder("river.wit"), InFolder("other.wit"))
+        Typed.Enqueue(InFolder("other.wit"))
+        DropMenu(Main.btnWit)
+        Main.mnuOpenSelect.PerformClick()
+        Assert.Equal(InFolder("other.wit"), Main.txtWit.Text)
+    End Sub
+
+    <Fact>
     Public Sub DiagramZoomsCopiesSavesAndPrints()
         OpenProject()
         User = Sub(f) If f.Text = "Print" Then Press(f, "Cancel") Else Respond(f)

@@ -167,7 +167,7 @@ Partial Friend Class frmProject
         Dim IsList As Boolean = FileType = enumFileType.BCFH OrElse FileType = enumFileType.BCFQ OrElse FileType = enumFileType.MET
         Dim Ctl As Control = Controls.Find(IIf(IsList, "cbo", "txt") & GetFileTypeName(FileType), True)(0)
         If IsList AndAlso CType(Ctl, ComboBox).SelectedIndex = -1 Then Exit Sub
-        Dim BranchTag As String = IIf(Ctl.Text.Contains("<"), " <" & Ctl.Text.Split("<")(1), "")
+        Dim BranchTag As String = If(Ctl.Text.Contains("<"), " <" & Ctl.Text.Split("<")(1), "")
         FileBrowse(arFileFilter(FileType), Ctl)
         If BranchTag <> "" AndAlso Not Ctl.Text.Contains("<") Then
             With CType(Ctl, ComboBox)
