@@ -380,6 +380,19 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub OpeningInputFilesThatFailToLoadShowsOnlyTheirMessage()
+        OpenProject()
+        For Each Name As String In {"newer.hnp", "newer.qnp"}
+            File.WriteAllText(InFolder(Name), "DorteVan Version: 99" & vbCrLf)
+            Typed.Enqueue(InFolder(Name))
+        Next
+        Main.mnuFileOpenHnp.PerformClick()
+        Main.mnuFileOpenQnp.PerformClick()
+        Assert.Equal(5, Shown.Count)
+        Assert.All({Shown(2), Shown(4)}, Sub(t) Assert.StartsWith("The file was found to be created by a newer", t))
+    End Sub
+
+    <Fact>
     Public Sub OutputFilesAreLookedForBesideTheirInputFiles()
         OpenProject()
         Main.mnuFileOutputHnp.PerformClick()

@@ -171,7 +171,7 @@ Partial Public Module modPreRiv1
                         End If
 
                     End If
-                    HydroForm.Focus()
+                    HydroForm?.Focus()
 
                 Case enumFileType.QNP
 
@@ -180,7 +180,7 @@ Partial Public Module modPreRiv1
                         QualForm = New frmQual(FName)
                         QualForm.Show()
                     End If
-                    QualForm.Focus()
+                    QualForm?.Focus()
 
 
                 Case enumFileType.XSG
