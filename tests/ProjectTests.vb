@@ -426,6 +426,30 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub PreferencesRenameAndDeleteTheSelectedGroup()
+        OpenProject()
+        For Each Name As String In {"Upstream", "Downstream", "Spare"}
+            Typed.Enqueue(Name)
+        Next
+        User = Sub(f)
+                   If TypeOf f Is frmPreferences Then
+                       With CType(f, frmPreferences)
+                           .btnNew.PerformClick() : .btnRename.PerformClick()
+                           .btnNew.PerformClick() : .btnDelete.PerformClick()
+                           .btnOK.PerformClick()
+                       End With
+                   Else
+                       Respond(f)
+                   End If
+               End Sub
+        Main.mnuEditPrefs.PerformClick()
+        Dim Cfg As String = File.ReadAllText(InFolder("Default.cfg"))
+        Assert.Contains("Downstream", Cfg)
+        Assert.DoesNotContain("Upstream", Cfg)
+        Assert.DoesNotContain("Spare", Cfg)
+    End Sub
+
+    <Fact>
     Public Sub HelpAboutUpdatesAndWRDBSayWhatIsThere()
         Dim Versions As String = ""
         User = Sub(f)

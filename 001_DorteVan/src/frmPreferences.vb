@@ -359,9 +359,9 @@ Friend Class frmPreferences
         Dim Section As Integer = If(sender Is dgWaterQuality, 1, 2)
 
         ' In virtual mode every visible cell is read from the group named in cboConfig, keyed by
-        ' section and row index. The combo text must therefore always be an existing key in
-        ' dictConfiguration while the grids are showing.
-        e.Value = dictConfiguration(cboConfig.Text)(GetKey(Section, e.RowIndex)).PCode
+        ' section and row index. The cells are empty while no group is selected: the combo shows
+        ' none as the selected group is renamed or deleted.
+        If dictConfiguration.ContainsKey(cboConfig.Text) Then e.Value = dictConfiguration(cboConfig.Text)(GetKey(Section, e.RowIndex)).PCode
 
     End Sub
 
