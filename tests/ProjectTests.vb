@@ -453,13 +453,15 @@ Public Class ProjectTests
     Public Sub HelpAboutUpdatesAndWRDBSayWhatIsThere()
         Dim Versions As String = ""
         User = Sub(f)
-                   If TypeOf f Is frmAbout Then Versions = CType(f, frmAbout).lblVersion.Text & CType(f, frmAbout).lblVersionRiv1H.Text
+                   If TypeOf f Is frmAbout Then Versions = CType(f, frmAbout).lblVersion.Text & CType(f, frmAbout).lblVersionRiv1H.Text & CType(f, frmAbout).lblVersionRiv1Q.Text
                    Respond(f)
                End Sub
         Main.mnuHelpAbout.PerformClick()
         Assert.StartsWith("DorteVan Version: 3.0.0.0", Versions)
         Assert.Contains("Riv1H Version:", Versions)
         Assert.DoesNotContain("Unknown", Versions)
+        'The engines' build dates are those of their files beside the program
+        Assert.DoesNotContain("1601", Versions)
         Project.UpdateLocation = Folder
         Main.mnuHelpUpdates.PerformClick()
         Assert.StartsWith("No DorteVan versions were found", Shown.Last)
