@@ -98,6 +98,35 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub ProjectOptionsMetFileOpensInItsEditorWithNoWarning()
+        Dim Main As frmProject = FileNew(Sub(w)
+                                             w.optCreateProject.Checked = True
+                                             w.txtFileP.Text = Path.Combine(Dir, "met.prj")
+                                         End Sub)
+        Main.btnMet.PerformClick()
+        Assert.Single(Application.OpenForms.OfType(Of frmAux))
+        Application.OpenForms.OfType(Of frmAux).Single.Dispose()
+        Assert.Empty(Messages)
+        Main.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProjectOptionGivesANewQualityFileThePeriodOfTheExistingHydroFile()
+        FileNew(Sub(w)
+                    w.txtFileP.Text = Path.Combine(Dir, "river.prj")
+                    w.dtStartH.Value = New Date(2021, 3, 1) : w.dtEndH.Value = New Date(2021, 3, 4)
+                End Sub).Dispose()
+        Dim Main As frmProject = FileNew(Sub(w)
+                                             w.optCreateProject.Checked = True
+                                             w.txtFileP.Text = Path.Combine(Dir, "basin.prj")
+                                             w.txtFileH.Text = Path.Combine(Dir, "river.hnp")
+                                         End Sub)
+        Assert.True(LoadQNPFile(Project.QNPFile, False))
+        Assert.Equal({New Date(2021, 3, 1), New Date(2021, 3, 4)}, {Qual.StartDate, Qual.EndDate})
+        Main.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EmptyOptionWritesAProjectNamingNoFiles()
         Dim PRJ As String = Path.Combine(Dir, "empty.prj")
         Dim Main As frmProject = FileNew(Sub(w)

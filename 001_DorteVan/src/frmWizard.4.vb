@@ -158,8 +158,9 @@ Partial Friend Class frmWizard
 		If NewFile(enumWizFile.Hnp) Then
 			BuildHydro()
 			SaveHNPFile(F(enumWizFile.Hnp))
-		Else
-			LoadHNPFile(F(enumWizFile.Hnp), False)
+		ElseIf LoadHNPFile(F(enumWizFile.Hnp), False) AndAlso optCreateProject.Checked Then
+			'The project option has no water quality page: a new water quality file takes the hydrodynamic file's period
+			dtStartQ.Value = Hydro.StartDate : dtEndQ.Value = Hydro.EndDate
 		End If
 		If NewFile(enumWizFile.Xsg) Then
 			XSectLibrary.Initialize()
@@ -297,8 +298,8 @@ Partial Friend Class frmWizard
 					.BCType = IIf(index = enumWizFile.BcfD, enumBCType.Depth, enumBCType.Flow)
 					.XSect.Add(0, New clsXSectAux("Boundary", IIf(index = enumWizFile.BcfD, -1, 1)))
 				Case enumWizFile.Met
-					'Meteorology applies from the first cross section of branch 1 to its last
-					.NumConst = 6
+					'Meteorology applies from the first cross section of branch 1 to its last, with wet bulb temperatures
+					.NumConst = 6 : .DewPointOption = enumDewPoint.WetBulb
 					With Hydro.Branch(0)
 						Aux.XSect.Add(0, New clsXSectAux(.XSect(0).Name, 1))
 						Aux.XSect(0).NodeIntake = .NumXSects
