@@ -123,7 +123,7 @@ Partial Friend Class frmProject
         ' If the geometry import fails, the project stays in its just-initialized state.
         If Not ImportGeometry(False) Then Exit Sub
         Project.Description = Hydro.Description
-        Project.FileName = IO.Path.ChangeExtension(Hydro.FileName, ".prj")
+        Project.FileName = IO.Path.ChangeExtension(Project.HNPFile, ".prj")
         LoadForm() 'Basically this is to update the title bar
         Project.Modified = True
         ' VB string literals do not process escape sequences, so "\n" is replaced by hand.
