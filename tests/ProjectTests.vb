@@ -392,6 +392,50 @@ Public Class ProjectTests
         Assert.All({Shown(2), Shown(4)}, Sub(t) Assert.StartsWith("The file was found to be created by a newer", t))
     End Sub
 
+    ''' <summary>
+    ''' File > Import from HEC Model of a HEC-RAS geometry file of two reaches of three sections
+    ''' (river stations 23 to 21 and 13 to 11), prefix A.
+    ''' </summary>
+    Private Sub ImportHecRas()
+        Dim Lines As New List(Of String) From {"Geom Title=Basin"}
+        For Each Reach As Integer In {2, 1}
+            Lines.Add("River Reach=Basin           ," & Choose(Reach, "Lower", "Upper"))
+            For Station As Integer = Reach * 10 + 3 To Reach * 10 + 1 Step -1
+                Lines.AddRange({"Type RM Length L Ch R = 1 ," & Station & "     ,1000,1000,1000", "#Sta/Elev= 3", "       0     105      10     100      20     105"})
+            Next
+        Next
+        File.WriteAllLines(InFolder("basin.g01"), Lines)
+        For Each Name As String In {"basin.g01", "A", "basin.hnp", "basin.xsg"}
+            Typed.Enqueue(If(Name = "A", Name, InFolder(Name)))
+        Next
+        Main.mnuFileImport.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromHecModelWritesEveryReachToOneHnpNamedForTheProject()
+        OpenProject()
+        User = Sub(f) If Not TypeOf f Is frmHydro AndAlso Not TypeOf f Is frmXSect Then Respond(f)
+        ImportHecRas()
+        Assert.Equal(InFolder("basin.prj"), Project.FileName)
+        Assert.True(LoadHNPFile(InFolder("basin.hnp"), False))
+        Assert.Equal({"XSECT A-4", "XSECT A-5", "XSECT A-6"}, Hydro.Branch(1).XSect.Take(3).Select(Function(x) x.Name))
+        Assert.Equal({-1, -1}, {Hydro.Branch(0).DSBranch, Hydro.Branch(1).DSBranch})
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromHecModelStopsWhenItsHnpIsNotWritten()
+        OpenProject()
+        User = Sub(f)
+                   If TypeOf f Is frmHydro OrElse TypeOf f Is frmXSect Then Return
+                   If Buttons(f).Any(Function(b) b.Text.Replace("&", "") = "Yes") Then Press(f, "Yes") Else Respond(f)
+               End Sub
+        ImportHecRas()
+        'Appended to the model just imported, under the same prefix, the section names repeat
+        ImportHecRas()
+        Assert.StartsWith("Cross section 1 (XSECT A-1) in branch 3", Shown.Last)
+        Assert.Equal(InFolder("basin.xsg"), Typed.Single)
+    End Sub
+
     <Fact>
     Public Sub OutputFilesAreLookedForBesideTheirInputFiles()
         OpenProject()

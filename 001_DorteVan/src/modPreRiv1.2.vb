@@ -29,7 +29,7 @@ Partial Public Module modPreRiv1
         Dim NamesTruncated As Boolean
         Dim Line As String, BedElev As Double, NewLine As String, DefaultPrefix As String
         Dim XSGFileName As String, NamesInUse As List(Of String), IllegalJ As String
-        Dim XSectName As String, PrevXSectName As String, MaxElev As Double
+        Dim XSectName As String, PrevXSectName As String, MaxElev As Double, NumImported As Integer
 
         Try
             'Confirm that user is aware this could destroy existing data
@@ -181,7 +181,7 @@ Partial Public Module modPreRiv1
                                     .DSBCFile = ""
                                     .DSBoundaryType = enumBCType.Flow
                                     .DSBoundaryValue = 10.0#
-                                    .DSBranch = 0 'boundary
+                                    .DSBranch = -1 'boundary
                                     .DSXSectNode = 1 'downstream end
                                     .DSXSectName = ""
                                     .USBCFile = ""
@@ -206,8 +206,8 @@ Partial Public Module modPreRiv1
                                 ' This uses the most recent branch, so a River Reach record must
                                 ' come before the first section.
                                 With .Branch(.NumBranches - 1)
-                                    .NumXSects += 1
-                                    XSectName += "-" & CStr(.NumXSects)
+                                    .NumXSects += 1 : NumImported += 1
+                                    XSectName += "-" & CStr(NumImported)
                                     ' The array is grown when it is full, for example from 10000
                                     ' to 10500 slots.
                                     If .NumXSects > .XSect.Length - 1 Then ReDim Preserve .XSect(.XSect.Length + StepDim)
@@ -221,7 +221,7 @@ Partial Public Module modPreRiv1
                                         .Length = CSng(Val(Fields(3)))
                                         .LookupName = .Name.PadRight(8).Substring(0, 8).Trim()
                                         ' The Hydro name is "XSECT " plus the prefix and the
-                                        ' running count, for example "XSECT A-3".
+                                        ' running count over all reaches, for example "XSECT A-3".
                                         .Name = XSectName
                                     End With
                                 End With
@@ -669,7 +669,7 @@ Partial Public Module modPreRiv1
                 If FilePath = "" Then Return False
 
                 'Save Hydrodynamic Input to specified file
-                SaveHNPFile(FilePath, enumFileVersion.Version_2_1_3)
+                If Not SaveHNPFile(FilePath, enumFileVersion.Version_2_1_3) Then Return False
                 ' Hydro now holds this file, so editing the XSG below does not reload the project's old one.
                 HNPLoaded = True
 
