@@ -289,6 +289,16 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub SelectExistingFileReplacesAFileWithNoBranch()
+        OpenProject()
+        File.Copy(InFolder("river.wit"), InFolder("other.wit"))
+        Typed.Enqueue(InFolder("other.wit"))
+        DropMenu(Main.btnWit)
+        Main.mnuOpenSelect.PerformClick()
+        Assert.Equal(InFolder("other.wit"), Main.txtWit.Text)
+    End Sub
+
+    <Fact>
     Public Sub DiagramZoomsCopiesSavesAndPrints()
         OpenProject()
         User = Sub(f) If f.Text = "Print" Then Press(f, "Cancel") Else Respond(f)
@@ -310,6 +320,27 @@ Public Class ProjectTests
         End Using
         Main.mnuDiagramPrint.PerformClick()
         Assert.Equal({"Open", "Save Network Diagram", "Print"}, Shown)
+    End Sub
+
+    <Fact>
+    Public Sub DiagramDrawsAtEveryZoom()
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        'Setting the scroll bars' ranges raised their ValueChanged, and so a redraw, inside the one drawing
+        For Each Item As ToolStripMenuItem In {Main.mnuDiagramZoom300, Main.mnuDiagramZoom500, Main.mnuDiagramZoom1000}
+            Item.PerformClick()
+        Next
+        Assert.Equal({"Open"}, Shown)
+    End Sub
+
+    <Fact>
+    Public Sub DiagramDrawsTheWithdrawals()
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        Dim Plain As Byte() = Picture()
+        Main.chkWithdrawals.Checked = True
+        Assert.True(Main.chkWithdrawals.Checked)
+        Assert.NotEqual(Plain, Picture())
     End Sub
 
     <Fact>
@@ -349,6 +380,63 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub OpeningInputFilesThatFailToLoadShowsOnlyTheirMessage()
+        OpenProject()
+        For Each Name As String In {"newer.hnp", "newer.qnp"}
+            File.WriteAllText(InFolder(Name), "DorteVan Version: 99" & vbCrLf)
+            Typed.Enqueue(InFolder(Name))
+        Next
+        Main.mnuFileOpenHnp.PerformClick()
+        Main.mnuFileOpenQnp.PerformClick()
+        Assert.Equal(5, Shown.Count)
+        Assert.All({Shown(2), Shown(4)}, Sub(t) Assert.StartsWith("The file was found to be created by a newer", t))
+    End Sub
+
+    ''' <summary>
+    ''' File > Import from HEC Model of a HEC-RAS geometry file of two reaches of three sections
+    ''' (river stations 23 to 21 and 13 to 11), prefix A.
+    ''' </summary>
+    Private Sub ImportHecRas()
+        Dim Lines As New List(Of String) From {"Geom Title=Basin"}
+        For Each Reach As Integer In {2, 1}
+            Lines.Add("River Reach=Basin           ," & Choose(Reach, "Lower", "Upper"))
+            For Station As Integer = Reach * 10 + 3 To Reach * 10 + 1 Step -1
+                Lines.AddRange({"Type RM Length L Ch R = 1 ," & Station & "     ,1000,1000,1000", "#Sta/Elev= 3", "       0     105      10     100      20     105"})
+            Next
+        Next
+        File.WriteAllLines(InFolder("basin.g01"), Lines)
+        For Each Name As String In {"basin.g01", "A", "basin.hnp", "basin.xsg"}
+            Typed.Enqueue(If(Name = "A", Name, InFolder(Name)))
+        Next
+        Main.mnuFileImport.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromHecModelWritesEveryReachToOneHnpNamedForTheProject()
+        OpenProject()
+        User = Sub(f) If Not TypeOf f Is frmHydro AndAlso Not TypeOf f Is frmXSect Then Respond(f)
+        ImportHecRas()
+        Assert.Equal(InFolder("basin.prj"), Project.FileName)
+        Assert.True(LoadHNPFile(InFolder("basin.hnp"), False))
+        Assert.Equal({"XSECT A-4", "XSECT A-5", "XSECT A-6"}, Hydro.Branch(1).XSect.Take(3).Select(Function(x) x.Name))
+        Assert.Equal({-1, -1}, {Hydro.Branch(0).DSBranch, Hydro.Branch(1).DSBranch})
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromHecModelStopsWhenItsHnpIsNotWritten()
+        OpenProject()
+        User = Sub(f)
+                   If TypeOf f Is frmHydro OrElse TypeOf f Is frmXSect Then Return
+                   If Buttons(f).Any(Function(b) b.Text.Replace("&", "") = "Yes") Then Press(f, "Yes") Else Respond(f)
+               End Sub
+        ImportHecRas()
+        'Appended to the model just imported, under the same prefix, the section names repeat
+        ImportHecRas()
+        Assert.StartsWith("Cross section 1 (XSECT A-1) in branch 3", Shown.Last)
+        Assert.Equal(InFolder("basin.xsg"), Typed.Single)
+    End Sub
+
+    <Fact>
     Public Sub OutputFilesAreLookedForBesideTheirInputFiles()
         OpenProject()
         Main.mnuFileOutputHnp.PerformClick()
@@ -382,16 +470,42 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub PreferencesRenameAndDeleteTheSelectedGroup()
+        OpenProject()
+        For Each Name As String In {"Upstream", "Downstream", "Spare"}
+            Typed.Enqueue(Name)
+        Next
+        User = Sub(f)
+                   If TypeOf f Is frmPreferences Then
+                       With CType(f, frmPreferences)
+                           .btnNew.PerformClick() : .btnRename.PerformClick()
+                           .btnNew.PerformClick() : .btnDelete.PerformClick()
+                           .btnOK.PerformClick()
+                       End With
+                   Else
+                       Respond(f)
+                   End If
+               End Sub
+        Main.mnuEditPrefs.PerformClick()
+        Dim Cfg As String = File.ReadAllText(InFolder("Default.cfg"))
+        Assert.Contains("Downstream", Cfg)
+        Assert.DoesNotContain("Upstream", Cfg)
+        Assert.DoesNotContain("Spare", Cfg)
+    End Sub
+
+    <Fact>
     Public Sub HelpAboutUpdatesAndWRDBSayWhatIsThere()
         Dim Versions As String = ""
         User = Sub(f)
-                   If TypeOf f Is frmAbout Then Versions = CType(f, frmAbout).lblVersion.Text & CType(f, frmAbout).lblVersionRiv1H.Text
+                   If TypeOf f Is frmAbout Then Versions = CType(f, frmAbout).lblVersion.Text & CType(f, frmAbout).lblVersionRiv1H.Text & CType(f, frmAbout).lblVersionRiv1Q.Text
                    Respond(f)
                End Sub
         Main.mnuHelpAbout.PerformClick()
         Assert.StartsWith("DorteVan Version: 3.0.0.0", Versions)
         Assert.Contains("Riv1H Version:", Versions)
         Assert.DoesNotContain("Unknown", Versions)
+        'The engines' build dates are those of their files beside the program
+        Assert.DoesNotContain("1601", Versions)
         Project.UpdateLocation = Folder
         Main.mnuHelpUpdates.PerformClick()
         Assert.StartsWith("No DorteVan versions were found", Shown.Last)
