@@ -146,7 +146,7 @@ Public Class BMDUtilJobsTests
                End Sub)
         frm.mnuViewSummary.PerformClick()
         Assert.Contains(Row("Statistic", "a.bmd", "b.bmd"), Report)
-        Assert.Contains(Row("Mean:", "210.500", "631.500"), Report)
+        Assert.Contains(Row("Mean:", "211.000", "633.000"), Report)
         Assert.Contains(Row("Maximum Difference:", "424.000"), Report)
 
         frm.TabControl1.SelectedIndex = 1
@@ -171,9 +171,9 @@ Public Class BMDUtilJobsTests
                    rpt.Close()
                End Sub)
         frm.tbSummary.PerformClick()
-        Assert.Equal({"Summary Statistics", "Station: Seg3; Parameter: Temp", Row("Statistic", "a.bmd"), Row("Count:", "4"), Row("Mean:", "211.500")}, Report.Take(5))
+        Assert.Equal({"Summary Statistics", "Station: Seg3; Parameter: Temp", Row("Statistic", "a.bmd"), Row("Count:", "5"), Row("Mean:", "212.000")}, Report.Take(5))
         Assert.StartsWith("Version:1.0", Copied)
-        Assert.Contains("<td rowspan=""1"" colspan=""1"" style=""text-align:center;border:1px solid;"">211.500</td>", Copied)
+        Assert.Contains("<td rowspan=""1"" colspan=""1"" style=""text-align:center;border:1px solid;"">212.000</td>", Copied)
     End Sub
 
     <Fact>

@@ -216,3 +216,182 @@ Public Class BMDUtilTests
         Assert.Equal({"About BMDUtil"}, Dismissed)
     End Sub
 End Class
+
+''' <summary>
+''' The numbers BMDUtil reports and the files it writes: summary report, differences, extracts,
+''' merges, growing seasons and HYD flow-path constants.
+''' </summary>
+<Collection("BMDUtil window")>
+Public Class BMDUtilResultsTests
+    Inherits BMDUtilWindow
+
+    Private Sub Pick(Seg As Integer, Var As Integer, FromHour As Integer, ToHour As Integer)
+        frm.lstSegments.ClearSelected() : frm.lstSegments.SelectedIndex = Seg
+        frm.lstVariables.ClearSelected() : frm.lstVariables.SelectedIndex = Var
+        frm.dtStarting.Value = Start.AddHours(FromHour) : frm.dtEnding.Value = Start.AddHours(ToHour)
+    End Sub
+
+    Private Function Row(ParamArray Cells() As String) As String
+        Return String.Join(vbTab, Cells)
+    End Function
+
+    ''' <summary>
+    ''' The summary report of the selection, as its text lines.
+    ''' </summary>
+    Private Function Report() As String()
+        Dim Lines As String() = Nothing
+        OnDialog = Sub(f)
+                       CType(f, frmSummaryRpt).btnRefresh.PerformClick()
+                       Lines = CType(f, frmSummaryRpt).txtReport.Lines
+                       f.Close()
+                   End Sub
+        frm.tbSummary.PerformClick()
+        Return Lines
+    End Function
+
+    ''' <summary>
+    ''' Answers the save dialog with Name (filter 1 BMD, 2 BMD2), then the next window with Answer.
+    ''' </summary>
+    Private Sub SaveAs(Name As String, FilterIndex As Integer, Optional Answer As Action(Of Form) = Nothing)
+        Dim Steps As New Queue(Of Action(Of Form))({Sub(f)
+                                                        Dim dlg = f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                                                        Dim Field = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+                                                        CType(Field("fileTypeComboBox"), ComboBox).SelectedIndex = FilterIndex - 1
+                                                        CType(Field("fileNameComboBox"), ComboBox).Text = Path.Combine(Folder, Name)
+                                                        CType(Field("openSaveButton"), Button).PerformClick()
+                                                    End Sub, If(Answer, Sub(f) f.Close())})
+        OnDialog = Sub(f) If Steps.Count > 0 Then Steps.Dequeue()(f) Else f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Closes the open files and opens the written file Name.
+    ''' </summary>
+    Private Function Written(Name As String) As clsDataSource
+        frm.mnuFileCloseAll.PerformClick()
+        Return New clsDataSource(Path.Combine(Folder, Name))
+    End Function
+
+    ''' <summary>
+    ''' A DorteVan-like file: Seg1..Seg3 with Branch_Num s, River Mile 10 s and DO 5 at two hours.
+    ''' </summary>
+    Private Function WriteRiver() As String
+        Dim f = Path.Combine(Folder, "river.bmd"), bmd As New clsBMD(f, True, 1970, False, 2, 3, 3)
+        For s = 0 To 2 : bmd.SegmentName(s) = "Seg" & s + 1 : Next
+        bmd.VarName(0) = "Branch_Num" : bmd.VarName(1) = "River Mile" : bmd.VarName(2) = "DO"
+        For t = 0 To 1
+            bmd.Time(t) = Start.AddHours(t)
+            bmd.Conc(t, True) = New Single(,) {{1, 10, 5}, {2, 20, 5}, {3, 30, 5}}
+        Next
+        bmd.Close()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub SummaryCountsTheEndingTime()
+        frm.OpenDta(WriteBmd("a.bmd", 6))
+        Pick(2, 1, 0, 5)
+        Assert.Contains(Row("Count:", "6"), Report())
+    End Sub
+
+    <Fact>
+    Public Sub SummaryMedianIsThe50thPercentile()
+        frm.OpenDta(WriteBmd("a.bmd", 5))
+        Pick(2, 1, 0, 4)
+        Assert.Contains(Row("Median:", 212.0.ToString("N3")), Report())
+    End Sub
+
+    <Fact>
+    Public Sub SummaryMaximumDifferenceOfNegativeDifferences()
+        frm.OpenDta({WriteBmd("a.bmd", 3), WriteBmd("b.bmd", 3, 0, 0.5)})
+        frm.mnuViewDifferences.PerformClick()
+        Pick(2, 1, 0, 2)
+        Assert.Contains(Row("Maximum Difference:", (-105.0).ToString("N3")), Report())
+    End Sub
+
+    <Fact>
+    Public Sub SummaryComparisonUsesTheChosenDates()
+        frm.OpenDta({WriteBmd("a.bmd", 5), WriteBmd("b.bmd", 5, 0, 3)})
+        frm.mnuViewDifferences.PerformClick()
+        Pick(2, 1, 0, 1)
+        Assert.Contains(Row("Maximum Difference:", 422.0.ToString("N3")), Report())
+    End Sub
+
+    <Fact>
+    Public Sub DifferencesDatasetFindsTheLargestDifferenceOfEitherSign()
+        frm.OpenDta({WriteBmd("a.bmd", 3), WriteBmd("b.bmd", 3, 0, 0.5)})
+        frm.mnuViewDifferences.PerformClick()
+        Dim Deadline = Now.AddSeconds(20)
+        Do Until frm.tvInfo.Nodes.Count > 8 OrElse Now > Deadline : Application.DoEvents() : Loop
+        Assert.Equal($"Max. Difference:: {-106.0:N3} (Temp at Seg3)", frm.tvInfo.Nodes(8).Text)
+    End Sub
+
+    <Fact>
+    Public Sub CreatedBmdStoresTheMinimumOfItsData()
+        frm.OpenDta(WriteBmd("a.bmd", 3, 1))
+        Dim Vars = frm.tvInfo.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Variables: 2")
+        Assert.Equal($"DO (mg/L):  {1.0:E3} - {203.0:E3}", Vars.Nodes(0).Text)
+    End Sub
+
+    <Fact>
+    Public Sub ExtractToBmd2TakesBranchAndRiverMileOfEachOwnSegment()
+        frm.OpenDta(WriteRiver())
+        frm.lstSegments.SelectedIndex = 2
+        SaveAs("x.bmd2", 2)
+        frm.tbExtract.PerformClick()
+        Dim Meta = Written("x.bmd2").BMD2.SegmentMetaData(0)
+        Assert.Equal({"3", "30"}, {Meta("BRANCH"), Meta("RIVERMILE")})
+    End Sub
+
+    <Fact>
+    Public Sub ExtractToBmd2OfSomeVariablesLeavesBranchNumOut()
+        frm.OpenDta(WriteRiver())
+        frm.lstVariables.SetSelected(0, True) : frm.lstVariables.SetSelected(2, True)
+        SaveAs("x.bmd2", 2)
+        frm.tbExtract.PerformClick()
+        Assert.Equal({"DO"}, Written("x.bmd2").VarNames)
+        Assert.Empty(Dismissed)
+    End Sub
+
+    <Fact>
+    Public Sub DifferencesToBmd2FromTheSecondFileTakeTheFirstFilesTimes()
+        frm.OpenDta({WriteBmd("a.bmd", 3), WriteBmd("b.bmd", 3, 1)})
+        frm.cboDta.SelectedIndex = 1
+        SaveAs("d.bmd2", 2)
+        frm.mnuExtractDifferences.PerformClick()
+        Dim d = Written("d.bmd2")
+        Assert.Equal({Start.AddHours(1), Start.AddHours(2)}, {d.Time(0), d.Time(1)})
+    End Sub
+
+    <Fact>
+    Public Sub MergedWritesTheTimeWhereFilesMeetOnce()
+        frm.OpenDta({WriteBmd("a.bmd", 5), WriteBmd("b.bmd", 5, 4)})
+        SaveAs("m.bmd", 1, Sub(f)
+                               CType(f, frmMerge).dgMerge(1, 1).Value = Start.AddHours(4)
+                               CType(f, frmMerge).btnOK.PerformClick()
+                           End Sub)
+        frm.mnuExtractMerged.PerformClick()
+        Assert.Equal(9, Written("m.bmd").NumTimes)
+    End Sub
+
+    <Fact>
+    Public Sub GrowingSeasonIncludesItsLastDay()
+        Dim Season As New InterpTimeSeries
+        For d = 0 To 214 : Season.Add(New Date(2020, 4, 1).AddDays(d), 1) : Next
+        Assert.Equal(214, Season.Aggregate(New Date(2020, 4, 1), InterpTimeSeries.enumOperation.Sum, InterpTimeSeries.enumAggregate.Growing, 4, 1, 10, 31))
+    End Sub
+
+    <Fact>
+    Public Sub HydFlowPathsListTheirConstants()
+        Dim f = Path.Combine(Folder, "flow.hyd"), hl As New clsHydroLink
+        hl.Open(f, clsHydroLink.enumOpenMode.Write)
+        hl.NumSegments = 2 : hl.SegmentName(0) = "Upper" : hl.SegmentName(1) = "Lower"
+        hl.NumFlowPaths = 1 : hl.Flowpath(0) = New clsHydroLink.clsFlowPath With {.From_Seg = 1, .To_Seg = 2, .Direction = 1}
+        hl.NumFlowPathConsts = 2 : hl.FlowPathConstType(1) = clsHydroLink.enumFpConstType.Dispersion
+        hl.SeedMoment = Start : hl.HydTimeStep = 3600
+        hl.FlowInfo(0) = {5.0F} : hl.FlowInfo(1) = {0.5F} : hl.MomentComplete()
+        hl.Close()
+        frm.OpenDta(f)
+        frm.cboHydOption.SelectedIndex = 1
+        Assert.Equal({"Flow", "Dispersion"}, Items(frm.lstVariables))
+    End Sub
+End Class

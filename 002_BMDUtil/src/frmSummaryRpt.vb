@@ -358,18 +358,18 @@ Public Class frmSummaryRpt
                         If dta(idta) Is Nothing Then Exit For
                         Dim Vals As New List(Of Double)
                         With dta(idta)
-                            ' Both bounds are clamped to NumTimes, and the end index is exclusive.
+                            ' Both bounds are clamped to NumTimes, and the end index is inclusive.
                             ' For example, start index 10, end index 20 and NumTimes 15 read times
-                            ' 10 to 14. If the start is at or after the end, Vals stays empty.
+                            ' 10 to 14. If the start is after the end, Vals stays empty.
                             For i = Min(.NumTimes, .TimeIndex(BMDUtilForm.dtStarting.Value)) To Min(
-                                .NumTimes, .TimeIndex(BMDUtilForm.dtEnding.Value)) - 1
+                                .NumTimes - 1, .TimeIndex(BMDUtilForm.dtEnding.Value))
                                 Vals.Add(CDbl(.Conc(.VarIndex(Par), .SegmentIndex(seg), i)))
                             Next
                         End With
                         With Stats(idta)
 
                             ' Percentiles are filled by a separate CalcStats call. The report
-                            ' reads indices 0, 1, 10, 17 and 18 as the 5th, 10th, median, 90th and
+                            ' reads indices 0, 1, 9, 17 and 18 as the 5th, 10th, median, 90th and
                             ' 95th values, so the array layout CalcStats returns must keep those
                             ' positions.
                             CalcStats(Vals.ToArray, .Sum, .Mean, .StdDev, .Count, .Min, .Max, .ContainsNAN)
@@ -414,24 +414,23 @@ Public Class frmSummaryRpt
 
                     If IsComparison Then
                         'add comparison statistic
-                        Dim NumValues As Integer = Min(dta(0).NumTimes, dta(1).NumTimes)
+                        Dim NumValues As Integer = Max(0, Min(dta(0).TimeIndex(BMDUtilForm.dtEnding.Value) - dta(0).TimeIndex(BMDUtilForm.dtStarting.Value), dta(1).TimeIndex(BMDUtilForm.dtEnding.Value) - dta(1).TimeIndex(BMDUtilForm.dtStarting.Value)) + 1)
                         ' With NumValues 0 the second dimension has upper bound -1, and the loops
                         ' below do nothing.
                         Dim Vals(1, NumValues - 1) As Double
                         For idta = 0 To 1
                             For i = 0 To NumValues - 1
                                 With dta(idta)
-                                    Vals(idta, i) = .Conc(.VarIndex(Par), .SegmentIndex(seg), i)
+                                    Vals(idta, i) = .Conc(.VarIndex(Par), .SegmentIndex(seg), i + .TimeIndex(BMDUtilForm.dtStarting.Value))
                                 End With
                             Next
                         Next
 
                         With ErrorStats
-                            ' Both extremes start at 0, so MinError is never above 0 and MaxError
-                            ' never below 0. For example, differences 2 and 5 report a minimum of
-                            ' 0. Differences are second run minus first run.
-                            .MinError = 0
-                            .MaxError = 0
+                            ' Both extremes start past any value, so the first difference replaces
+                            ' them. Differences are second run minus first run.
+                            .MinError = Double.MaxValue
+                            .MaxError = Double.MinValue
                             For i = 0 To NumValues - 1
                                 .MinError = Min(.MinError, Vals(1, i) - Vals(0, i))
                                 .MaxError = Max(.MaxError, Vals(1, i) - Vals(0, i))
@@ -459,8 +458,8 @@ Public Class frmSummaryRpt
                                               Stats(0).Mean.ToString("N3"),
                                              Stats(1).Mean.ToString("N3"))
                             Report.AppendTableRow($"Median:",
-                                              Stats(0).Percentiles(10).ToString("N3"),
-                                             Stats(1).Percentiles(10).ToString("N3"))
+                                              Stats(0).Percentiles(9).ToString("N3"),
+                                             Stats(1).Percentiles(9).ToString("N3"))
                             Report.AppendTableRow($"Std Dev:",
                                               Stats(0).StdDev.ToString("N3"),
                                               Stats(1).StdDev.ToString("N3"))
@@ -499,7 +498,7 @@ Public Class frmSummaryRpt
                             Report.AppendTableRow($"Mean:",
                                               Stats(0).Mean.ToString("N3"))
                             Report.AppendTableRow($"Median:",
-                                              Stats(0).Percentiles(10).ToString("N3"))
+                                              Stats(0).Percentiles(9).ToString("N3"))
                             Report.AppendTableRow($"Std Dev:",
                                               Stats(0).StdDev.ToString("N3"))
                             Report.AppendTableRow($"Min:",
@@ -529,7 +528,7 @@ Public Class frmSummaryRpt
                         Report.AppendTableCell(seg)
                         Report.AppendTableCell(Stats(0).Mean.ToString("N3"))
                         If chkGeoMeans.Checked Then Report.AppendTableCell(MeanGeo(0).ToString("N3"))
-                        Report.AppendTableCell(Stats(0).Percentiles(10).ToString("N3"))
+                        Report.AppendTableCell(Stats(0).Percentiles(9).ToString("N3"))
                         Report.AppendTableCell(Stats(0).Percentiles(0).ToString("N3"))
                         Report.AppendTableCell(Stats(0).Percentiles(18).ToString("N3"))
                         If chkFlowWeighted.Checked Then
@@ -541,7 +540,7 @@ Public Class frmSummaryRpt
                         If IsComparison Then
                             Report.AppendTableCell(Stats(1).Mean.ToString("N3"))
                             If chkGeoMeans.Checked Then Report.AppendTableCell(MeanGeo(1).ToString("N3"))
-                            Report.AppendTableCell(Stats(1).Percentiles(10).ToString("N3"))
+                            Report.AppendTableCell(Stats(1).Percentiles(9).ToString("N3"))
                             Report.AppendTableCell(Stats(1).Percentiles(0).ToString("N3"))
                             Report.AppendTableCell(Stats(1).Percentiles(18).ToString("N3"))
                             If chkFlowWeighted.Checked Then
