@@ -76,9 +76,8 @@ Partial Public Class frmBMDUtil
                     .Nodes.Add(String.Format("Values: {0}", (Me.dta.NumSegments * Me.dta.NumVars * Me.dta.NumTimes).ToString("N0")))
 
                     If Me.lstDta.Count > 0 AndAlso Me.IsCalculated Then
-                        ' The maximum starts at 0, so only differences where the second file is
-                        ' larger are recorded. If none are found, intMaxVar stays -1 and the files
-                        ' are reported as identical.
+                        ' The difference of largest size is kept, with its sign. If none are found,
+                        ' intMaxVar stays -1 and the files are reported as identical.
                         Dim dblMax As Single = 0
                         Dim intMaxSeg As Integer = -1
                         Dim intMaxVar As Integer = -1
@@ -99,9 +98,9 @@ Partial Public Class frmBMDUtil
                                                                                        ' The unlocked test skips most values cheaply. The
                                                                                        ' test is repeated under the lock because another
                                                                                        ' thread may have raised the maximum in between.
-                                                                                       If sngDiff > dblMax Then
+                                                                                       If Math.Abs(sngDiff) > Math.Abs(dblMax) Then
                                                                                            SyncLock objLock
-                                                                                               If sngDiff > dblMax Then
+                                                                                               If Math.Abs(sngDiff) > Math.Abs(dblMax) Then
                                                                                                    dblMax = sngDiff
                                                                                                    intMaxSeg = i
                                                                                                    intMaxVar = k
