@@ -168,8 +168,7 @@ Public Class clsBMD
             ReDim _SegmentNames(5) 'in case we never know the # segments
           End If
           If .NumVars > 0 And .NumSegments > 0 Then
-            ReDim _MinOverVarSegs(.NumVars - 1, .NumSegments - 1)
-            ReDim _MaxOverVarSegs(.NumVars - 1, .NumSegments - 1)
+            ResetMinMax()
           End If
           If .NumTimes > 0 Then
             ReDim _Times(.NumTimes - 1)
