@@ -202,10 +202,10 @@ Partial Public Class frmBMDUtil
                     For i As Integer = 0 To CInt(NSegTot) - 1
                         .SegmentName(i) = lstDta(0).SegmentName(lstSegIndex.Item(i))
                         If lstDta(0).VarIndex("Branch_Num") <> -1 Then
-                            .SegmentMetaData(i, "BRANCH") = CStr(lstDta(0).Conc(dta.VarIndex("Branch_Num"), i, 0))
+                            .SegmentMetaData(i, "BRANCH") = CStr(lstDta(0).Conc(dta.VarIndex("Branch_Num"), lstSegIndex.Item(i), 0))
                         End If
                         If lstDta(0).VarIndex("River Mile") <> -1 Then
-                            .SegmentMetaData(i, "RIVERMILE") = CStr(lstDta(0).Conc(dta.VarIndex("River Mile"), i, 0))
+                            .SegmentMetaData(i, "RIVERMILE") = CStr(lstDta(0).Conc(dta.VarIndex("River Mile"), lstSegIndex.Item(i), 0))
                         End If
                     Next
                     For i As Integer = 0 To lstVarIndex.Count - 1
@@ -268,7 +268,7 @@ Partial Public Class frmBMDUtil
                                     dblOutput(v, j) -= dblConc2(CInt(lstSegIndex.Item(j)), CInt(lstVarIndex.Item(v)))
                                 Next
                             Next
-                            .SetNextFrame(dta.Time(i), dblOutput)
+                            .SetNextFrame(lstDta(0).Time(i), dblOutput)
 
                             ' Progress is counted in tenths of a percent and shown divided by 10.
                             ' For example, 5000 frames at offset 2500 gives 500, so the bar shows
@@ -411,6 +411,7 @@ Partial Public Class frmBMDUtil
             ElseIf TempFileName.ToUpper.EndsWith(".BMD2") Then
                 Dim newTime As New System.Diagnostics.Stopwatch
                 newTime.Start()
+                If NVarTot < dta.NumVars Then NVarTot -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
                 bmd2 = New clsBMD2(TempFileName, CInt(NSegTot), CInt(NVarTot), CInt(NTimesTot), dta.SeedDate, Options.BMD2_Optimization)
                 AddHandler bmd2.Progress, AddressOf ProgressHandler
                 With bmd2
@@ -454,10 +455,10 @@ Partial Public Class frmBMDUtil
                     For i As Integer = 0 To CInt(NSegTot) - 1
                         .SegmentName(i) = dta.SegmentName(lstSegIndex.Item(i))
                         If dta.VarIndex("Branch_Num") <> -1 Then
-                            .SegmentMetaData(i, "BRANCH") = CStr(dta.Conc(dta.VarIndex("Branch_Num"), i, 0))
+                            .SegmentMetaData(i, "BRANCH") = CStr(dta.Conc(dta.VarIndex("Branch_Num"), lstSegIndex.Item(i), 0))
                         End If
                         If dta.VarIndex("River Mile") <> -1 Then
-                            .SegmentMetaData(i, "RIVERMILE") = CStr(dta.Conc(dta.VarIndex("River Mile"), i, 0))
+                            .SegmentMetaData(i, "RIVERMILE") = CStr(dta.Conc(dta.VarIndex("River Mile"), lstSegIndex.Item(i), 0))
                         End If
                         If dta.DataType = clsDataSource.enumDataType.BMD2 Then
                             For Each xPair As KeyValuePair(Of String, String) In dta.BMD2.SegmentMetaData(lstSegIndex.Item(i))

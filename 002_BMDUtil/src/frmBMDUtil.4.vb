@@ -288,12 +288,13 @@ Partial Public Class frmBMDUtil
                     For i = 0 To dict.Count - 1
                         IDX = dict.ElementAt(i).Value
                         ' Each file starts at the date in its grid row and, except for the last
-                        ' file, ends at the index of the next row's start date. The last file runs
+                        ' file, ends at its last time before the next row's start date. The last file runs
                         ' to its final time step. TotalNumTimes sums the inclusive counts: ranges
                         ' 0..99 and 5..50 give 100 + 46 = 146, which sizes the output file.
                         StartIDXs(IDX) = CInt(lstDta(IDX).TimeIndex(CDate(frm.dgMerge(1, i).Value)))
                         EndIDXs(IDX) = CInt(lstDta(IDX).NumTimes - 1)
                         If i < dict.Count - 1 Then EndIDXs(IDX) = CInt(lstDta(IDX).TimeIndex(CDate(frm.dgMerge(1, i + 1).Value)))
+                        If i < dict.Count - 1 AndAlso lstDta(IDX).Time(EndIDXs(IDX)) >= CDate(frm.dgMerge(1, i + 1).Value) Then EndIDXs(IDX) -= 1
                         TotalNumTimes += EndIDXs(IDX) - StartIDXs(IDX) + 1
                     Next
 
@@ -381,6 +382,7 @@ Partial Public Class frmBMDUtil
                         bmd.Close()
                         bmd = Nothing
                     Else
+                        If numVariables < dta.NumVars Then numVariables -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
                         Dim bmd As New BMD2Net.clsBMD2(Filename, CInt(numSegments), CInt(numVariables),
                                                        TotalNumTimes, dta.SeedDate, Options.BMD2_Optimization)
                         Dim segidxs As List(Of Integer) = Nothing, varidxs As List(Of Integer) = Nothing
@@ -422,10 +424,10 @@ Partial Public Class frmBMDUtil
                                 For i = 0 To CInt(numSegments - 1)
                                     bmd.SegmentName(i) = dta.SegmentName(segidxs(i))
                                     If dta.VarIndex("Branch_Num") <> -1 Then
-                                        bmd.SegmentMetaData(i, "BRANCH") = CStr(dta.Conc(dta.VarIndex("Branch_Num"), i, 0))
+                                        bmd.SegmentMetaData(i, "BRANCH") = CStr(dta.Conc(dta.VarIndex("Branch_Num"), segidxs(i), 0))
                                     End If
                                     If dta.VarIndex("River Mile") <> -1 Then
-                                        bmd.SegmentMetaData(i, "RIVERMILE") = CStr(dta.Conc(dta.VarIndex("River Mile"), i, 0))
+                                        bmd.SegmentMetaData(i, "RIVERMILE") = CStr(dta.Conc(dta.VarIndex("River Mile"), segidxs(i), 0))
                                     End If
                                 Next
                                 For i = 0 To numVariables - 1
