@@ -89,7 +89,7 @@ Friend Class InterpTimeSeries
                 ' Both season ends fall in DL1's year; the next call starts from the same month
                 ' and day a year later.
                 DL1 = New Date(DL1.Year, Month1, Day1)
-                DL2 = New Date(DL1.Year, Month2, Day2)
+                DL2 = New Date(DL1.Year, Month2, Day2).AddDays(1)
         End Select
 
         ' DateLookup is ByRef and moves to the next period's start, so a caller can step through
