@@ -891,7 +891,12 @@ Public Class clsHydroLink
 
     Public Property FlowPathConstType(index As Integer) As enumFpConstType
         Get
-            Return index
+            Dim fpv As enumFpConstType = enumFpConstType.Flow
+            _hlgetfpconsttype(handle, index, fpv, errcode)
+            If errcode <> 0 Then
+                Throw New HydroLinkException
+            End If
+            Return fpv
         End Get
         Set(value As enumFpConstType)
             _hlsetfpconsttype(handle, index, value, errcode)
