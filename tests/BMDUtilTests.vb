@@ -335,7 +335,7 @@ Public Class BMDUtilResultsTests
     <Fact>
     Public Sub ExtractToBmd2TakesBranchAndRiverMileOfEachOwnSegment()
         frm.OpenDta(WriteRiver())
-        frm.lstSegments.SelectedIndex = 2
+        frm.lstSegments.ClearSelected() : frm.lstSegments.SelectedIndex = 2 : frm.lstVariables.ClearSelected()
         SaveAs("x.bmd2", 2)
         frm.tbExtract.PerformClick()
         Dim Meta = Written("x.bmd2").BMD2.SegmentMetaData(0)
@@ -349,7 +349,7 @@ Public Class BMDUtilResultsTests
         SaveAs("x.bmd2", 2)
         frm.tbExtract.PerformClick()
         Assert.Equal({"DO"}, Written("x.bmd2").VarNames)
-        Assert.Empty(Dismissed)
+        Assert.Equal({"Save As"}, Dismissed)
     End Sub
 
     <Fact>
