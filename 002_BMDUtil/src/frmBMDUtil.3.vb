@@ -170,6 +170,7 @@ Partial Public Class frmBMDUtil
                 Dim lEndIndex As Integer
                 lStartIndex = CInt(lstDta(0).TimeIndex(TimeStart))
                 lEndIndex = CInt(lstDta(0).TimeIndex(TimeEnd))
+                If NVarTot < lstDta(0).NumVars Then NVarTot -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
                 bmd2 = New clsBMD2(FileName, CInt(NSegTot), CInt(NVarTot), lEndIndex - lStartIndex + 1, lstDta(0).SeedDate, Options.BMD2_Optimization)
                 AddHandler bmd2.Progress, AddressOf ProgressHandler
                 With bmd2
