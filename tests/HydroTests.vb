@@ -290,4 +290,32 @@ Public Class HydroTests
         Assert.Equal({"A1 500 0", "A2 0 0"}, XSects(0))
     End Sub
 
+    <Fact>
+    Public Sub RowsTypedAfterASaveAreSavedToo()
+        Dim f As frmHydro = Open()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        Edit(f.dgXSect, 0, 0, "T1")
+        f.mnuFileSave.PerformClick()
+        Edit(f.dgXSect, 0, 1, "T2")
+        Edit(f.dgXSect, 2, 1, "50")
+        f.mnuFileSave.PerformClick()
+        Assert.Equal({"T1 0 0", "T2 50 0"}, XSects(1))
+        Assert.Contains("T2", File.ReadAllText(Hnp))
+    End Sub
+
+    <Fact>
+    Public Sub ASaveThatFailsWritesNothing()
+        Dim f As frmHydro = Open()
+        Dim Before As String = File.ReadAllText(Hnp)
+        f.txtDescriptionH.Text = "Edited river"
+        f.cboDSType.Text = "Rating Curve"
+        f.txtDSAngle.Text = ""
+        Reply("OK", "Close")
+        f.mnuFileSave.PerformClick()
+        Assert.Single(Seen, Function(s) s.Contains("Error Message"))
+        Seen.Clear()
+        Assert.Equal(Before, File.ReadAllText(Hnp))
+    End Sub
+
 End Class

@@ -100,7 +100,8 @@ Partial Friend Class frmHydro
                 End With
                 xsList.Sort()
 
-                'load the dgvXSect Cross Section combobox
+                'load the dgvXSect Cross Section combobox (on rows cleared first: Mono leaves the new-row line a cell short when a column is replaced beside rows the user added)
+                dgXSect.Rows.Clear()
                 If xsList.Count > 0 Then
                     dgvXSect.SetColumnFormat(DGVEditor.enumColumnTypes.Combobox, 1, xsList)
                 End If
@@ -161,7 +162,6 @@ Partial Friend Class frmHydro
                     dgXSect.Columns(i).HeaderCell.ToolTipText = ColName(i).Replace("\n", vbCr)
                 Next
 
-                dgXSect.Rows.Clear()
                 For i As Integer = 0 To .NumXSects - 1
                     With .XSect(i)
                         ' The check uses the trimmed length but cuts the untrimmed text; e.g. "

@@ -211,6 +211,7 @@ Partial Friend Class frmHydro
 
         Catch ex As Exception
             ErrorMsg("", ex)
+            SaveFailed = True
         End Try
 
     End Sub

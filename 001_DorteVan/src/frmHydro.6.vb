@@ -59,7 +59,9 @@ Partial Friend Class frmHydro
     ''' </summary>
     Friend Function FileSave(Optional ByVal SaveAs As Boolean = False) As Boolean
         Try
+            SaveFailed = False
             SaveForm()
+            If SaveFailed Then Return False
             Dim NewName As Boolean = SaveAs OrElse String.IsNullOrEmpty(FileName)
             If NewName Then
                 Dim fname As String = SaveFileName(If(String.IsNullOrEmpty(FileName), "", Path.GetDirectoryName(FileName)), arFileFilter(enumFileType.HNP), Nothing, "Save As", enumFileVersion.Version_2_1_3)

@@ -227,6 +227,8 @@ Partial Friend Class frmHydro
     ''' Starts as False on every new form instance, like AlreadyWarned.
     ''' </summary>
     Private RowsChanged As Boolean
+    ''' <summary>Set when storing a branch fails, so FileSave writes nothing.</summary>
+    Private SaveFailed As Boolean
     ''' <summary>
     ''' Holds Nothing until a List is created and assigned, so any Add, Count or indexing before
     ''' that raises NullReferenceException.
