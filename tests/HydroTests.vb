@@ -318,4 +318,21 @@ Public Class HydroTests
         Assert.Equal(Before, File.ReadAllText(Hnp))
     End Sub
 
+    <Fact>
+    Public Sub CombineKeepsTheUpstreamFileAndTakesTheDownstreamOne()
+        Dim f As frmHydro = Open()
+        f.dgXSect.CurrentCell = f.dgXSect(0, 2)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+        Dim Us As String = Path.Combine(Dir, "us.bcf"), Ds As String = Path.Combine(Dir, "ds.bcf")
+        f.cboBranchH.SelectedIndex = 0
+        f.txtUSBcfH.Text = Us
+        f.cboBranchH.SelectedIndex = 1
+        f.txtDSBcfH.Text = Ds
+        f.cboBranchH.SelectedIndex = 0
+        Reply("OK", "OK")
+        f.mnuBranchCombine.PerformClick()
+        Assert.Equal({Us, Ds}, {Project.BranchH(0).USBCFile, Project.BranchH(0).DSBCFile})
+    End Sub
+
 End Class

@@ -22,12 +22,12 @@ Partial Class frmHydro
 
             With Project
                 .Modified = True
+                .BranchH(i).DSBCFile = .BranchH(i + 1).DSBCFile
+                .BranchQ(i).DSBCFile = .BranchQ(i + 1).DSBCFile
                 For j = i + 1 To .NumBranchesH - 2
                     .BranchH(j) = .BranchH(j + 1)
                     .BranchQ(j) = .BranchQ(j + 1)
                 Next j
-                .BranchH(i).USBCFile = .BranchH(i + 1).USBCFile
-                .BranchQ(i).USBCFile = .BranchQ(i + 1).USBCFile
                 ' Hydro.NumBranches is still the old count here because Hydro is only decremented
                 ' further down, so this sets the project to one branch fewer. Moving this block
                 ' after the Hydro block would remove two branches.
