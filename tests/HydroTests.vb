@@ -335,4 +335,13 @@ Public Class HydroTests
         Assert.Equal({Us, Ds}, {Project.BranchH(0).USBCFile, Project.BranchH(0).DSBCFile})
     End Sub
 
+    <Fact>
+    Public Sub EndTimeKeepsItsMinutes()
+        Dim f As frmHydro = Open()
+        f.dtEndDateH.Value = New Date(2020, 1, 3, 18, 30, 0)
+        f.mnuFileSave.PerformClick()
+        f.Close()
+        Assert.Equal(New Date(2020, 1, 3, 18, 30, 0), Open().dtEndDateH.Value)
+    End Sub
+
 End Class

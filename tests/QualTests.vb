@@ -150,4 +150,15 @@ Public Class QualTests
         Assert.Equal("", Dawn.ErrorText)
     End Sub
 
+    <Fact>
+    Public Sub StartAndEndTimesKeepTheirMinutes()
+        Dim QNP As String = WriteQNP()
+        FileEdit(QNP, enumFileType.QNP)
+        QualForm.dtStartDateQ.Value = New Date(2000, 1, 1, 6, 30, 0)
+        QualForm.dtEndDateQ.Value = New Date(2000, 1, 31, 18, 30, 0)
+        QualForm.mnuFileSave.PerformClick()
+        Assert.True(LoadQNPFile(QNP, False))
+        Assert.Equal({New Date(2000, 1, 1, 6, 30, 0), New Date(2000, 1, 31, 18, 30, 0)}, {Qual.StartDate, Qual.EndDate})
+    End Sub
+
 End Class

@@ -69,7 +69,7 @@ Partial Module modPreRiv1
                 Next b
                 FileIO.WriteLine(.NumXSects, .NumBranches, .StartDate.Year, .StartDate.Month, .StartDate.Day, _
                                  .StartDate.TimeOfDay.TotalHours, .EndDate.Year, .EndDate.Month, .EndDate.Day, _
-                                 .EndDate.Hour, .JulianBase)
+                                 .EndDate.TimeOfDay.TotalHours, .JulianBase)
                 FileIO.WriteLine(.Beta, .GravityAccel, .MileAtBottom, .Theta, .Tolerance, TF(.AutoTimeStep), TF(.TimeSlicing), .TimeStepRatio, .MaxTimeStep, .SpinUpPeriod)
 
                 'Print hydro time steps

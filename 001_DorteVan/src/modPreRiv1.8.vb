@@ -427,7 +427,7 @@ Partial Public Module modPreRiv1
                 F.WriteLine(.Description.Replace(vbCr, "; ").Replace(vbLf, ""))
 
                 'line 2: start and end dates
-                F.Write(.StartDate.Year, .StartDate.Month, .StartDate.Day, .StartDate.Hour, .EndDate.Year, .EndDate.Month, .EndDate.Day, .EndDate.Hour)
+                F.Write(.StartDate.Year, .StartDate.Month, .StartDate.Day, .StartDate.TimeOfDay.TotalHours, .EndDate.Year, .EndDate.Month, .EndDate.Day, .EndDate.TimeOfDay.TotalHours)
 
                 ' The spin-up flag ends the date line only for 2.1+. Older versions just end the
                 ' line.
