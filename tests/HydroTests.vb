@@ -344,4 +344,46 @@ Public Class HydroTests
         Assert.Equal(New Date(2020, 1, 3, 18, 30, 0), Open().dtEndDateH.Value)
     End Sub
 
+    ''' <summary>Drops the split button's menu as a click on its arrow does.</summary>
+    Private Sub DropMenu(b As Button)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {New MouseEventArgs(MouseButtons.Left, 1, b.Width - 4, 4, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub ANewEmptyBcfIsSavedForItsBranchEnd()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtUSValue.Focus() : f.txtUSValue.Text = "0"
+        f.cboUSType.Focus()
+        Dim Bcf As String = Path.Combine(Dir, "us_new.bcf")
+        DropMenu(f.btnUSBcfH)
+        Reply(Typed(Bcf))
+        f.mnuOpenCreate.PerformClick()
+        AuxForm.mnuFileSave.PerformClick()
+        Assert.StartsWith("1" & vbTab, File.ReadAllLines(Bcf)(4))
+    End Sub
+
+    <Fact>
+    Public Sub ABcfMadeWithEditGoesInTheBranchBox()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtDSValue.Focus() : f.txtDSValue.Text = "0"
+        f.cboUSType.Focus()
+        Reply(Typed(Path.Combine(Dir, "ds_new.bcf")))
+        f.btnDSBcfH.PerformClick()
+        AuxForm.mnuFileSave.PerformClick()
+        Assert.Equal("ds_new.bcf", f.txtDSBcfH.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EditSpecifiedFileOnlyForTheBoxNamingOne()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtUSBcfH.Text = "us.bcf"
+        DropMenu(f.btnUSBcfH) : f.mnuOpen.Close()
+        Dim Us As Boolean = f.mnuOpenEdit.Enabled
+        DropMenu(f.btnDSBcfH) : f.mnuOpen.Close()
+        Assert.Equal({True, False}, {Us, f.mnuOpenEdit.Enabled})
+    End Sub
+
 End Class

@@ -271,8 +271,9 @@ Partial Class frmHydro
 
     Private Sub mnuOpen_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles mnuOpen.Opening
         'Set focus to current control and enable/disable file edit command
-        Controls.Find(mnuOpen.SourceControl.Name.Replace("btn", "txt"), True)(0).Focus()
-        mnuOpen.Items(0).Enabled = txtDSBcfH.Text.StartsWith("(")
+        Dim txt As Control = Controls.Find(mnuOpen.SourceControl.Name.Replace("btn", "txt"), True)(0)
+        txt.Focus()
+        mnuOpen.Items(0).Enabled = Not txt.Text.StartsWith("(")
     End Sub
 
     Private Sub dgResults_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgResults.CellValidating

@@ -289,9 +289,16 @@ Partial Friend Class frmHydro
     End Sub
 
     Private Sub btnBcfH_Click(sender As Object, e As EventArgs) Handles btnUSBcfH.Click, btnDSBcfH.Click
-        'Edit this branch's upstream or downstream boundary condition file (a new one if none is named)
+        'Edit this branch's upstream or downstream boundary condition file (a new one if none is named, named first as
+        'Create New Empty File does, so that the branch's box and the project take it)
         Dim Upstream As Boolean = sender Is btnUSBcfH
         Dim txt As TextBox = IIf(Upstream, txtUSBcfH, txtDSBcfH)
+        If txt.Text.StartsWith("(") Then
+            Dim fname As String = SaveFileName(If(String.IsNullOrEmpty(FileName), "", Path.GetDirectoryName(FileName)), arFileFilter(enumFileType.BCFH), Nothing, "Save As", enumFileVersion.Version_2_1_3)
+            If fname = "" Then Exit Sub
+            txt.Text = GetShortFileName(fname)
+            SaveForm()
+        End If
         FileEdit(GetLongFilename(IIf(txt.Text.StartsWith("("), "", txt.Text)), enumFileType.BCFH, cboBranchH.SelectedIndex + 1, IIf(Upstream, 1, 0),
                  CInt(Choose(CType(IIf(Upstream, cboUSType, cboDSType), ComboBox).SelectedIndex + 1, enumBCType.Flow, enumBCType.Depth, enumBCType.Rating_Curve, enumBCType.Rating_Table)))
     End Sub

@@ -357,7 +357,7 @@ Partial Public Module modPreRiv1
             If Not String.IsNullOrEmpty(Project.FileName) Then
                 ' If the project folder does not exist, the relative name is returned unresolved.
                 If My.Computer.FileSystem.DirectoryExists(Path.GetDirectoryName(Project.FileName)) Then
-                    Return Path.GetDirectoryName(Project.FileName) & "\" & Filename
+                    Return Path.Combine(Path.GetDirectoryName(Project.FileName), Filename)
                 End If
             End If
         End If
