@@ -386,4 +386,14 @@ Public Class HydroTests
         Assert.Equal({True, False}, {Us, f.mnuOpenEdit.Enabled})
     End Sub
 
+    <Fact>
+    Public Sub ACreatedQnpIsSavedUnderTheNameGiven()
+        Open()
+        Prj.mnuFileCreateQnp.PerformClick()
+        Dim Qnp As String = Path.Combine(Dir, "new.qnp")
+        Reply(Typed(Qnp))
+        QualForm.mnuFileSave.PerformClick()
+        Assert.True(File.Exists(Qnp))
+    End Sub
+
 End Class

@@ -161,4 +161,10 @@ Public Class QualTests
         Assert.Equal({New Date(2000, 1, 1, 6, 30, 0), New Date(2000, 1, 31, 18, 30, 0)}, {Qual.StartDate, Qual.EndDate})
     End Sub
 
+    <Fact>
+    Public Sub TheGeneralTabNamesHeatLoads()
+        FileEdit(WriteQNP(), enumFileType.QNP)
+        Assert.Equal("&Heat Loads (.pow):", QualForm.lnkPow.Text)
+    End Sub
+
 End Class

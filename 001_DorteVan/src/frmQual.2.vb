@@ -110,7 +110,7 @@ Partial Friend Class frmQual
                 dg.Rows.Add("Simulation End Date:", .EndDate.ToString("MM/dd/yy HH:mm"))
                 dg.Rows.Add("Perform Spin-up:", IIf(.PerformSpinUp, "Yes", "No"))
                 dg.Rows.Add("Lateral Inflow File:", .LatFile)
-                dg.Rows.Add("Head Load File:", .PowFile)
+                dg.Rows.Add("Heat Load File:", .PowFile)
                 For i As Integer = 0 To .NumMetFiles - 1
                     dg.Rows.Add("Meteorologic File:", .MetFile(i))
                 Next

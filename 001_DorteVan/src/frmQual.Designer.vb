@@ -239,7 +239,7 @@ Partial Class frmQual
         Place(Me.TableLayoutPanel4, Me.lnkLatQ, 0, 0, "&Lateral Inflows (.lat):")
         Place(Me.TableLayoutPanel4, Me.txtLatQ, 1, 0)
         Place(Me.TableLayoutPanel4, Me.btnLatQ, 2, 0)
-        Place(Me.TableLayoutPanel4, Me.lnkPow, 0, 1, "&Head Loads (.pow):")
+        Place(Me.TableLayoutPanel4, Me.lnkPow, 0, 1, "&Heat Loads (.pow):")
         Place(Me.TableLayoutPanel4, Me.txtPow, 1, 1)
         Place(Me.TableLayoutPanel4, Me.btnPow, 2, 1)
         Place(Me.TableLayoutPanel4, Me.lnkMet, 0, 2, "&Meteorology (.met):")

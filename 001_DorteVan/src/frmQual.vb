@@ -555,7 +555,7 @@ Partial Friend Class frmQual
             If Not SaveForm() Then Return False
             Dim Version As enumFileVersion = enumFileVersion.Version_2_1_3
             If SaveAs OrElse String.IsNullOrEmpty(FileName) Then
-                Dim fname As String = SaveFileName(IIf(String.IsNullOrEmpty(FileName), "", IO.Path.GetDirectoryName(FileName)), arFileFilter(enumFileType.QNP), Nothing, "Save As", Version)
+                Dim fname As String = SaveFileName(If(String.IsNullOrEmpty(FileName), "", IO.Path.GetDirectoryName(FileName)), arFileFilter(enumFileType.QNP), Nothing, "Save As", Version)
                 If String.IsNullOrEmpty(fname) Then Return False
                 FileName = fname
                 Text = "Water Quality Input File - " & GetShortFileName(FileName)
