@@ -396,4 +396,15 @@ Public Class HydroTests
         Assert.True(File.Exists(Qnp))
     End Sub
 
+    <Fact>
+    Public Sub ABranchOfFormulaSectionsShowsAnEmptyList()
+        Open()
+        Dim Xsg As String = Path.Combine(Dir, "lib.xsg")
+        Write(Xsg, "DorteVan Version: 2.1.3", "", "", "", "1", "LIB1" & vbTab & "Library one" & vbTab & "100", "3", "5 0", "0 10", "5 20")
+        Reply(Typed(Xsg))
+        Prj.mnuFileOpenXsg.PerformClick()
+        XSectForm.cboDisplay.SelectedIndex = 1
+        Assert.Equal(0, XSectForm.cboXSect.Items.Count)
+    End Sub
+
 End Class

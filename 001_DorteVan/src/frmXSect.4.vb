@@ -275,6 +275,8 @@ CancelFilter:
                 cboXSect.Sorted = False
                 With Hydro.Branch(cboDisplay.SelectedIndex - 1)
                     For i As Integer = 0 To .NumXSects - 1
+                        'a section that uses formulas (lookup NONE) has none in the library
+                        If XSectIndex(.XSect(i).LookupName) = -1 Then Continue For
                         With XSectLibrary.XSects(XSectIndex(.XSect(i).LookupName))
                             cboXSect.Items.Add(.Name & " - " & .Description)
                             .ConvertDepths(XSectGeomType.enumConvertOption.DepthToElev)
@@ -282,8 +284,8 @@ CancelFilter:
                     Next i
                 End With
             End If
-            ' Selects the first item, or none when the library has no sections.
-            cboXSect.SelectedIndex = CInt(IIf(.XSects.Count = 0, -1, 0))
+            ' Selects the first item, or none when the list is empty.
+            cboXSect.SelectedIndex = CInt(IIf(cboXSect.Items.Count = 0, -1, 0))
         End With
     End Sub
 
