@@ -100,8 +100,8 @@ Partial Friend Class frmHydro
                 End With
                 xsList.Sort()
 
-                'load the dgvXSect Cross Section combobox (on rows cleared first: Mono leaves the new-row line a cell short when a column is replaced beside rows the user added)
-                dgXSect.Rows.Clear()
+                'load the dgvXSect Cross Section combobox
+                dgXSect.Rows.Clear() 'first: Mono leaves the new-row line a cell short when a column is replaced beside rows the user added
                 If xsList.Count > 0 Then
                     dgvXSect.SetColumnFormat(DGVEditor.enumColumnTypes.Combobox, 1, xsList)
                 End If
