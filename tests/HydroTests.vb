@@ -290,4 +290,121 @@ Public Class HydroTests
         Assert.Equal({"A1 500 0", "A2 0 0"}, XSects(0))
     End Sub
 
+    <Fact>
+    Public Sub RowsTypedAfterASaveAreSavedToo()
+        Dim f As frmHydro = Open()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        Edit(f.dgXSect, 0, 0, "T1")
+        f.mnuFileSave.PerformClick()
+        Edit(f.dgXSect, 0, 1, "T2")
+        Edit(f.dgXSect, 2, 1, "50")
+        f.mnuFileSave.PerformClick()
+        Assert.Equal({"T1 0 0", "T2 50 0"}, XSects(1))
+        Assert.Contains("T2", File.ReadAllText(Hnp))
+    End Sub
+
+    <Fact>
+    Public Sub ASaveThatFailsWritesNothing()
+        Dim f As frmHydro = Open()
+        Dim Before As String = File.ReadAllText(Hnp)
+        f.txtDescriptionH.Text = "Edited river"
+        f.cboDSType.Text = "Rating Curve"
+        f.txtDSAngle.Text = ""
+        Reply("OK", "Close")
+        f.mnuFileSave.PerformClick()
+        Assert.Single(Seen, Function(s) s.Contains("Error Message"))
+        Seen.Clear()
+        Assert.Equal(Before, File.ReadAllText(Hnp))
+    End Sub
+
+    <Fact>
+    Public Sub CombineKeepsTheUpstreamFileAndTakesTheDownstreamOne()
+        Dim f As frmHydro = Open()
+        f.dgXSect.CurrentCell = f.dgXSect(0, 2)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+        Dim Us As String = Path.Combine(Dir, "us.bcf"), Ds As String = Path.Combine(Dir, "ds.bcf")
+        f.cboBranchH.SelectedIndex = 0
+        f.txtUSBcfH.Text = Us
+        f.cboBranchH.SelectedIndex = 1
+        f.txtDSBcfH.Text = Ds
+        f.cboBranchH.SelectedIndex = 0
+        Reply("OK", "OK")
+        f.mnuBranchCombine.PerformClick()
+        Assert.Equal({Us, Ds}, {Project.BranchH(0).USBCFile, Project.BranchH(0).DSBCFile})
+    End Sub
+
+    <Fact>
+    Public Sub EndTimeKeepsItsMinutes()
+        Dim f As frmHydro = Open()
+        f.dtEndDateH.Value = New Date(2020, 1, 3, 18, 30, 0)
+        f.mnuFileSave.PerformClick()
+        f.Close()
+        Assert.Equal(New Date(2020, 1, 3, 18, 30, 0), Open().dtEndDateH.Value)
+    End Sub
+
+    ''' <summary>Drops the split button's menu as a click on its arrow does.</summary>
+    Private Sub DropMenu(b As Button)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {New MouseEventArgs(MouseButtons.Left, 1, b.Width - 4, 4, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub ANewEmptyBcfIsSavedForItsBranchEnd()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtUSValue.Focus() : f.txtUSValue.Text = "0"
+        f.cboUSType.Focus()
+        Dim Bcf As String = Path.Combine(Dir, "us_new.bcf")
+        DropMenu(f.btnUSBcfH)
+        Reply(Typed(Bcf))
+        f.mnuOpenCreate.PerformClick()
+        AuxForm.mnuFileSave.PerformClick()
+        Assert.StartsWith("1" & vbTab, File.ReadAllLines(Bcf)(4))
+    End Sub
+
+    <Fact>
+    Public Sub ABcfMadeWithEditGoesInTheBranchBox()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtDSValue.Focus() : f.txtDSValue.Text = "0"
+        f.cboUSType.Focus()
+        Reply(Typed(Path.Combine(Dir, "ds_new.bcf")))
+        f.btnDSBcfH.PerformClick()
+        AuxForm.mnuFileSave.PerformClick()
+        Assert.Equal("ds_new.bcf", f.txtDSBcfH.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EditSpecifiedFileOnlyForTheBoxNamingOne()
+        Dim f As frmHydro = Open()
+        f.SSTabMainH.SelectedIndex = 2
+        f.txtUSBcfH.Text = "us.bcf"
+        DropMenu(f.btnUSBcfH) : f.mnuOpen.Close()
+        Dim Us As Boolean = f.mnuOpenEdit.Enabled
+        DropMenu(f.btnDSBcfH) : f.mnuOpen.Close()
+        Assert.Equal({True, False}, {Us, f.mnuOpenEdit.Enabled})
+    End Sub
+
+    <Fact>
+    Public Sub ACreatedQnpIsSavedUnderTheNameGiven()
+        Open()
+        Prj.mnuFileCreateQnp.PerformClick()
+        Dim Qnp As String = Path.Combine(Dir, "new.qnp")
+        Reply(Typed(Qnp))
+        QualForm.mnuFileSave.PerformClick()
+        Assert.True(File.Exists(Qnp))
+    End Sub
+
+    <Fact>
+    Public Sub ABranchOfFormulaSectionsShowsAnEmptyList()
+        Open()
+        Dim Xsg As String = Path.Combine(Dir, "lib.xsg")
+        Write(Xsg, "DorteVan Version: 2.1.3", "", "", "", "1", "LIB1" & vbTab & "Library one" & vbTab & "100", "3", "5 0", "0 10", "5 20")
+        Reply(Typed(Xsg))
+        Prj.mnuFileOpenXsg.PerformClick()
+        XSectForm.cboDisplay.SelectedIndex = 1
+        Assert.Equal(0, XSectForm.cboXSect.Items.Count)
+    End Sub
+
 End Class

@@ -22,12 +22,12 @@ Partial Class frmHydro
 
             With Project
                 .Modified = True
+                .BranchH(i).DSBCFile = .BranchH(i + 1).DSBCFile
+                .BranchQ(i).DSBCFile = .BranchQ(i + 1).DSBCFile
                 For j = i + 1 To .NumBranchesH - 2
                     .BranchH(j) = .BranchH(j + 1)
                     .BranchQ(j) = .BranchQ(j + 1)
                 Next j
-                .BranchH(i).USBCFile = .BranchH(i + 1).USBCFile
-                .BranchQ(i).USBCFile = .BranchQ(i + 1).USBCFile
                 ' Hydro.NumBranches is still the old count here because Hydro is only decremented
                 ' further down, so this sets the project to one branch fewer. Moving this block
                 ' after the Hydro block would remove two branches.
@@ -271,8 +271,9 @@ Partial Class frmHydro
 
     Private Sub mnuOpen_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles mnuOpen.Opening
         'Set focus to current control and enable/disable file edit command
-        Controls.Find(mnuOpen.SourceControl.Name.Replace("btn", "txt"), True)(0).Focus()
-        mnuOpen.Items(0).Enabled = txtDSBcfH.Text.StartsWith("(")
+        Dim txt As Control = Controls.Find(mnuOpen.SourceControl.Name.Replace("btn", "txt"), True)(0)
+        txt.Focus()
+        mnuOpen.Items(0).Enabled = Not txt.Text.StartsWith("(")
     End Sub
 
     Private Sub dgResults_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgResults.CellValidating
