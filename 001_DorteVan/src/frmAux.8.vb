@@ -24,7 +24,7 @@ Partial Friend Class frmAux
             Case enumFileType.BCFH
                 strFileChar = "Boundary Condition File Listing"
             Case enumFileType.POW
-                strFileChar = "Head Load File Listing"
+                strFileChar = "Heat Load File Listing"
             Case enumFileType.WIT
                 strFileChar = "Withdrawal File Listing"
             Case enumFileType.MET
