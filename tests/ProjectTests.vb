@@ -415,11 +415,19 @@ Public Class ProjectTests
     Public Sub ImportFromHecModelWritesEveryReachToOneHnpNamedForTheProject()
         OpenProject()
         User = Sub(f) If Not TypeOf f Is frmHydro AndAlso Not TypeOf f Is frmXSect Then Respond(f)
+        'as in a program just started, no project has sized the quality branches
+        Project.BranchQ = Nothing
         ImportHecRas()
         Assert.Equal(InFolder("basin.prj"), Project.FileName)
         Assert.True(LoadHNPFile(InFolder("basin.hnp"), False))
         Assert.Equal({"XSECT A-4", "XSECT A-5", "XSECT A-6"}, Hydro.Branch(1).XSect.Take(3).Select(Function(x) x.Name))
         Assert.Equal({-1, -1}, {Hydro.Branch(0).DSBranch, Hydro.Branch(1).DSBranch})
+        'saved once the diagram has read the HNP, with no QNP named
+        Main.SSTabMain.SelectedIndex = 1
+        Dim Boxes As Integer = Shown.Count
+        Main.mnuFileSave.PerformClick()
+        Assert.Equal(Boxes, Shown.Count)
+        Assert.True(LoadPRJFile(InFolder("basin.prj")))
     End Sub
 
     <Fact>

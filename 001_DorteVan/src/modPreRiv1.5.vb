@@ -79,7 +79,7 @@ Partial Module modPreRiv1
                 cnt = 0
                 ' With no QNP file, the same section shape is still written: a zero BCF count, a
                 ' zero met-file count, and NULL for the latitude and power files.
-                If FileOrNull(.QNPFile) = "NULL" Then
+                If FileOrNull(.QNPFile, False) = "NULL" Then
                     xFile.WriteLine(0)
                     xFile.WriteLine(0)
                     xFile.WriteLine("NULL")
