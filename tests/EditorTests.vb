@@ -472,6 +472,23 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>A branch 1 boundary file saved under a new name, the project updated: branch 1 takes it.</summary>
+    <Fact>
+    Public Sub BcfSavedAsUpdatesItsOwnBranch()
+        UI.Run(Sub()
+                   Aux().Close()
+                   Dim First = Path.Combine(Dir, "us.bcf"), Second = Path.Combine(Dir, "us2.bcf")
+                   FileEdit("", enumFileType.BCFH, 1, 1, enumBCType.Flow)
+                   UI.Reply(UI.Typed(First))
+                   AuxForm.mnuFileSaveAs.PerformClick()
+                   AuxForm.Close()
+                   FileEdit(First, enumFileType.BCFH, 1, 1, enumBCType.Flow)
+                   UI.Reply(UI.Typed(Second), "OK", "OK")
+                   AuxForm.mnuFileSaveAs.PerformClick()
+                   Assert.Equal(Second, GetLongFilename(Project.BranchH(0).USBCFile))
+               End Sub)
+    End Sub
+
     ''' <summary>Import… at XS2 from a WRDB project's table (hourly flow and temperature at S1): a row per step.</summary>
     <Fact>
     Public Sub ImportFromAWRDBTableShowsEveryStep()

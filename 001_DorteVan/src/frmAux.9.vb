@@ -134,9 +134,9 @@ Partial Friend Class frmAux
                 Case enumFileType.XSG
                     .XSGFile = FileName
                 Case enumFileType.BCFH
-                    ' FileIndex 0 leaves the project unchanged for BCFH files.
+                    ' FileIndex is the branch number; 0 (no branch) leaves the project unchanged, for BCFQ files too.
                     If FileIndex = 0 Then Exit Sub
-                    If FileCat = 1 Then .BranchH(FileIndex).USBCFile = FileName Else .BranchH(FileIndex).DSBCFile = FileName
+                    If FileCat = 1 Then .BranchH(FileIndex - 1).USBCFile = FileName Else .BranchH(FileIndex - 1).DSBCFile = FileName
                 Case enumFileType.LATQ
                     .LatFileQ = FileName
                 Case enumFileType.POW
@@ -144,7 +144,8 @@ Partial Friend Class frmAux
                 Case enumFileType.MET
                     .MetFile(FileIndex) = FileName
                 Case enumFileType.BCFQ
-                    If FileCat = 1 Then .BranchQ(FileIndex).USBCFile = FileName Else .BranchQ(FileIndex).DSBCFile = FileName
+                    If FileIndex = 0 Then Exit Sub
+                    If FileCat = 1 Then .BranchQ(FileIndex - 1).USBCFile = FileName Else .BranchQ(FileIndex - 1).DSBCFile = FileName
             End Select
         End With
 
