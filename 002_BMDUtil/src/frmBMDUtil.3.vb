@@ -170,7 +170,7 @@ Partial Public Class frmBMDUtil
                 Dim lEndIndex As Integer
                 lStartIndex = CInt(lstDta(0).TimeIndex(TimeStart))
                 lEndIndex = CInt(lstDta(0).TimeIndex(TimeEnd))
-                If NVarTot < lstDta(0).NumVars Then NVarTot -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
+                If NVarTot < lstDta(0).NumVars Then NVarTot -= SelectedSegmentMetaVars()
                 bmd2 = New clsBMD2(FileName, CInt(NSegTot), CInt(NVarTot), lEndIndex - lStartIndex + 1, lstDta(0).SeedDate, Options.BMD2_Optimization)
                 AddHandler bmd2.Progress, AddressOf ProgressHandler
                 With bmd2
@@ -412,7 +412,7 @@ Partial Public Class frmBMDUtil
             ElseIf TempFileName.ToUpper.EndsWith(".BMD2") Then
                 Dim newTime As New System.Diagnostics.Stopwatch
                 newTime.Start()
-                If NVarTot < dta.NumVars Then NVarTot -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
+                If NVarTot < dta.NumVars Then NVarTot -= SelectedSegmentMetaVars()
                 bmd2 = New clsBMD2(TempFileName, CInt(NSegTot), CInt(NVarTot), CInt(NTimesTot), dta.SeedDate, Options.BMD2_Optimization)
                 AddHandler bmd2.Progress, AddressOf ProgressHandler
                 With bmd2
@@ -651,4 +651,12 @@ Partial Public Class frmBMDUtil
         IsClosed = True
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' How many of the selected variables are Branch_Num or River Mile: a .bmd2 file keeps them as
+    ''' segment metadata, so they are not counted among its variables.
+    ''' </summary>
+    Private Function SelectedSegmentMetaVars() As Integer
+        Return lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
+    End Function
 End Class

@@ -382,7 +382,7 @@ Partial Public Class frmBMDUtil
                         bmd.Close()
                         bmd = Nothing
                     Else
-                        If numVariables < dta.NumVars Then numVariables -= lstVariables.SelectedItems.Cast(Of String).Count(Function(v) v.ToUpper = "BRANCH_NUM" Or v.ToUpper = "RIVER MILE")
+                        If numVariables < dta.NumVars Then numVariables -= SelectedSegmentMetaVars()
                         Dim bmd As New BMD2Net.clsBMD2(Filename, CInt(numSegments), CInt(numVariables),
                                                        TotalNumTimes, dta.SeedDate, Options.BMD2_Optimization)
                         Dim segidxs As List(Of Integer) = Nothing, varidxs As List(Of Integer) = Nothing
