@@ -115,8 +115,6 @@ Public Class EditorTests
 
     Public Sub New()
         Directory.CreateDirectory(Dir)
-        ' Mono's file dialogs start on the Desktop when given a file for a folder, and refuse to save from a missing one.
-        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Write("river.hnp", "DorteVan Version: 2.1.3", "Test river", "4 1 2020 1 1 0 2020 1 2 0 2020", "1 32.2 0 0.6 0.01 F F 1 60 0", "0", "0", "1", "Main", "Q", "H", "4 0 0 100 5 0",
               "XS1", "S1", "1000 100 5 0 95 0 0 0 0.03 0 0 0 1", "XS2", "S1", "1000 100 5 0 95 0 0 0 0.03 0 0 0 1",
               "XS3", "S2", "1000 100 5 0 90 0 0 0 0.03 0 0 0 1", "XS4", "S2", "1000 100 5 0 90 0 0 0 0.03 0 0 0 1")

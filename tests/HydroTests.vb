@@ -21,8 +21,6 @@ Public Class HydroTests
 
     Public Sub New()
         Directory.CreateDirectory(Dir)
-        ' Mono's file dialogs refuse to save from a missing folder.
-        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         For Each Key As String In {"ShowGettingStarted", "AutoLoad", "CheckUpdates", "ExpertMode"}
             SaveSetting(REGAPP, "General", Key, "False")
         Next
