@@ -126,19 +126,26 @@ Public Class ProjectTests
         SaveHNPFile(Project.HNPFile)
         XSectLibrary.Initialize()
         SaveXSGFile(Project.XSGFile)
-        For Each a In {(Project.LatFileH, enumFileType.LATH, 2), (Project.WitFile, enumFileType.WIT, 3), (Project.BranchH(0).USBCFile, enumFileType.BCFH, 1)}
-            Dim Aux As New clsAux(a.Item1, a.Item2) With {.NumConst = IIf(a.Item2 = enumFileType.WIT, 1, ConstDim), .BCType = enumBCType.Flow}
-            Aux.ConstUsed(0) = True
-            Aux.XSect.Add(0, New clsXSectAux("XS" & a.Item3, a.Item3))
-            Aux.DateTime.AddRange({Hydro.StartDate, Hydro.EndDate})
-            For c As Integer = 0 To Aux.NumConst - 1
-                Aux.XSect(0).Result(c).AddRange({10, 10})
-            Next
-            Assert.True(SaveAuxFile(Aux))
-        Next
+        WriteAux(Project.LatFileH, enumFileType.LATH, 2)
+        WriteAux(Project.WitFile, enumFileType.WIT, 3)
+        WriteAux(Project.BranchH(0).USBCFile, enumFileType.BCFH, 1)
         Assert.True(SavePRJFile(Project.FileName))
         Return Project.FileName
     End Function
+
+    ''' <summary>
+    ''' An auxiliary file of a flow of 10 at one cross section over the period of the HNP.
+    ''' </summary>
+    Private Shared Sub WriteAux(FileName As String, FileType As enumFileType, XSect As Integer)
+        Dim Aux As New clsAux(FileName, FileType) With {.NumConst = IIf(FileType = enumFileType.WIT, 1, ConstDim), .BCType = enumBCType.Flow}
+        Aux.ConstUsed(0) = True
+        Aux.XSect.Add(0, New clsXSectAux("XS" & XSect, XSect))
+        Aux.DateTime.AddRange({Hydro.StartDate, Hydro.EndDate})
+        For c As Integer = 0 To Aux.NumConst - 1
+            Aux.XSect(0).Result(c).AddRange({10, 10})
+        Next
+        Assert.True(SaveAuxFile(Aux))
+    End Sub
 
     ''' <summary>
     ''' File > Open, choosing PRJ in the open dialog.
@@ -273,6 +280,18 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub BcfEditedFromItsBoxAndSavedAsAnotherFileStaysOnItsBranch()
+        OpenProject()
+        User = Sub(f) If Not TypeOf f Is frmAux Then Respond(f)
+        Main.btnBcfH.PerformClick()
+        Typed.Enqueue(InFolder("new.bcf"))
+        AuxForm.mnuFileSaveAs.PerformClick()
+        Main.mnuFileSave.PerformClick()
+        Assert.Equal(InFolder("new.bcf") & " <US Branch 1>", Main.cboBcfH.Text)
+        Assert.Contains(InFolder("new.bcf"), File.ReadAllText(PRJ))
+    End Sub
+
+    <Fact>
     Public Sub ButtonMenuRemovesAndSelectsFilesAsTheFileTypeAllows()
         OpenProject()
         DropMenu(Main.btnBcfH)
@@ -331,6 +350,12 @@ Public Class ProjectTests
             Item.PerformClick()
         Next
         Assert.Equal({"Open"}, Shown)
+        'at 1000 % the last value the scroll bar reaches shows the upstream end, at its Maximum
+        With Main.hsNetwork
+            .Value = .Maximum - .LargeChange + 1
+            Dim Scaled As Object = GetType(frmProject).GetField("ScaledPicture", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main)
+            Assert.InRange(CSng(Scaled.ScaleX(.Maximum) - Scaled.ScaleX(.Value)), 0, Main.picDiagram.Width)
+        End With
     End Sub
 
     <Fact>
@@ -341,6 +366,38 @@ Public Class ProjectTests
         Main.chkWithdrawals.Checked = True
         Assert.True(Main.chkWithdrawals.Checked)
         Assert.NotEqual(Plain, Picture())
+    End Sub
+
+    <Fact>
+    Public Sub DiagramShowsAProjectOpenedOnItsTab()
+        Main.SSTabMain.SelectedIndex = 1
+        Assert.Null(Main.picDiagram.Image)
+        OpenProject()
+        Assert.NotNull(Main.picDiagram.Image)
+    End Sub
+
+    <Fact>
+    Public Sub DiagramShowsTheFilesThatReplacedOthersAsReopeningDoes()
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        Main.chkWithdrawals.Checked = True
+        Dim Plain As Byte() = Picture()
+        Main.SSTabMain.SelectedIndex = 0
+        File.Copy(InFolder("river.bcf"), InFolder("other.bcf"))
+        WriteAux(InFolder("other.wit"), enumFileType.WIT, 1)
+        For Each b As Control In {Main.btnBcfH, Main.btnWit}
+            Typed.Enqueue(InFolder(If(b Is Main.btnWit, "other.wit", "other.bcf")))
+            DropMenu(b)
+            Main.mnuOpenSelect.PerformClick()
+        Next
+        Main.SSTabMain.SelectedIndex = 1
+        Dim Replaced As Byte() = Picture()
+        Assert.NotEqual(Plain, Replaced)
+        Main.mnuFileSave.PerformClick()
+        Main.SSTabMain.SelectedIndex = 0
+        OpenProject()
+        Main.SSTabMain.SelectedIndex = 1
+        Assert.Equal(Replaced, Picture())
     End Sub
 
     <Fact>
@@ -430,6 +487,50 @@ Public Class ProjectTests
         Assert.True(LoadPRJFile(InFolder("basin.prj")))
     End Sub
 
+    ''' <summary>
+    ''' File > Import from HEC Model of two concatenated HEC-2 decks, each of two cross sections, on
+    ''' a program just started (no hydrodynamic data set up).
+    ''' </summary>
+    <Fact>
+    Public Sub ImportFromHec2WritesACompleteHnpAndOpensIt()
+        User = Sub(f) If Not TypeOf f Is frmHydro AndAlso Not TypeOf f Is frmXSect Then Respond(f)
+        Hydro = New HydroType
+        Dim Card = Function(Name As String, Fields As String()) Name & Fields(0).PadLeft(6) & String.Concat(Fields.Skip(1).Select(Function(v) v.PadLeft(8)))
+        Dim Lines As New List(Of String)
+        For Deck As Integer = 1 To 2
+            Lines.AddRange({"T1 Deck " & Deck, "T2 Basin", "T3 Existing", Card("NC", {"0.1", "0.1", "0.035"})})
+            For Station As Integer = 1 To 2
+                Lines.Add(Card("X1", {CStr(Deck * 100 + Station), "3", "0", "20", "1000", "1000", "1000"}))
+                Lines.Add(Card("GR", {"105", "0", "100", "10", "105", "20"}))
+            Next
+            Lines.AddRange({"EJ", "ER"})
+        Next
+        File.WriteAllLines(InFolder("basin.hc2"), Lines)
+        For Each Name As String In {"basin.hc2", "A", "B", "basin.hnp", "basin.xsg"}
+            Typed.Enqueue(If(Name.Length = 1, Name, InFolder(Name)))
+        Next
+        Main.mnuFileImport.PerformClick()
+        Assert.DoesNotContain("DorteVan Error", Shown)
+        Assert.Single(Application.OpenForms.OfType(Of frmHydro))
+        Assert.True(LoadHNPFile(InFolder("basin.hnp"), False))
+        Assert.Equal(2, Hydro.NumBranches)
+        Assert.Equal({"XSECT 2-2", "XSECT 2-1"}, Hydro.Branch(1).XSect.Take(2).Select(Function(x) x.Name))
+        Assert.Equal(2000, Hydro.StartDate.Year)
+        Assert.Equal(2, Hydro.NumCompSteps)
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromHecModelCancelledShowsTheEmptyProjectThatSaveWrites()
+        OpenProject()
+        User = Sub(f) If f.GetType.Name = "MessageBoxForm" AndAlso Buttons(f).Any(Function(b) b.Text = "Cancel") Then Press(f, "Cancel") Else Respond(f)
+        Main.mnuFileImport.PerformClick()
+        Assert.Equal("(Not Specified)", Main.txtHnp.Text)
+        Assert.DoesNotContain("river.prj", Main.Text)
+        Typed.Enqueue(InFolder("empty.prj"))
+        Main.mnuFileSave.PerformClick()
+        Assert.DoesNotContain(InFolder("river"), File.ReadAllText(InFolder("empty.prj")))
+    End Sub
+
     <Fact>
     Public Sub ImportFromHecModelStopsWhenItsHnpIsNotWritten()
         OpenProject()
@@ -475,6 +576,25 @@ Public Class ProjectTests
                End Sub
         Main.mnuEditPrefs.PerformClick()
         Assert.Contains("Upstream", File.ReadAllText(InFolder("Default.cfg")))
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesListingNamesEachItem()
+        OpenProject()
+        Typed.Enqueue("Upstream")
+        Dim Printed As String = ""
+        User = Sub(f)
+                   If TypeOf f Is frmPreferences Then
+                       With CType(f, frmPreferences)
+                           .btnNew.PerformClick() : .mnuPreview.PerformClick() : .btnCancel.PerformClick()
+                       End With
+                   Else
+                       If f.Text = "Print Preview" Then Printed = f.AccessibleDescription
+                       Respond(f)
+                   End If
+               End Sub
+        Main.mnuEditPrefs.PerformClick()
+        Assert.Contains("Item" & vbLf & "Parameter Code" & vbLf & arConstituentID(0), Printed)
     End Sub
 
     <Fact>

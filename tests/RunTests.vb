@@ -125,6 +125,8 @@ Public Class RunTests
     <Fact>
     Public Sub RoutingRun()
         OpenProject()
+        'the routing BMD unnamed, as a project made by the New Project wizard stores it
+        Project.RunOptions.FileMainR = "(Not Specified)"
         Dim Msgs = RunModel(enumRiv1Type.Riv1R)
         Assert.Contains("Riv1 Routing computation time", Msgs)
         Dim BMD = OpenBMD("river-R.bmd")

@@ -323,9 +323,9 @@ Partial Friend Class frmProject
             With hsNetwork
                 .Minimum = CInt(xmin)
                 .Maximum = CInt(Math.Max(xmin, xmax))
-                ' Example: extents of 0 to 5000 give a large change of 1000 and a small change of
-                ' 100.
-                .LargeChange = CInt((xmax - xmin) / 5)
+                ' The large change is the width in view, as the vertical bar's is, so the last value
+                ' shows the upstream end at every zoom.
+                .LargeChange = CInt(ScaledPicture.ScaleDistX(picNetwork.Width, clsScaledPicture.ScaleUnits.PixelsToUser))
                 .SmallChange = CInt(.LargeChange / 10)
                 .Visible = (.Minimum <> .Maximum) And Not mnuDiagramZoomAuto.Checked
                 If Not .Visible Then .Value = .Minimum

@@ -120,8 +120,8 @@ Partial Friend Class frmProject
             If Not FileSave(False) Then Exit Sub
         End If
         Project.Initialize()
-        ' If the geometry import fails, the project stays in its just-initialized state.
-        If Not ImportGeometry(False) Then Exit Sub
+        ' If the geometry import fails, the project stays in its just-initialized state, which the window shows.
+        If Not ImportGeometry(False) Then LoadForm() : Exit Sub
         Project.Description = Hydro.Description
         Project.FileName = IO.Path.ChangeExtension(Project.HNPFile, ".prj")
         LoadForm() 'Basically this is to update the title bar

@@ -106,6 +106,7 @@ Partial Friend Class frmProject
         PictureWallpaper.Visible = False
         SSTabMain.Visible = True
         MenuEnable(True)
+        If SSTabMain.SelectedIndex = 1 Then DrawNetwork(picDiagram)
     End Sub
 
     ''' <summary>
@@ -116,7 +117,7 @@ Partial Friend Class frmProject
         SaveForm()
         Dim FileName As String = Project.FileName
         If SaveAs OrElse String.IsNullOrEmpty(FileName) Then
-            Dim Dir As String = IIf(String.IsNullOrEmpty(FileName), GetSetting(REGAPP, "General", "LastOpenDir", ""), Path.GetDirectoryName(FileName))
+            Dim Dir As String = If(String.IsNullOrEmpty(FileName), GetSetting(REGAPP, "General", "LastOpenDir", ""), Path.GetDirectoryName(FileName))
             FileName = SaveFileName(Dir, arFileFilter(enumFileType.PRJ), Path.GetFileName(FileName), "Save Project As")
             If String.IsNullOrEmpty(FileName) Then Return False
         End If
@@ -161,7 +162,8 @@ Partial Friend Class frmProject
 
     ''' <summary>
     ''' Browses for a file of the given type and puts it in place of the one shown; a boundary
-    ''' condition file keeps its branch tag.
+    ''' condition file keeps its branch tag. The diagram reads the new file: the auxiliary files
+    ''' afresh, a boundary file with the HNP's branches that take its name from the project.
     ''' </summary>
     Friend Sub BrowseAndReplace(ByVal FileType As enumFileType)
         Dim IsList As Boolean = FileType = enumFileType.BCFH OrElse FileType = enumFileType.BCFQ OrElse FileType = enumFileType.MET
@@ -176,6 +178,8 @@ Partial Friend Class frmProject
                 .SelectedIndex = i
             End With
         End If
+        AuxLat = Nothing : AuxWit = Nothing : AuxPow = Nothing
+        If FileType = enumFileType.BCFH Then HNPLoaded = False
     End Sub
 
     ''' <summary>
@@ -189,7 +193,9 @@ Partial Friend Class frmProject
             WarningMsg("No file is specified; use the button's drop-down menu to select an existing file or to create a new one.")
         Else
             SaveForm()
-            FileEdit(GetLongFilename(FileName), GetFileType(Name))
+            'A boundary file's item names its branch and end ("file <US Branch 2>"): the editor takes the branch number, 1 for upstream and 0 for downstream
+            Dim Tag As String = If(FileName.Contains("<"), FileName.Split("<")(1), "")
+            FileEdit(GetLongFilename(FileName), GetFileType(Name), CInt(Val(Tag.Substring(Tag.LastIndexOf(" ") + 1))), If(Tag.StartsWith("US"), 1, 0))
         End If
     End Sub
 

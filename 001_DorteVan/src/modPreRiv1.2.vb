@@ -376,8 +376,8 @@ Partial Public Module modPreRiv1
                         InpFile.CloseFile() : Return False
                     End If
                 End If
-                ' HEC-2 import has no append option; branches are always rebuilt from zero.
-                If Not XSGOnly Then Hydro.NumBranches = 0 'Initialize number of branches
+                ' HEC-2 import has no append option; the hydrodynamic data are always rebuilt from its defaults.
+                If Not XSGOnly Then Hydro.Initialize() : Hydro.Reset()
                 XSectLibrary.Initialize()
                 Dim T1 As String = "", T2 As String = "", T3 As String = "", InsideT1ER As Boolean = False
                 Dim ManningsN As Double = 0.0#, LibName As String = "", Comments As String = ""

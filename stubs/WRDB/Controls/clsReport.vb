@@ -159,7 +159,9 @@ Namespace Controls
         ''' <summary>The grid as it is now: its styles, columns, rows and their values.</summary>
         Private Shared Function Snapshot(Grid As DataGridView) As DataGridView
             Dim s As New DataGridView With {.AllowUserToAddRows = False, .Font = Grid.Font, .ColumnHeadersVisible = Grid.ColumnHeadersVisible, .CellBorderStyle = Grid.CellBorderStyle,
-                .DefaultCellStyle = Grid.DefaultCellStyle.Clone, .RowsDefaultCellStyle = Grid.RowsDefaultCellStyle.Clone, .AlternatingRowsDefaultCellStyle = Grid.AlternatingRowsDefaultCellStyle.Clone}
+                .DefaultCellStyle = Grid.DefaultCellStyle.Clone, .RowsDefaultCellStyle = Grid.RowsDefaultCellStyle.Clone, .AlternatingRowsDefaultCellStyle = Grid.AlternatingRowsDefaultCellStyle.Clone,
+                .RowHeadersVisible = Grid.RowHeadersVisible}
+            s.TopLeftHeaderCell.Value = Grid.TopLeftHeaderCell.Value
             For Each c As DataGridViewColumn In Grid.Columns
                 s.Columns.Add(CType(c.Clone, DataGridViewColumn))
             Next
@@ -179,24 +181,29 @@ Namespace Controls
             Dim Rows As List(Of DataGridViewRow) = (From r As DataGridViewRow In dgv.Rows Where r.Visible AndAlso Not r.IsNewRow).ToList
             If Cols.Count = 0 Then Exit Sub
             Dim HeadFont As New Font(dgv.Font, FontStyle.Bold)
-            Dim Headings As Boolean = Not gi.NoHeadings AndAlso dgv.ColumnHeadersVisible AndAlso Cols.Any(Function(c) c.HeaderText <> "")
+            'row headers that the grid shows print first, headed by its top-left header cell; column widths given are the columns'
+            Dim Skip As Integer = If(dgv.RowHeadersVisible AndAlso Rows.Any(Function(r) CellText(r.HeaderCell) <> ""), 0, 1)
+            Dim Titles As List(Of String) = {Convert.ToString(dgv.TopLeftHeaderCell.Value)}.Concat(Cols.Select(Function(c) c.HeaderText)).Skip(Skip).ToList
+            Dim CellOf As Func(Of DataGridViewRow, Integer, DataGridViewCell) = Function(r, k) If(k < 0, r.HeaderCell, r.Cells(Cols(k).Index))
+            Dim Headings As Boolean = Not gi.NoHeadings AndAlso dgv.ColumnHeadersVisible AndAlso Titles.Any(Function(t) t <> "")
             Dim Lines As Boolean = dgv.CellBorderStyle <> DataGridViewCellBorderStyle.None
-            Dim W(Cols.Count - 1) As Single
-            For i As Integer = 0 To Cols.Count - 1
-                If gi.Widths IsNot Nothing AndAlso i < gi.Widths.Length Then W(i) = gi.Widths(i) * 72 : Continue For
-                If Headings Then W(i) = Measure(Cols(i).HeaderText, HeadFont)
+            Dim W(Titles.Count - 1) As Single
+            For i As Integer = 0 To Titles.Count - 1
+                Dim k As Integer = i + Skip - 1
+                If gi.Widths IsNot Nothing AndAlso k >= 0 AndAlso k < gi.Widths.Length Then W(i) = gi.Widths(k) * 72 : Continue For
+                If Headings Then W(i) = Measure(Titles(i), HeadFont)
                 For Each r As DataGridViewRow In Rows
-                    W(i) = Math.Max(W(i), Measure(CellText(r.Cells(Cols(i).Index)), r.Cells(Cols(i).Index).InheritedStyle.Font))
+                    W(i) = Math.Max(W(i), Measure(CellText(CellOf(r, k)), CellOf(r, k).InheritedStyle.Font))
                 Next
                 W(i) += 6
             Next
             Dim Scale As Single = If(gi.ScaleToFit AndAlso W.Sum > PageRight - PageLeft, (PageRight - PageLeft) / W.Sum, 1)
-            If Headings Then PutRow(Cols.Select(Function(c) c.HeaderText).ToList, Cols.Select(Function(c) HeadFont).ToList, Cols.Select(Function(c) DataGridViewContentAlignment.MiddleCenter).ToList, W, Scale, Lines)
+            If Headings Then PutRow(Titles, Titles.Select(Function(t) HeadFont).ToList, Titles.Select(Function(t) DataGridViewContentAlignment.MiddleCenter).ToList, W, Scale, Lines)
             For Each r As DataGridViewRow In Rows
-                Dim Cells As List(Of DataGridViewCell) = Cols.Select(Function(c) r.Cells(c.Index)).ToList
+                Dim Cells As List(Of DataGridViewCell) = Enumerable.Range(Skip - 1, Titles.Count).Select(Function(k) CellOf(r, k)).ToList
                 If Y + RowHeight(Cells.Select(Function(c) CellText(c)).ToList, Cells.Select(Function(c) c.InheritedStyle.Font).ToList, Scale) > PageBottom Then
                     NewPage()
-                    If Headings Then PutRow(Cols.Select(Function(c) c.HeaderText).ToList, Cols.Select(Function(c) HeadFont).ToList, Cols.Select(Function(c) DataGridViewContentAlignment.MiddleCenter).ToList, W, Scale, Lines)
+                    If Headings Then PutRow(Titles, Titles.Select(Function(t) HeadFont).ToList, Titles.Select(Function(t) DataGridViewContentAlignment.MiddleCenter).ToList, W, Scale, Lines)
                 End If
                 PutRow(Cells.Select(Function(c) CellText(c)).ToList, Cells.Select(Function(c) c.InheritedStyle.Font).ToList, Cells.Select(Function(c) c.InheritedStyle.Alignment).ToList, W, Scale, Lines)
             Next
