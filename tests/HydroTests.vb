@@ -405,4 +405,22 @@ Public Class HydroTests
         Assert.Equal(0, XSectForm.cboXSect.Items.Count)
     End Sub
 
+    ''' <summary>Trib flows into Lower at XS3; combined with Main above it, Lower's XS3 is the combined branch's third section.</summary>
+    <Fact>
+    Public Sub CombineMovesATributaryOfTheAbsorbedBranchOn()
+        Dim f As frmHydro = Open()
+        f.dgXSect.CurrentCell = f.dgXSect(0, 1)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        f.cboDSBranch.SelectedIndex = 2
+        f.cboXSectName.SelectedIndex = 1
+        f.cboBranchH.SelectedIndex = 0
+        Reply("OK", "OK")
+        f.mnuBranchCombine.PerformClick()
+        f.cboBranchH.SelectedIndex = 1
+        Assert.Equal({"Main + Lower", "XS3"}, {f.cboDSBranch.Text, f.cboXSectName.Text})
+    End Sub
+
 End Class

@@ -60,6 +60,18 @@ Partial Class frmHydro
                     .Branch(i).XSect(j) = .Branch(i + 1).XSect(j - n)
                 Next
                 .Branch(i).NumXSects += .Branch(i + 1).XSect.Count
+                ' Branches which discharged into the absorbed branch now discharge into the
+                ' combined one at the same section (node 0 is its first), and branches which
+                ' discharged into a later branch follow it down one slot.
+                For b As Integer = 0 To .NumBranches - 1
+                    With .Branch(b)
+                        If .DSBranch = i + 1 Then
+                            .DSBranch = i : .DSXSectNode = Math.Max(.DSXSectNode, 1) + n
+                        ElseIf .DSBranch > i + 1 Then
+                            .DSBranch -= 1
+                        End If
+                    End With
+                Next
                 ' Shifts the later branches down one slot, dropping the absorbed branch, then
                 ' trims the array to the new count.
                 For j = i + 1 To .NumBranches - 2
