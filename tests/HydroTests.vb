@@ -423,4 +423,16 @@ Public Class HydroTests
         Assert.Equal({"Main + Lower", "XS3"}, {f.cboDSBranch.Text, f.cboXSectName.Text})
     End Sub
 
+    <Fact>
+    Public Sub AConfluenceAtTheLastSectionStaysShown()
+        Dim f As frmHydro = Open()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        f.cboDSBranch.SelectedIndex = 1
+        f.cboXSectName.SelectedIndex = 3
+        f.cboBranchH.SelectedIndex = 0
+        f.cboBranchH.SelectedIndex = 1
+        Assert.Equal("XS4", f.cboXSectName.Text)
+    End Sub
+
 End Class

@@ -181,9 +181,9 @@ Partial Class frmHydro
                             'Make it self-consistent for upstream node number <=> downstream name of current branch
                             If k = 0 Then k = 1
                             ' k is a 1-based node number, and 0 is treated as the first cross
-                            ' section. With 4 names, k = 3 selects index 2, while k = 4 or more
+                            ' section. With 4 names, k = 4 selects index 3, while k = 5 or more
                             ' clears the selection.
-                            cboXSectName.SelectedIndex = IIf(k > cboXSectName.Items.Count - 1, -1, k - 1)
+                            cboXSectName.SelectedIndex = IIf(k > cboXSectName.Items.Count, -1, k - 1)
 
                             Exit For
                         End If
