@@ -424,6 +424,15 @@ Public Class HydroTests
     End Sub
 
     <Fact>
+    Public Sub ASavedBcfShowsInTheProjectWindow()
+        Dim f As frmHydro = Open()
+        Dim Us As String = Path.Combine(Dir, "us.bcf")
+        f.txtUSBcfH.Text = Us
+        f.mnuFileSave.PerformClick()
+        Assert.Equal({Us & " <US Branch 1>"}, Prj.cboBcfH.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub AConfluenceAtTheLastSectionStaysShown()
         Dim f As frmHydro = Open()
         Reply(Typed("Trib"))

@@ -76,8 +76,10 @@ Partial Friend Class frmHydro
             If NewName AndAlso WarningMsg("Do you want to update the project file with the new filename?") = DialogResult.OK Then
                 Project.HNPFile = FileName
                 Project.Modified = True
-                ProjectForm.Reload()
             End If
+            ' The project window shows the file and boundary files the save put into the project
+            ' (Reload would also reload this editor, back at its first branch).
+            ProjectForm.LoadForm()
             Return True
 
         Catch ex As Exception
