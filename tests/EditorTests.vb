@@ -513,6 +513,20 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>Saving asks to convert relative humidity; the wet bulbs written give it back (29.92 inHg; 70 °F, 50 %: 58.5 °F; 90 °F, 40 %: 71.4 °F).</summary>
+    <Fact>
+    Public Sub SaveWritesWetBulbsOfTheHumidity()
+        Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
+              "2020 1 1 0 0 0 70 50 29.92 100", "2020 1 1 1 0 0 90 40 29.92 100", "9999 1 1 0", "XS2", "XS3")
+        UI.Run(Sub()
+                   Dim f = Aux("river.met")
+                   UI.Reply("OK", "Cancel")
+                   f.mnuFileSave.PerformClick()
+                   Dim Lines = File.ReadAllLines(Path.Combine(Dir, "river.met"))
+                   Assert.Equal({58.5, 71.4}, Lines.Where(Function(l) l.StartsWith("2020")).Select(Function(l) Math.Round(Val(l.Split(vbTab)(7)), 1)))
+               End Sub)
+    End Sub
+
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()

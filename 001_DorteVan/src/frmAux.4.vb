@@ -581,7 +581,7 @@ Partial Friend Class frmAux
         Dim dTw As Single
         Do
             r = (0.1001 * Math.Exp(0.03 * Tw2) - 0.0837) / 0.0295
-            f = CSng(1 - 0.000367 * (BaroPress / r) * (DryBulb - Tw2) * (1 + (Tw2 - 32) / 1571)) - RelHumid
+            f = CSng((r - 0.000367 * BaroPress * (DryBulb - Tw2) * (1 + (Tw2 - 32) / 1571)) / ((0.1001 * Math.Exp(0.03 * DryBulb) - 0.0837) / 0.0295)) - RelHumid
             ' Whenever f changes sign, the temperature step is halved, narrowing in on the root
             ' from the 38.2°F start.
             If f * f1 < 0 Then StepSize = StepSize / 2
