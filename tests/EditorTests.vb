@@ -612,6 +612,17 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>A LAT that fails to load gives the program's own message and no second error box.</summary>
+    <Fact>
+    Public Sub AuxFileThatFailsToLoadGivesOneMessage()
+        Write("bad.lat", "DorteVan Version: 2.1.3", "Bad inflows", "", "", "x 2 1 1")
+        UI.Run(Sub()
+                   Assert.Null(Aux("bad.lat"))
+                   Assert.Single(UI.Seen, Function(s) s.StartsWith("DorteVan Error"))
+                   UI.Seen.Clear()
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub AuxSaveAsThenSaveAndClose()
         UI.Run(Sub()

@@ -212,7 +212,7 @@ Partial Public Module modPreRiv1
                             .Show()
                             .LoadForm()
                         End With
-                        AuxForm.Focus()
+                        AuxForm?.Focus()
                     End If
             End Select
 
