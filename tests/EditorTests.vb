@@ -132,11 +132,11 @@ Public Class EditorTests
         Return Path.Combine(Dir, Name)
     End Function
 
-    ''' <summary>Flow and temperature at XS2 and XS3, hourly for six hours from hour Start.</summary>
-    Private Function Lat(Name As String, Start As Integer) As String
-        Dim Lines As New List(Of String) From {"DorteVan Version: 2.1.3", "Lateral inflows", "", "", "6 2 1 1", "2 1", "3 2", "1", "TEMP",
+    ''' <summary>Flow and temperature at XS2 and XS3, hourly for Steps hours from hour Start.</summary>
+    Private Function Lat(Name As String, Start As Integer, Optional Steps As Integer = 6) As String
+        Dim Lines As New List(Of String) From {"DorteVan Version: 2.1.3", "Lateral inflows", "", "", $"{Steps} 2 1 1", "2 1", "3 2", "1", "TEMP",
             "SCALE_FACTORS FLOW TEMP", "1 1", "1 1", "CONVERSION_FACTORS FLOW TEMP", "1 1", "1 1"}
-        For h As Integer = Start To Start + 5
+        For h As Integer = Start To Start + Steps - 1
             Lines.AddRange({$"2020 1 1 {h}", $"{10 + h} 20", $"{30 + h} 21"})
         Next
         Lines.AddRange({"9999 1 1 0", "XS2", "XS3"})
@@ -609,6 +609,21 @@ Public Class EditorTests
                             End Sub)
                    f.mnuFilePrint.PerformClick()
                    Assert.Equal(2, Printed.Split(vbLf).Count(Function(l) l = "01/01/20 05:00"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AuxPrintOfAShortFileListsItsOwnSteps()
+        Lat("short.lat", 0, 3)
+        UI.Run(Sub()
+                   Dim f = Aux("short.lat")
+                   Dim Printed As String = ""
+                   UI.Reply(Sub(d As Form)
+                                Printed = d.AccessibleDescription
+                                d.Close()
+                            End Sub)
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Equal({"01/01/20 00:00", "01/01/20 01:00", "01/01/20 02:00"}, Printed.Split(vbLf).Where(Function(l) l.StartsWith("01/01/20")).Distinct)
                End Sub)
     End Sub
 

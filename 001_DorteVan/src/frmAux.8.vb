@@ -154,11 +154,11 @@ Partial Friend Class frmAux
                                     .Item(0, arStartRow + 9).Value = "..."
 
                                     'Fill first and last 5 rows of data
-                                    For iOtherRow As Integer = 0 To 4
+                                    For iOtherRow As Integer = 0 To Math.Min(4, Aux.DateTime.Count - 1)
                                         ' The tail rows count back from the end of the series.
-                                        ' With 100 time steps, they take indices 95 to 99. Fewer
-                                        ' than five time steps makes this index negative.
-                                        Dim iTSRowR As Integer = Aux.DateTime.Count - 5 + iOtherRow
+                                        ' With 100 time steps, they take indices 95 to 99. With
+                                        ' fewer than five time steps both take the file's own steps.
+                                        Dim iTSRowR As Integer = Math.Max(Aux.DateTime.Count - 5, 0) + iOtherRow
                                         ' The "R" row holds the head of the series and the "L" row
                                         ' holds the tail.
                                         Dim iDGVRowR As Integer = arStartRow + 4 + iOtherRow
