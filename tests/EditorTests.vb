@@ -132,11 +132,11 @@ Public Class EditorTests
         Return Path.Combine(Dir, Name)
     End Function
 
-    ''' <summary>Flow and temperature at XS2 and XS3, hourly for six hours from hour Start.</summary>
-    Private Function Lat(Name As String, Start As Integer) As String
-        Dim Lines As New List(Of String) From {"DorteVan Version: 2.1.3", "Lateral inflows", "", "", "6 2 1 1", "2 1", "3 2", "1", "TEMP",
+    ''' <summary>Flow and temperature at XS2 and XS3, hourly for Steps hours from hour Start.</summary>
+    Private Function Lat(Name As String, Start As Integer, Optional Steps As Integer = 6) As String
+        Dim Lines As New List(Of String) From {"DorteVan Version: 2.1.3", "Lateral inflows", "", "", $"{Steps} 2 1 1", "2 1", "3 2", "1", "TEMP",
             "SCALE_FACTORS FLOW TEMP", "1 1", "1 1", "CONVERSION_FACTORS FLOW TEMP", "1 1", "1 1"}
-        For h As Integer = Start To Start + 5
+        For h As Integer = Start To Start + Steps - 1
             Lines.AddRange({$"2020 1 1 {h}", $"{10 + h} 20", $"{30 + h} 21"})
         Next
         Lines.AddRange({"9999 1 1 0", "XS2", "XS3"})
@@ -513,6 +513,20 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>Saving asks to convert relative humidity; the wet bulbs written give it back (29.92 inHg; 70 °F, 50 %: 58.5 °F; 90 °F, 40 %: 71.4 °F).</summary>
+    <Fact>
+    Public Sub SaveWritesWetBulbsOfTheHumidity()
+        Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
+              "2020 1 1 0 0 0 70 50 29.92 100", "2020 1 1 1 0 0 90 40 29.92 100", "9999 1 1 0", "XS2", "XS3")
+        UI.Run(Sub()
+                   Dim f = Aux("river.met")
+                   UI.Reply("OK", "Cancel")
+                   f.mnuFileSave.PerformClick()
+                   Dim Lines = File.ReadAllLines(Path.Combine(Dir, "river.met"))
+                   Assert.Equal({58.5, 71.4}, Lines.Where(Function(l) l.StartsWith("2020")).Select(Function(l) Math.Round(Val(l.Split(vbTab)(7)), 1)))
+               End Sub)
+    End Sub
+
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()
@@ -595,6 +609,32 @@ Public Class EditorTests
                             End Sub)
                    f.mnuFilePrint.PerformClick()
                    Assert.Equal(2, Printed.Split(vbLf).Count(Function(l) l = "01/01/20 05:00"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AuxPrintOfAShortFileListsItsOwnSteps()
+        Lat("short.lat", 0, 3)
+        UI.Run(Sub()
+                   Dim f = Aux("short.lat")
+                   Dim Printed As String = ""
+                   UI.Reply(Sub(d As Form)
+                                Printed = d.AccessibleDescription
+                                d.Close()
+                            End Sub)
+                   f.mnuFilePrint.PerformClick()
+                   Assert.Equal({"01/01/20 00:00", "01/01/20 01:00", "01/01/20 02:00"}, Printed.Split(vbLf).Where(Function(l) l.StartsWith("01/01/20")).Distinct)
+               End Sub)
+    End Sub
+
+    ''' <summary>A LAT that fails to load gives the program's own message and no second error box.</summary>
+    <Fact>
+    Public Sub AuxFileThatFailsToLoadGivesOneMessage()
+        Write("bad.lat", "DorteVan Version: 2.1.3", "Bad inflows", "", "", "x 2 1 1")
+        UI.Run(Sub()
+                   Assert.Null(Aux("bad.lat"))
+                   Assert.Single(UI.Seen, Function(s) s.StartsWith("DorteVan Error"))
+                   UI.Seen.Clear()
                End Sub)
     End Sub
 

@@ -405,4 +405,43 @@ Public Class HydroTests
         Assert.Equal(0, XSectForm.cboXSect.Items.Count)
     End Sub
 
+    ''' <summary>Trib flows into Lower at XS3; combined with Main above it, Lower's XS3 is the combined branch's third section.</summary>
+    <Fact>
+    Public Sub CombineMovesATributaryOfTheAbsorbedBranchOn()
+        Dim f As frmHydro = Open()
+        f.dgXSect.CurrentCell = f.dgXSect(0, 1)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        f.cboDSBranch.SelectedIndex = 2
+        f.cboXSectName.SelectedIndex = 1
+        f.cboBranchH.SelectedIndex = 0
+        Reply("OK", "OK")
+        f.mnuBranchCombine.PerformClick()
+        f.cboBranchH.SelectedIndex = 1
+        Assert.Equal({"Main + Lower", "XS3"}, {f.cboDSBranch.Text, f.cboXSectName.Text})
+    End Sub
+
+    <Fact>
+    Public Sub ASavedBcfShowsInTheProjectWindow()
+        Dim f As frmHydro = Open()
+        Dim Us As String = Path.Combine(Dir, "us.bcf")
+        f.txtUSBcfH.Text = Us
+        f.mnuFileSave.PerformClick()
+        Assert.Equal({Us & " <US Branch 1>"}, Prj.cboBcfH.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
+    Public Sub AConfluenceAtTheLastSectionStaysShown()
+        Dim f As frmHydro = Open()
+        Reply(Typed("Trib"))
+        f.mnuBranchAdd.PerformClick()
+        f.cboDSBranch.SelectedIndex = 1
+        f.cboXSectName.SelectedIndex = 3
+        f.cboBranchH.SelectedIndex = 0
+        f.cboBranchH.SelectedIndex = 1
+        Assert.Equal("XS4", f.cboXSectName.Text)
+    End Sub
+
 End Class
