@@ -579,9 +579,11 @@ Partial Friend Class frmAux
         Dim i As Integer = 0
         Dim f1 As Single = 0
         Dim dTw As Single
+        ' Saturation vapour pressure at the dry bulb, by the same expression as r
+        Dim esDry As Double = (0.1001 * Math.Exp(0.03 * DryBulb) - 0.0837) / 0.0295
         Do
             r = (0.1001 * Math.Exp(0.03 * Tw2) - 0.0837) / 0.0295
-            f = CSng((r - 0.000367 * BaroPress * (DryBulb - Tw2) * (1 + (Tw2 - 32) / 1571)) / ((0.1001 * Math.Exp(0.03 * DryBulb) - 0.0837) / 0.0295)) - RelHumid
+            f = CSng((r - 0.000367 * BaroPress * (DryBulb - Tw2) * (1 + (Tw2 - 32) / 1571)) / esDry) - RelHumid
             ' Whenever f changes sign, the temperature step is halved, narrowing in on the root
             ' from the 38.2°F start.
             If f * f1 < 0 Then StepSize = StepSize / 2
