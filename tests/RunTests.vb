@@ -141,6 +141,8 @@ Public Class RunTests
     <Fact>
     Public Sub HydrodynamicRun()
         OpenProject()
+        'the daily average BMD unnamed, as a project made by the New Project wizard stores it
+        Project.RunOptions.FileMainHDA = "(Not Specified)"
         Assert.Equal("", RunModel(enumRiv1Type.Riv1H))
         Assert.Contains("73 print steps computed; completed normally.", File.ReadAllText(Path.Combine(Dir, "river-H.mes")))
         Dim BMD = OpenBMD("river-H.bmd")

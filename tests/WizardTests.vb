@@ -129,11 +129,15 @@ Public Class WizardTests
     <Fact>
     Public Sub EmptyOptionWritesAProjectNamingNoFiles()
         Dim PRJ As String = Path.Combine(Dir, "empty.prj")
+        'the daily average BMD of a project opened before
+        Project.RunOptions.BMDMainHDA = True : Project.RunOptions.FileMainHDA = Path.Combine(Dir, "p1_daily.bmd")
         Dim Main As frmProject = FileNew(Sub(w)
                                              w.optEmptyProject.Checked = True
                                              w.txtFileP.Text = PRJ
                                          End Sub)
         Assert.True(File.Exists(PRJ))
+        Assert.False(Project.RunOptions.BMDMainHDA)
+        Assert.DoesNotContain("p1_daily", File.ReadAllText(PRJ))
         Assert.Equal(PRJ, Project.FileName)
         Assert.Equal("(Not Specified)", Main.txtHnp.Text)
         Assert.Empty(Messages)

@@ -536,6 +536,7 @@ Cancel:
             'Check BMDs (continued below)
             If Not FileIsValid(.FileMainH) Then .FileMainH = System.IO.Path.ChangeExtension(Project.HNPFile, ".bmd").Replace(".bmd", "-H.bmd") : blnReset = True
             If Not FileIsValid(.FileMainR) Then .FileMainR = System.IO.Path.ChangeExtension(Project.HNPFile, ".bmd").Replace(".bmd", "-R.bmd") : blnReset = True
+            If Not FileIsValid(.FileMainHDA) Then .FileMainHDA = System.IO.Path.ChangeExtension(Project.HNPFile, ".bmd").Replace(".bmd", "-HDA.bmd") : blnReset = True
 
             ' Applies only when Riv1Type is Routing. A FileMainR name ending in "-H" (case
             ' ignored) is replaced by the HNP name with "-R.bmd", for example C:\p\river-R.bmd.

@@ -595,6 +595,7 @@ Partial Public Module modPreRiv1
         Me.BMDMainR = True
         Me.BMDMainH = True
         Me.BMDMainQ = True
+        Me.BMDMainHDA = False
         Me.BMDMainQDA = False
         Me.BMDHeatFlux = False
         Me.BMDNutrientFlux = False
@@ -602,6 +603,7 @@ Partial Public Module modPreRiv1
         Me.FileMainR = ""
         Me.FileMainH = ""
         Me.FileMainQ = ""
+        Me.FileMainHDA = ""
         Me.FileMainQDA = ""
         Me.FileHeatFlux = ""
         Me.FileNutrientFlux = ""
