@@ -524,6 +524,10 @@ Public Class EditorTests
                    f.mnuFileSave.PerformClick()
                    Dim Lines = File.ReadAllLines(Path.Combine(Dir, "river.met"))
                    Assert.Equal({58.5, 71.4}, Lines.Where(Function(l) l.StartsWith("2020")).Select(Function(l) Math.Round(Val(l.Split(vbTab)(7)), 1)))
+                   ' The conversion is one-time: the editor shows wet bulb, and the next save writes the same file.
+                   Assert.Equal("Wet Bulb", f.cboTemperature.Text)
+                   f.mnuFileSave.PerformClick()
+                   Assert.Equal(Lines, File.ReadAllLines(Path.Combine(Dir, "river.met")))
                End Sub)
     End Sub
 

@@ -271,9 +271,10 @@ Partial Friend Class frmAux
                         Application.DoEvents()
                     Next
 
-                    ' The column now holds wet bulb values, so switching the option keeps a later
-                    ' save from converting them again.
+                    ' The column now holds wet bulb values, so switching the option (and the combo that
+                    ' SaveForm reads it from) keeps a later save from converting them again.
                     .DewPointOption = enumDewPoint.WetBulb
+                    cboTemperature.SelectedIndex = .DewPointOption
                 End If
                 ' Cancelling here leaves the wet bulb conversion above already applied.
                 If WarningMsg("You have no cloud cover data and wish to compute it using measured solar radiation in Kilojoules per square meter based on:\n\n" &
