@@ -423,13 +423,16 @@ Public Class HydroTests
         Assert.Equal({"Main + Lower", "XS3"}, {f.cboDSBranch.Text, f.cboXSectName.Text})
     End Sub
 
+    ''' <summary>The save refreshes the project window's BCF list and leaves what was typed there unsaved as it was.</summary>
     <Fact>
     Public Sub ASavedBcfShowsInTheProjectWindow()
         Dim f As frmHydro = Open()
+        Prj.txtDescription.Text &= " EDITED"
         Dim Us As String = Path.Combine(Dir, "us.bcf")
         f.txtUSBcfH.Text = Us
         f.mnuFileSave.PerformClick()
         Assert.Equal({Us & " <US Branch 1>"}, Prj.cboBcfH.Items.Cast(Of String))
+        Assert.Equal("Test project EDITED", Prj.txtDescription.Text)
     End Sub
 
     <Fact>

@@ -292,6 +292,28 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub SecondMetFileEditedFromItsBoxAndSavedAsAnotherFileKeepsTheFirst()
+        For Each Name As String In {"a.met", "b.met"}
+            File.WriteAllLines(InFolder(Name), {"DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "1" & vbTab & "3" & vbTab & "2" & vbTab & "WET",
+                               "2020 6 1 0 1 0 70 60 29.92 100", "2020 6 2 0 1 0 70 60 29.92 100", "9999 1 1 0", "XS1", "XS3"}.Select(Function(l) If(l.StartsWith("DorteVan"), l, l.Replace(" ", vbTab))))
+        Next
+        'the project names MET files only beside a QNP
+        File.WriteAllText(InFolder("river.qnp"), "DorteVan Version: 2.1.3")
+        Assert.True(LoadPRJFile(PRJ))
+        Project.QNPFile = InFolder("river.qnp")
+        Project.NumMetFiles = 2 : Project.MetFile(0) = InFolder("a.met") : Project.MetFile(1) = InFolder("b.met")
+        Assert.True(SavePRJFile(PRJ))
+        OpenProject()
+        User = Sub(f) If Not TypeOf f Is frmAux Then Respond(f)
+        Main.cboMet.SelectedIndex = 1
+        Main.btnMet.PerformClick()
+        Typed.Enqueue(InFolder("new.met"))
+        AuxForm.mnuFileSaveAs.PerformClick()
+        Main.mnuFileSave.PerformClick()
+        Assert.Equal({InFolder("a.met"), InFolder("new.met")}, Main.cboMet.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub ButtonMenuRemovesAndSelectsFilesAsTheFileTypeAllows()
         OpenProject()
         DropMenu(Main.btnBcfH)

@@ -76,10 +76,13 @@ Partial Friend Class frmHydro
             If NewName AndAlso WarningMsg("Do you want to update the project file with the new filename?") = DialogResult.OK Then
                 Project.HNPFile = FileName
                 Project.Modified = True
+                ' (Reload would also reload this editor, back at its first branch)
+                ProjectForm.LoadForm()
+            Else
+                ' The project window shows the boundary files the save put into the project and
+                ' keeps its other unsaved edits.
+                ProjectForm.LoadBcfLists()
             End If
-            ' The project window shows the file and boundary files the save put into the project
-            ' (Reload would also reload this editor, back at its first branch).
-            ProjectForm.LoadForm()
             Return True
 
         Catch ex As Exception

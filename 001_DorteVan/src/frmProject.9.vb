@@ -72,17 +72,7 @@ Partial Friend Class frmProject
             'The diagram reads the auxiliary files of this project afresh
             AuxLat = Nothing : AuxWit = Nothing : AuxPow = Nothing
 
-            'Boundary condition files are listed as "file <US Branch n>" or "file <DS Branch n>"
-            For Each bc As Boolean In {True, False}
-                Dim cbo As ComboBox = IIf(bc, cboBcfH, cboBcfQ)
-                Dim Branches() As BranchTypeP = IIf(bc, .BranchH, .BranchQ)
-                cbo.Items.Clear()
-                For i As Integer = 0 To IIf(bc, .NumBranchesH, .NumBranchesQ) - 1
-                    If Not String.IsNullOrEmpty(Branches(i).USBCFile) Then cbo.Items.Add(String.Format("{0} <US Branch {1}>", Branches(i).USBCFile, i + 1))
-                    If Not String.IsNullOrEmpty(Branches(i).DSBCFile) Then cbo.Items.Add(String.Format("{0} <DS Branch {1}>", Branches(i).DSBCFile, i + 1))
-                Next
-                If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
-            Next
+            LoadBcfLists()
 
             cboMet.Items.Clear()
             For i As Integer = 0 To .NumMetFiles - 1
@@ -107,6 +97,26 @@ Partial Friend Class frmProject
         SSTabMain.Visible = True
         MenuEnable(True)
         If SSTabMain.SelectedIndex = 1 Then DrawNetwork(picDiagram)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the boundary condition lists from Project; a save in the hydrodynamic editor refreshes
+    ''' only these, so the window's other unsaved edits stay.
+    ''' </summary>
+    Friend Sub LoadBcfLists()
+        With Project
+            'Boundary condition files are listed as "file <US Branch n>" or "file <DS Branch n>"
+            For Each bc As Boolean In {True, False}
+                Dim cbo As ComboBox = IIf(bc, cboBcfH, cboBcfQ)
+                Dim Branches() As BranchTypeP = IIf(bc, .BranchH, .BranchQ)
+                cbo.Items.Clear()
+                For i As Integer = 0 To IIf(bc, .NumBranchesH, .NumBranchesQ) - 1
+                    If Not String.IsNullOrEmpty(Branches(i).USBCFile) Then cbo.Items.Add(String.Format("{0} <US Branch {1}>", Branches(i).USBCFile, i + 1))
+                    If Not String.IsNullOrEmpty(Branches(i).DSBCFile) Then cbo.Items.Add(String.Format("{0} <DS Branch {1}>", Branches(i).DSBCFile, i + 1))
+                Next
+                If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
+            Next
+        End With
     End Sub
 
     ''' <summary>
@@ -193,9 +203,9 @@ Partial Friend Class frmProject
             WarningMsg("No file is specified; use the button's drop-down menu to select an existing file or to create a new one.")
         Else
             SaveForm()
-            'A boundary file's item names its branch and end ("file <US Branch 2>"): the editor takes the branch number, 1 for upstream and 0 for downstream
+            'A boundary file's item names its branch and end ("file <US Branch 2>"): the editor takes the branch number, 1 for upstream and 0 for downstream; a meteorologic file its place in the list
             Dim Tag As String = If(FileName.Contains("<"), FileName.Split("<")(1), "")
-            FileEdit(GetLongFilename(FileName), GetFileType(Name), CInt(Val(Tag.Substring(Tag.LastIndexOf(" ") + 1))), If(Tag.StartsWith("US"), 1, 0))
+            FileEdit(GetLongFilename(FileName), GetFileType(Name), If(sender Is btnMet, cboMet.SelectedIndex, CInt(Val(Tag.Substring(Tag.LastIndexOf(" ") + 1)))), If(Tag.StartsWith("US"), 1, 0))
         End If
     End Sub
 
