@@ -143,6 +143,12 @@ Public Class EditorTests
         Return Write(Name, Lines.ToArray)
     End Function
 
+    ''' <summary>river.met: relative humidity at XS2 to XS3, a row per step (date and hour, then six values).</summary>
+    Private Function Met(ParamArray Rows() As String) As String
+        Return Write("river.met", {"DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & Rows.Length & vbTab & "REL" & vbTab & "SOLAR"}.
+            Concat(Rows).Concat({"9999 1 1 0", "XS2", "XS3"}).ToArray)
+    End Function
+
     ''' <summary>Starts the project window, opens the project (File | Open) and then File in its editor (File | Open Input File).</summary>
     Private Sub Open(FileName As String, Item As Func(Of frmProject, ToolStripMenuItem))
         SaveSetting(REGAPP, "General", "ShowGettingStarted", "False")
@@ -516,8 +522,7 @@ Public Class EditorTests
     ''' <summary>Saving asks to convert relative humidity; the wet bulbs written give it back (29.92 inHg; 70 °F, 50 %: 58.5 °F; 90 °F, 40 %: 71.4 °F).</summary>
     <Fact>
     Public Sub SaveWritesWetBulbsOfTheHumidity()
-        Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
-              "2020 1 1 0 0 0 70 50 29.92 100", "2020 1 1 1 0 0 90 40 29.92 100", "9999 1 1 0", "XS2", "XS3")
+        Met("2020 1 1 0 0 0 70 50 29.92 100", "2020 1 1 1 0 0 90 40 29.92 100")
         UI.Run(Sub()
                    Dim f = Aux("river.met")
                    UI.Reply("OK", "Cancel")
@@ -534,8 +539,7 @@ Public Class EditorTests
     ''' <summary>Relative humidity (50 % at 80 °F dry bulb) becomes wet bulb temperature; cloud cover is not computed.</summary>
     <Fact>
     Public Sub ConvertMetDataTurnsHumidityIntoWetBulb()
-        Write("river.met", "DorteVan Version: 2.1.3", "Met", "", "", "0.1", "35 -84 75", vbTab & "1" & vbTab & "2" & vbTab & "3" & vbTab & "2" & vbTab & "REL" & vbTab & "SOLAR",
-              "2020 1 1 0 0 0 80 50 29.92 100", "2020 1 1 1 0 0 70 90 29.92 100", "9999 1 1 0", "XS2", "XS3")
+        Met("2020 1 1 0 0 0 80 50 29.92 100", "2020 1 1 1 0 0 70 90 29.92 100")
         UI.Run(Sub()
                    Dim f = Aux("river.met")
                    UI.Reply("OK", "Cancel")

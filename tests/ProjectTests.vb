@@ -155,6 +155,17 @@ Public Class ProjectTests
         Main.mnuFileOpen.PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' The box's Edit button, then Save As Name in the editor (OK to the update prompt) and Save Project.
+    ''' </summary>
+    Private Sub EditAndSaveAs(Button As Button, Name As String)
+        User = Sub(f) If Not TypeOf f Is frmAux Then Respond(f)
+        Button.PerformClick()
+        Typed.Enqueue(InFolder(Name))
+        AuxForm.mnuFileSaveAs.PerformClick()
+        Main.mnuFileSave.PerformClick()
+    End Sub
+
     Private Shared Sub Raise(Ctl As Control, Method As String, e As EventArgs)
         Ctl.GetType.GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl, {e})
     End Sub
@@ -282,11 +293,7 @@ Public Class ProjectTests
     <Fact>
     Public Sub BcfEditedFromItsBoxAndSavedAsAnotherFileStaysOnItsBranch()
         OpenProject()
-        User = Sub(f) If Not TypeOf f Is frmAux Then Respond(f)
-        Main.btnBcfH.PerformClick()
-        Typed.Enqueue(InFolder("new.bcf"))
-        AuxForm.mnuFileSaveAs.PerformClick()
-        Main.mnuFileSave.PerformClick()
+        EditAndSaveAs(Main.btnBcfH, "new.bcf")
         Assert.Equal(InFolder("new.bcf") & " <US Branch 1>", Main.cboBcfH.Text)
         Assert.Contains(InFolder("new.bcf"), File.ReadAllText(PRJ))
     End Sub
@@ -304,12 +311,8 @@ Public Class ProjectTests
         Project.NumMetFiles = 2 : Project.MetFile(0) = InFolder("a.met") : Project.MetFile(1) = InFolder("b.met")
         Assert.True(SavePRJFile(PRJ))
         OpenProject()
-        User = Sub(f) If Not TypeOf f Is frmAux Then Respond(f)
         Main.cboMet.SelectedIndex = 1
-        Main.btnMet.PerformClick()
-        Typed.Enqueue(InFolder("new.met"))
-        AuxForm.mnuFileSaveAs.PerformClick()
-        Main.mnuFileSave.PerformClick()
+        EditAndSaveAs(Main.btnMet, "new.met")
         Assert.Equal({InFolder("a.met"), InFolder("new.met")}, Main.cboMet.Items.Cast(Of String))
     End Sub
 
