@@ -65,6 +65,9 @@ Public Class WizardTests
         Assert.True(LoadHNPFile(Project.HNPFile, False))
         Assert.Equal("Main Stem", Hydro.Branch(0).Name)
         Assert.Equal(5, Hydro.Branch(0).NumXSects)
+        'The upstream end reads its boundary file; the downstream end, with none, keeps its depth
+        Assert.Equal(0.0F, Hydro.Branch(0).USBoundaryValue)
+        Assert.True(Hydro.Branch(0).DSBoundaryValue > 0)
         Assert.Equal(Path.Combine(Dir, "river_US.bcf"), Project.BranchQ(0).USBCFile)
         Assert.True(LoadQNPFile(Project.QNPFile, False))
         Assert.Equal("XSect 5", Qual.Branch(0).XSect(4).Name)
@@ -86,6 +89,7 @@ Public Class WizardTests
                                          End Sub)
         Assert.Equal("(Not Specified)", Main.txtWit.Text)
         Assert.True(LoadHNPFile(Project.HNPFile, False))
+        Assert.Equal(0.0F, Hydro.Branch(0).DSBoundaryValue)
         Assert.True(LoadXSGFile(Project.XSGFile))
         Assert.True(LoadQNPFile(Project.QNPFile, False))
         For Each Aux As clsAux In {New clsAux(Project.LatFileH, enumFileType.LATH), New clsAux(Project.BranchH(0).DSBCFile, enumFileType.BCFH),

@@ -198,10 +198,11 @@ Partial Friend Class frmWizard
 			.Branch(0).Initialize()
 			With .Branch(0)
 				.Name = txtBranchName.Text
-				.USBoundaryType = enumBCType.Flow : .USBoundaryValue = txtUSFlow.Text
-				.DSBoundaryType = enumBCType.Depth : .DSBoundaryValue = Depth
-				.DSBranch = -1
 				.USBCFile = Project.BranchH(0).USBCFile : .DSBCFile = Project.BranchH(0).DSBCFile
+				'A branch end with a boundary file has the constant 0, so the editor and the run read the file
+				.USBoundaryType = enumBCType.Flow : .USBoundaryValue = If(.USBCFile = "", CSng(txtUSFlow.Text), 0)
+				.DSBoundaryType = enumBCType.Depth : .DSBoundaryValue = If(.DSBCFile = "", Depth, 0)
+				.DSBranch = -1
 				.NumXSects = NumXSects
 				For i As Integer = 0 To NumXSects - 1
 					With .XSect(i)
