@@ -146,13 +146,18 @@ Public Class HydroTests
         Assert.Equal(123.0F, f.dgXSect(3, 1).Value)
     End Sub
 
+    ''' <summary>Splits branch 1 at the section of row Row into "Main" and "Lower".</summary>
+    Private Sub SplitAt(f As frmHydro, Row As Integer)
+        f.dgXSect.CurrentCell = f.dgXSect(0, Row)
+        Reply(Typed("Lower"), "OK")
+        f.mnuBranchSplit.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub SplitThenCombineGivesBackTheCrossSections()
         Dim f As frmHydro = Open()
         Dim Before() As String = XSects(0)
-        f.dgXSect.CurrentCell = f.dgXSect(0, 2)
-        Reply(Typed("Lower"), "OK")
-        f.mnuBranchSplit.PerformClick()
+        SplitAt(f, 2)
         Assert.Equal({"Main", "Lower"}, f.cboBranchH.Items.Cast(Of String))
         Assert.Equal(Before.Skip(2), XSects(1))
         Assert.Equal(1, Hydro.Branch(0).DSBranch)
@@ -319,9 +324,7 @@ Public Class HydroTests
     <Fact>
     Public Sub CombineKeepsTheUpstreamFileAndTakesTheDownstreamOne()
         Dim f As frmHydro = Open()
-        f.dgXSect.CurrentCell = f.dgXSect(0, 2)
-        Reply(Typed("Lower"), "OK")
-        f.mnuBranchSplit.PerformClick()
+        SplitAt(f, 2)
         Dim Us As String = Path.Combine(Dir, "us.bcf"), Ds As String = Path.Combine(Dir, "ds.bcf")
         f.cboBranchH.SelectedIndex = 0
         f.txtUSBcfH.Text = Us
@@ -342,11 +345,6 @@ Public Class HydroTests
         Assert.Equal(New Date(2020, 1, 3, 18, 30, 0), Open().dtEndDateH.Value)
     End Sub
 
-    ''' <summary>Drops the split button's menu as a click on its arrow does.</summary>
-    Private Sub DropMenu(b As Button)
-        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {New MouseEventArgs(MouseButtons.Left, 1, b.Width - 4, 4, 0)})
-    End Sub
-
     <Fact>
     Public Sub ANewEmptyBcfIsSavedForItsBranchEnd()
         Dim f As frmHydro = Open()
@@ -354,7 +352,7 @@ Public Class HydroTests
         f.txtUSValue.Focus() : f.txtUSValue.Text = "0"
         f.cboUSType.Focus()
         Dim Bcf As String = Path.Combine(Dir, "us_new.bcf")
-        DropMenu(f.btnUSBcfH)
+        ProjectTests.DropMenu(f.btnUSBcfH)
         Reply(Typed(Bcf))
         f.mnuOpenCreate.PerformClick()
         AuxForm.mnuFileSave.PerformClick()
@@ -378,9 +376,9 @@ Public Class HydroTests
         Dim f As frmHydro = Open()
         f.SSTabMainH.SelectedIndex = 2
         f.txtUSBcfH.Text = "us.bcf"
-        DropMenu(f.btnUSBcfH) : f.mnuOpen.Close()
+        ProjectTests.DropMenu(f.btnUSBcfH) : f.mnuOpen.Close()
         Dim Us As Boolean = f.mnuOpenEdit.Enabled
-        DropMenu(f.btnDSBcfH) : f.mnuOpen.Close()
+        ProjectTests.DropMenu(f.btnDSBcfH) : f.mnuOpen.Close()
         Assert.Equal({True, False}, {Us, f.mnuOpenEdit.Enabled})
     End Sub
 
@@ -409,9 +407,7 @@ Public Class HydroTests
     <Fact>
     Public Sub CombineMovesATributaryOfTheAbsorbedBranchOn()
         Dim f As frmHydro = Open()
-        f.dgXSect.CurrentCell = f.dgXSect(0, 1)
-        Reply(Typed("Lower"), "OK")
-        f.mnuBranchSplit.PerformClick()
+        SplitAt(f, 1)
         Reply(Typed("Trib"))
         f.mnuBranchAdd.PerformClick()
         f.cboDSBranch.SelectedIndex = 2

@@ -180,7 +180,7 @@ Public Class ProjectTests
     ''' <summary>
     ''' A click on the arrow of a split button, which drops its menu.
     ''' </summary>
-    Private Shared Sub DropMenu(Button As Control)
+    Friend Shared Sub DropMenu(Button As Control)
         Raise(Button, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Button.Width - 4, 4, 0))
     End Sub
 
