@@ -94,7 +94,7 @@ Friend Class clsFilter
                 Reason = enumReason.LTdXMin
             ElseIf dSlopeChange > _dSlope And (Not (_NumValues = 2)) Then
                 Reason = enumReason.GTdSlope
-            ElseIf _LastY = _SacredY Then
+            ElseIf _LastY >= _SacredY Then
                 Reason = enumReason.Sacred
             Else
                 'Throwaway
