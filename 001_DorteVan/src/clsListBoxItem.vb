@@ -16,6 +16,7 @@ Public Class clsListBoxItem
     ''' ItemData plays no part.
     ''' </summary>
     Public Overrides Function Equals(obj As Object) As Boolean
+        If obj Is Nothing Then Return False
         Return (obj.ToString = Me.ItemString)
     End Function
 End Class
