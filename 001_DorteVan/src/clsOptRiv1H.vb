@@ -91,8 +91,8 @@ Namespace DorteVan
                     value = IO.Path.ChangeExtension(value, "hhs")
                 End If
                 If value <> "(Not Specified)" Then
-                    Project.RunOptions.HotstartName = GetLongFilename(value)
                     UseHotstart = True
+                    If value <> "NULL" Then Project.RunOptions.HotstartName = GetLongFilename(value)
                 End If
             End Set
         End Property
