@@ -70,8 +70,8 @@ Partial Friend Class frmAux
         Altitude = 3.1415                             ' radians
         SolarConst = 438
         Handle = 0
-        ' Pressure ratio is 1 at sea level. For example, 2532 ft gives about 0.368.
-        PressRatio = Math.Exp(-Elevation / 2532)      ' convert elevation to pressure ratio
+        ' Pressure ratio is 1 at sea level. For example, 25320 ft gives about 0.368.
+        PressRatio = Math.Exp(-Elevation / 25320)     ' convert elevation to pressure ratio
         TwoPiOver365 = 2 * Altitude / 365
         PhiRad = Altitude * Latitude / 180
         RadsToDgs = 180 / Altitude
@@ -95,17 +95,17 @@ Partial Friend Class frmAux
 
         Bubba = Math.Tan(PhiRad) * Math.Tan(DeltaRad)
         If Bubba <> 0 Then
-            Bubba = Math.Atan(CSng(Math.Sqrt(1 - Bubba * Bubba)) / Bubba)
+            Bubba = Math.Acos(Bubba)
             If Delta > 0 Then
                 Bubba = Altitude - Bubba
-            Else
-                Bubba = Altitude / 2
             End If
-            Sunrise = 12 - RadsToHours * Bubba + Factor
-            ' Sunset mirrors Sunrise about solar noon (12 + Factor). For example, Sunrise 6.5 with
-            ' Factor 1 gives Sunset 19.5.
-            Sunset = 24 - Sunrise + 2 * Factor
+        Else
+            Bubba = Altitude / 2
         End If
+        Sunrise = 12 - RadsToHours * Bubba + Factor
+        ' Sunset mirrors Sunrise about solar noon (12 + Factor). For example, Sunrise 6.5 with
+        ' Factor 1 gives Sunset 19.5.
+        Sunset = 24 - Sunrise + 2 * Factor
 
         Hour = DatePart(DateInterval.Hour, Date_Time)                             ' obtain the hour
         NextHour = Hour + 1                          ' set next hour as current hour plus one
