@@ -58,10 +58,10 @@ Partial Friend Class frmAux
 
                 Dim frmSelect As New WRDB.Graph.frmSelectTable(Aux.FileName, Project.ExpertMode)
                 '   Form for selecting a table
-                If frmSelect.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
+                If frmSelect.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then frmSelect.Dispose() : Exit Sub
                 '   Get the table to import data from
                 tblCurrent = frmSelect.SelectedTables(0)
-                frmSelect = Nothing
+                frmSelect.Dispose() : frmSelect = Nothing
 
                 '   Get the WRDB station ID to import data from
 
@@ -184,6 +184,7 @@ Partial Friend Class frmAux
                         ' list, so that list must already hold at least as many entries as
                         ' sglResults. An index past its end raises, the Catch reports it, and
                         ' constituents handled earlier stay overwritten.
+                        .Modified = True
                         For ii As Integer = 0 To UBound(sglResults)
                             .XSect(intXNode).Result(i)(ii) = Math.Round(sglResults(ii), intDecimals)
                         Next ii
@@ -554,6 +555,8 @@ Partial Friend Class frmAux
         Dim intXSectIndex As Integer = -1
         '   Index of the cross section shown in the requested column
 
+        If cboConstituent.SelectedIndex = -1 Then Exit Sub
+
         With Aux
             '    Add values
 
@@ -582,7 +585,9 @@ Partial Friend Class frmAux
             If e.RowIndex > .DateTime.Count - 1 Then GridNeedsUpdate = True
             '   Flag the grid as needing to be updated after editing is complete
             If e.ColumnIndex = 0 Then '   Date and time
-                If Not IsDBNull(e.Value) Then .DateTime(e.RowIndex) = e.Value
+                If Not IsDBNull(e.Value) Then
+                    If e.RowIndex > .DateTime.Count - 1 Then .DateTime.Add(CDate(e.Value)) Else .DateTime(e.RowIndex) = e.Value
+                End If
                 '   Store value
             Else
                 ' An empty cell is stored as 0.
@@ -590,7 +595,11 @@ Partial Friend Class frmAux
                 '   Index of the cross section shown in the edited column
                 If dctXSectNodes.TryGetValue(dgConst.Columns(e.ColumnIndex).HeaderText, intXSectIndex) Then
                     '   Data is to be stored
-                    .XSect(intXSectIndex).Result(dctConstIndices(cboConstituent.Text))(e.RowIndex) = CSng(IIf(IsDBNull(e.Value), 0, e.Value))
+                    If e.RowIndex > .XSect(intXSectIndex).Result(dctConstIndices(cboConstituent.Text)).Count - 1 Then
+                        .XSect(intXSectIndex).Result(dctConstIndices(cboConstituent.Text)).Add(CSng(IIf(IsDBNull(e.Value), 0, e.Value)))
+                    Else
+                        .XSect(intXSectIndex).Result(dctConstIndices(cboConstituent.Text))(e.RowIndex) = CSng(IIf(IsDBNull(e.Value), 0, e.Value))
+                    End If
                     '   Record
                 End If
             End If
@@ -618,6 +627,8 @@ Partial Friend Class frmAux
 
         Dim intXSectIndex As Integer = -1
         '   Index of the cross section shown in the requested column
+
+        If cboConstituent.SelectedIndex = -1 Then Exit Sub
 
         If dctXSectNodes.TryGetValue(dgScaleConst.Columns(e.ColumnIndex).HeaderText, intXSectIndex) Then
             With Aux.XSect(intXSectIndex)
