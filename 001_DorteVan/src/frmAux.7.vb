@@ -157,8 +157,8 @@ Partial Friend Class frmAux
                     tblGeneral.ColumnStyles(3).Width = 100
 
                     With dgRating
-                        ' RowCount is raised to 50 further down. The loop below writes one row per
-                        ' stored pair, so it relies on the table holding no more than 50 pairs.
+                        ' RowCount is raised further down to at least 50, and to one more than the stored
+                        ' pairs (the new-row line), so the loop below always has a row to write.
                         .RowCount = 21 : .ColumnCount = 3
                         .ScrollBars = ScrollBars.Vertical
 
@@ -167,7 +167,7 @@ Partial Friend Class frmAux
                             .AllowRowChange = True
                         End With
                         .ScrollBars = ScrollBars.Vertical
-                        .RowCount = 50
+                        .RowCount = System.Math.Max(50, Aux.XSect(0).Result(0).Count + 1)
                     End With
 
                     ' Result(0) holds depths and Result(1) discharges, matching the two grid
@@ -403,8 +403,12 @@ Partial Friend Class frmAux
                 End If
             Next
 
-            ' The row count is the number of checked cross sections.
-            dgv.SetHeadings(strData, False, lstXSects.CheckedItems.Count, False)
+            ' The row count is the number of cross sections the loops below will list.
+            Dim numRows As Integer = 0
+            For Each kvp As KeyValuePair(Of Integer, clsXSectAux) In Aux.XSect
+                If cboLatType.SelectedIndex = 0 OrElse cboLatType.SelectedIndex - 1 = kvp.Value.LatType Then numRows += 1
+            Next
+            dgv.SetHeadings(strData, False, numRows, False)
 
             With dgv.DataGridView
                 .ScrollBars = System.Windows.Forms.ScrollBars.Both
