@@ -125,6 +125,7 @@ Public Class frmGraph
             End With
 
         Catch ex As Exception
+            ErrorMsg("", ex)
 
 
         End Try
