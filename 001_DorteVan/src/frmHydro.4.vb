@@ -24,7 +24,7 @@ Partial Friend Class frmHydro
 
                 ' The warning does not stop the save; the branch is still stored with a zero or
                 ' negative coefficient.
-                If cboDSType.Text = "Rating Curve" And CDbl(txtDSAngle.Text) <= 0 Then
+                If cboDSType.Text = "Rating Curve" AndAlso CDbl(txtDSAngle.Text) <= 0 Then
                     WarningMsg("For branch '{0}' you indicated that a rating curve is to be used as the downstream boundary condition, however, the coefficient a was set to a number less than or equal to zero. Please edit this value or Riv1 will have an invalid downstream boundary condition.", BranchName)
                 End If
 
@@ -450,10 +450,10 @@ Partial Friend Class frmHydro
 
         ' The seed year must lie between the end year minus 50 and the start year, inclusive. For
         ' example, start 1995 and end 2020 allow 1970 to 1995.
-        If CInt(txtSeedYear.Text) + 50 < Year(dtEndDateH.Value) Then
+        If Val(txtSeedYear.Text) + 50 < Year(dtEndDateH.Value) Then
             WarningMsg("You must set the seed year to be no more than 50 years before the ending date of the simulation.")
             Return False
-        ElseIf CInt(txtSeedYear.Text) > Year(dtStartDateH.Value) Then
+        ElseIf Val(txtSeedYear.Text) > Year(dtStartDateH.Value) Then
             WarningMsg("You must set the seed year to be earlier than the starting date of the simulation.")
             Return False
         Else
