@@ -528,8 +528,9 @@ Partial Friend Class frmImport
             Case ContextMenuTypeEnum.DeleteRow
 
                 For row As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
-                    dgScale.Rows.RemoveAt(row)
-                    dgConversion.Rows.RemoveAt(row)
+                    dgScale.Rows.RemoveAt(e.RowIndex)
+                    dgConversion.Rows.RemoveAt(e.RowIndex)
+                    dgLoad.Rows.RemoveAt(e.RowIndex)
                 Next
 
                 'Renumber
@@ -541,6 +542,7 @@ Partial Friend Class frmImport
 
                 dgScale.Rows.Clear()
                 dgConversion.Rows.Clear()
+                dgLoad.Rows.Clear()
 
                 'Do NOT renumber rows
         End Select
