@@ -84,7 +84,7 @@ Friend Class frmPreferences
             ' When no location is stored, the browser starts in the WRDB folder under My
             ' Documents.
             If frmFolder.SelectedPath = "" Then frmFolder.SelectedPath = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\WRDB"
-            If frmFolder.ShowDialog = DialogResult.OK Then EditValue = frmFolder.SelectedPath Else EditValue = ""
+            If frmFolder.ShowDialog = DialogResult.OK Then EditValue = frmFolder.SelectedPath Else EditValue = value
         End Function
 
     End Class
@@ -148,6 +148,8 @@ Friend Class frmPreferences
 
         Try
 
+            If Not dgWaterQuality.EndEdit OrElse Not dgMeteorologic.EndEdit Then Exit Sub
+
             SaveForm()
 
             ' Mappings are written to the config file only when the project already names one. The
@@ -168,7 +170,8 @@ Friend Class frmPreferences
 
         Try
 
-            Dim strInitDir As String = IO.Path.GetDirectoryName(Project.FileName)
+            Dim strInitDir As String = ""
+            If Not String.IsNullOrEmpty(Project.FileName) Then strInitDir = IO.Path.GetDirectoryName(Project.FileName)
             Dim strFileFilter As String = arFileFilter(14)
             Dim strInitFilename As String = IO.Path.ChangeExtension(Project.FileName, ".cfg")
             Dim strTitle As String = "Save As"
@@ -386,6 +389,8 @@ Friend Class frmPreferences
 
     Private Sub btnNew_Click(sender As System.Object, e As System.EventArgs) Handles btnNew.Click
 
+        If Not dictConfiguration.ContainsKey(cboConfig.Text) Then Exit Sub
+
         Dim strGroup As String = InputBox("Enter name of new configuration group to be created; the PCodes will initially be copied from the currently selected group:", "New Configuration Group")
 
         ' Only the emptiness test uses the trimmed name. The duplicate check and the stored key
@@ -423,13 +428,20 @@ Friend Class frmPreferences
 
             cboConfig.Items.Remove(cboConfig.Text)
 
-            If cboConfig.Items.Count > 0 Then cboConfig.SelectedIndex = 0
+            If cboConfig.Items.Count > 0 Then
+                cboConfig.SelectedIndex = 0
+            Else
+                dgWaterQuality.VirtualMode = False
+                dgMeteorologic.VirtualMode = False
+            End If
 
         End If
 
     End Sub
 
     Private Sub btnRename_Click(sender As System.Object, e As System.EventArgs) Handles btnRename.Click
+
+        If Not dictConfiguration.ContainsKey(cboConfig.Text) Then Exit Sub
 
         Dim strGroup As String = InputBox("Enter new name for this configuration group:", "Rename Configuration Group")
 
