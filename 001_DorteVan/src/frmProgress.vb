@@ -250,7 +250,7 @@ Friend Class frmProgress
                         End If
                         .CurveList.Clear()
                         Dim Pts As New ZedGraph.LineItem(dgData.Columns(cboColumns.SelectedIndex).HeaderText &
-                                                         CStr(IIf(chkRiverMile.Checked, " Branch " & CStr(100), "")))
+                                                         CStr(IIf(chkRiverMile.Checked, " Branch " & CStr(1), "")))
                         Pts.Symbol.IsVisible = False
                         Pts.Color = Color.Red
                         ' The initial curve covers branch 1, and a new curve starts whenever the
