@@ -421,8 +421,8 @@ Partial Friend Class frmProject
             'determine which result files to open
             With Project.RunOptions
                 ' An HQ run lists both the H and Q tables. An R run lists only the main R table.
-                ' An RQ run lists only the Q tables here.
-                If LastRiv1Run = enumRiv1Type.Riv1R Then
+                ' An RQ run lists the main R table and the Q tables.
+                If LastRiv1Run = enumRiv1Type.Riv1R Or LastRiv1Run = enumRiv1Type.Riv1RQ Then
                     If .BMDMainR Then strTables.Add(.FileMainR)
                 ElseIf LastRiv1Run = enumRiv1Type.Riv1H Or LastRiv1Run = enumRiv1Type.Riv1HQ Then
                     If .BMDMainH Then strTables.Add(.FileMainH)
