@@ -96,7 +96,7 @@ Partial Friend Class frmProject
 			.ImageIndex = ilLargeIcons.Images.Count - 1
 			.ToolTipText = LCase(strFile)
 			.Tag = strFile
-			.Text = CStr(Path.GetFileName(strFile))
+			.Text = CStr(IIf(lvFileList.View = View.SmallIcon OrElse lvFileList.View = View.List, strFile, Path.GetFileName(strFile)))
 		End With
 	End Sub
 
@@ -295,18 +295,18 @@ Partial Friend Class frmProject
 
 	Private Sub txtHnp_Validated(sender As Object, e As EventArgs) Handles txtHnp.Validated
 		' Validating runs before this, so a blank box already reads "(Not Specified)" here. Run
-		' options tied to the old HNP file are cleared whenever the text differs from the stored
-		' path.
-		If txtHnp.Text <> Project.HNPFile Then
+		' options tied to the old HNP file are cleared whenever the long form of the text differs
+		' from the stored path.
+		If GetLongFilename(txtHnp.Text) <> Project.HNPFile Then
 			Project.RunOptions.HydName = ""
 			Project.RunOptions.FileMainH = ""
 		End If
 	End Sub
 
 	Private Sub txtQnp_Validated(sender As Object, e As EventArgs) Handles txtQnp.Validated
-		' Run option files tied to the old QNP file are cleared whenever the text differs from the
-		' stored path.
-		If txtQnp.Text <> Project.QNPFile Then
+		' Run option files tied to the old QNP file are cleared whenever the long form of the text
+		' differs from the stored path.
+		If GetLongFilename(txtQnp.Text) <> Project.QNPFile Then
 			Project.RunOptions.FileMainQ = ""
 			Project.RunOptions.FileMainQDA = ""
 			Project.RunOptions.FileHeatFlux = ""
