@@ -78,8 +78,10 @@ Partial Friend Class frmProject
                         ' The name is padded before it is cut, so names shorter than 15 characters
                         ' do not make Substring throw.
                         Dim XSectName As String = CStr(i + 1) & ". " & IIf(chkXSectNames.Checked, .XSect(i).Name.PadRight(15).Substring(0, 15), "")
-                        DrawText(g, XSectName, ScaledPicture.ScalePt(x - .XSect(i).Length / 2, y + 5, clsScaledPicture.ScaleUnits.UserToPixels),
-                                 90, StringAlignment.Far, StringAlignment.Center, New Font(picNetwork.Font, FontStyle.Regular), Brushes.Black)
+                        Using fntXSect As New Font(picNetwork.Font, FontStyle.Regular)
+                            DrawText(g, XSectName, ScaledPicture.ScalePt(x - .XSect(i).Length / 2, y + 5, clsScaledPicture.ScaleUnits.UserToPixels),
+                                     90, StringAlignment.Far, StringAlignment.Center, fntXSect, Brushes.Black)
+                        End Using
                         ymax = Math.Max(ymax, y + 5 + g.MeasureString(XSectName, picNetwork.Font).Width)
                         XSectNodeOld = XSectNodeOld - 1
                     Next i
@@ -98,6 +100,7 @@ Partial Friend Class frmProject
                     Dim fntBrName As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
                     DrawText(g, Trim(.Name), ScaledPicture.ScalePt((StartX + x) / 2, y - 25, clsScaledPicture.ScaleUnits.UserToPixels),
                              0, StringAlignment.Center, StringAlignment.Far, fntBrName, Brushes.Black)
+                    fntBrName.Dispose()
                     Dim s As String = ""
                     ' Choose is 1-based. Pass 1 labels the downstream end, right-aligned at
                     ' StartX. Pass 2 labels the upstream end, left-aligned at x. Each pass starts
@@ -170,6 +173,7 @@ Partial Friend Class frmProject
                         Else
                             xmax = Math.Max(x + ScaledPicture.ScaleDistX(g.MeasureString(s, fntBC).Width, clsScaledPicture.ScaleUnits.PixelsToUser), xmax)
                         End If
+                        fntBC.Dispose()
                     Next i
 
 
@@ -202,6 +206,7 @@ Partial Friend Class frmProject
                                 PenT.DashStyle = Drawing2D.DashStyle.Solid
                                 g.DrawLine(PenT, ScaledPicture.ScalePt(StartX + x2, 60 + level * yStep - yStep * (level - Level2), clsScaledPicture.ScaleUnits.UserToPixels), ScaledPicture.ScalePt(StartX + x2 + SizeX / 2, 60 + level * yStep - yStep * (level - Level2) + 10, clsScaledPicture.ScaleUnits.UserToPixels))
                                 g.DrawLine(PenT, ScaledPicture.ScalePt(StartX + x2, 60 + level * yStep - yStep * (level - Level2), clsScaledPicture.ScaleUnits.UserToPixels), ScaledPicture.ScalePt(StartX + x2 - SizeX / 2, 60 + level * yStep - yStep * (level - Level2) + 10, clsScaledPicture.ScaleUnits.UserToPixels))
+                                PenT.Dispose()
                                 DrawBranch(picNetwork, g, i, StartX + x2, AuxLat, AuxWit, AuxPow)
                             End If
                         End With
@@ -290,6 +295,7 @@ Partial Friend Class frmProject
                         bmpNetwork = New Bitmap(w, h)
                         Exit Do
                     Catch ex As Exception
+                        If w <= 1 Then bmpNetwork = Nothing : Exit Sub
                         w = CInt(w / 2)
                     End Try
                 Loop
@@ -364,7 +370,7 @@ Partial Friend Class frmProject
                             Next k2
                         End If
                     Next k
-                    DrawText(g, s.Substring(0, s.Length - 1), picNetwork.Width - 10, CInt(.ScaleY(ymax + 50, clsScaledPicture.ScaleUnits.UserToPixels)), 0, StringAlignment.Far, StringAlignment.Far, Nothing, Nothing)
+                    If s.Length > 0 Then DrawText(g, s.Substring(0, s.Length - 1), picNetwork.Width - 10, CInt(.ScaleY(ymax + 50, clsScaledPicture.ScaleUnits.UserToPixels)), 0, StringAlignment.Far, StringAlignment.Far, Nothing, Nothing)
                 End If
             End With
 
@@ -379,7 +385,9 @@ Partial Friend Class frmProject
                      New Rectangle(CInt(ScaledPicture.ScaleX(hsNetwork.Value, clsScaledPicture.ScaleUnits.UserToPixels)),
                                  vsNetwork.Value, slideBitmap.Width, slideBitmap.Height), GraphicsUnit.Pixel)
             g.Dispose()
+            Dim oldImage As Image = picNetwork.Image
             picNetwork.Image = slideBitmap
+            If Not oldImage Is Nothing Then oldImage.Dispose()
         Catch ex As Exception
             ErrorMsg("", ex)
         Finally
