@@ -706,7 +706,7 @@ Friend Class frmProgress
             lstMessages.Items.Add($"{Sect} computation time: {SWatch.Elapsed.TotalMinutes:0.00} minutes")
             lstMessages.TopIndex = lstMessages.Items.Count - 1
             btnPause.Visible = False
-            If AutoClose Then
+            If AutoClose AndAlso Not WasCancelled Then
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Me.Close()
             Else

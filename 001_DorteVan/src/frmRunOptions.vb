@@ -233,10 +233,13 @@ QualOK:
                 frmP.Riv1Type = model
                 ' Branches on the requested run type, not on the model currently running.
                 Select Case Riv1Type
-                    Case enumRiv1Type.Riv1H, enumRiv1Type.Riv1HQ
+                    Case enumRiv1Type.Riv1H, enumRiv1Type.Riv1HQ, enumRiv1Type.Riv1RQ
                         frmP.AutoClose = (model <> enumRiv1Type.Riv1Q)  'Only close to run riv1Q
-                        If frmP.ShowDialog(Me) = DialogResult.OK And model = enumRiv1Type.Riv1Q Then
+                        Dim dlgRun As DialogResult = frmP.ShowDialog(Me)
+                        If dlgRun = DialogResult.OK And model = enumRiv1Type.Riv1Q Then
                             Close()
+                        ElseIf dlgRun <> DialogResult.OK Then
+                            Exit For
                         End If
                     Case Else
                         frmP.AutoClose = False
@@ -246,8 +249,8 @@ QualOK:
                 End Select
             Next
 
-            ' Reached after all models have run. The dialog becomes visible again and the progress
-            ' form is released.
+            ' Reached after the models have run or a run did not finish. The dialog becomes visible
+            ' again and the progress form is released.
             Me.Visible = True
             frmP.Dispose()
             frmP = Nothing
