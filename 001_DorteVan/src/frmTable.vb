@@ -85,10 +85,13 @@ Public Class frmTable
 
                     'Get BMD data as data table
                     Dim BMD As New WRDB.Data.clsDataBMD
-                    BMD.Initialize(.DataSource)
-                    dt = BMD.GetDataTable
-                    BMD.Close()
-                    BMD.Dispose()
+                    Try
+                        BMD.Initialize(.DataSource)
+                        dt = BMD.GetDataTable
+                    Finally
+                        BMD.Close()
+                        BMD.Dispose()
+                    End Try
 
                 Else
 
