@@ -132,7 +132,7 @@ Partial Friend Class frmWizard
 		' Choose is 1-based, hence index + 1. For example, the third constant box (index 2) gets a
 		' maximum of 1000. The limits must follow the order of txtConst.
 		Dim maxVal As Single = Choose(index + 1, 35, 12, 1000, 25, 10, 100000)
-		If CDbl(txtConst(index).Text) < 0 Or CDbl(txtConst(index).Text) > maxVal Then
+		If Not IsNumeric(txtConst(index).Text) OrElse CDbl(txtConst(index).Text) < 0 OrElse CDbl(txtConst(index).Text) > maxVal Then
 			WarningMsg("The value must be in the range 0 to {0}.", maxVal)
 			e.Cancel = True
 		End If
@@ -183,14 +183,14 @@ Partial Friend Class frmWizard
 
 	Private Sub txtNumXSects_Validating(sender As Object, e As CancelEventArgs) Handles txtNumXSects.Validating
 		' Accepts 3 to 75 inclusive.
-		If CDbl(txtNumXSects.Text) < 3 Or CDbl(txtNumXSects.Text) > 75 Then
+		If Not IsNumeric(txtNumXSects.Text) OrElse CDbl(txtNumXSects.Text) < 3 OrElse CDbl(txtNumXSects.Text) > 75 Then
 			WarningMsg("The number of cross sections must be in the range 3 to 75.")
 			e.Cancel = True
 		End If
 	End Sub
 
 	Private Sub txtUSFlow_Validating(sender As Object, e As CancelEventArgs) Handles txtUSFlow.Validating
-		If CDbl(txtUSFlow.Text) < 10 Or CDbl(txtUSFlow.Text) > 100000 Then
+		If Not IsNumeric(txtUSFlow.Text) OrElse CDbl(txtUSFlow.Text) < 10 OrElse CDbl(txtUSFlow.Text) > 100000 Then
 			WarningMsg("The initial upstream flow must be in the range 10 cfs to 100,000 cfs.")
 			e.Cancel = True
 		End If
