@@ -191,10 +191,9 @@ Partial Friend Class frmXSect
           End If
         Next
       End With
+      LoadForm()
+      XSectLibrary.Modified = True
     End If
-
-    LoadForm()
-    XSectLibrary.Modified = True
   End Sub
   Private Sub btnRename_Click(sender As Object, e As EventArgs) Handles btnRename.Click
     Dim CurrentXSect As XSectGeomType = Me.CurrentXSect
@@ -209,14 +208,14 @@ Partial Friend Class frmXSect
         .Description = RenameForm.txtDescription.Text
 
         'Following If block was added to cover XSection naming change in DorteVan.dll
-        If HNPLoaded = False Then
-          If LoadHNPFile(Project.HNPFile, True) = False Then WarningMsg("Unable to load hydrodynamic file named ""{0}"". XSG library references will not be updated.", Project.HNPFile)
+        If HNPLoaded = False AndAlso LoadHNPFile(Project.HNPFile, True) = False Then
+          WarningMsg("Unable to load hydrodynamic file named ""{0}"". XSG library references will not be updated.", Project.HNPFile)
         Else
           With Hydro
             For b As Integer = 0 To .NumBranches - 1
               For x As Integer = 0 To .Branch(b).NumXSects - 1
                 ' Branch references are matched on LookupName against the old name.
-                If .Branch(b).XSect(x).LookupName = OldName Then .Branch(b).XSect(x).Name = CurrentXSect.Name
+                If .Branch(b).XSect(x).LookupName = OldName Then .Branch(b).XSect(x).LookupName = CurrentXSect.Name
               Next
             Next
           End With
