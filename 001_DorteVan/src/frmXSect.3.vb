@@ -35,7 +35,9 @@ Partial Friend Class frmXSect
         Dim Point As XSectPoint
 
         If XSect.Points IsNot Nothing Then
-            If e.RowIndex > (XSect.Points.Count - 1) Then XSect.Points.Add(Nothing)
+            Do While e.RowIndex > (XSect.Points.Count - 1)
+                XSect.Points.Add(Nothing)
+            Loop
         End If
         Point = XSect.Points(e.RowIndex)
 
