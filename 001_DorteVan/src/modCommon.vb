@@ -17,6 +17,8 @@ Module modCommon
                          Optional ByVal VerticalAlignment As StringAlignment = Drawing.StringAlignment.Near, _
                          Optional ByVal Font As Font = Nothing, _
                          Optional ByVal Brush As Brush = Nothing)
+        Dim OwnFont As Boolean = Font Is Nothing
+        Dim OwnBrush As Boolean = Brush Is Nothing
         If Font Is Nothing Then
             ' A new Font and Brush are created on every call that omits them.
             Font = New Font("Arial", 10)
@@ -40,6 +42,9 @@ Module modCommon
         g.DrawString(Text, Font, Brush, 0, 0, sf)
 
         g.Restore(State)
+        sf.Dispose()
+        If OwnFont Then Font.Dispose()
+        If OwnBrush Then Brush.Dispose()
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> _
@@ -556,6 +561,14 @@ Module modCommon
         End If
     End Sub
 
+    Private Function MaxTabIndex(ByVal Container As Control) As Integer
+        Dim iMax As Integer = -1
+        For Each c As Control In Container.Controls
+            iMax = Math.Max(iMax, c.TabIndex)
+        Next c
+        Return iMax
+    End Function
+
     Public Sub GetControlValues(ByVal RegAppName As String, _
                                 ByRef Container As Control)
         'sequence through all the controls immediately contained in 
@@ -567,9 +580,9 @@ Module modCommon
         Dim iTab As Integer
 
         'first do the controls in tab order
-        For iTab = 0 To Container.Controls.Count - 1
-            ' Children are visited in TabIndex order 0 to Count-1. A control whose TabIndex is
-            ' Count or higher is never visited, and controls sharing a TabIndex are all visited.
+        For iTab = 0 To MaxTabIndex(Container)
+            ' Children are visited in TabIndex order from 0 to the highest TabIndex present, and
+            ' controls sharing a TabIndex are all visited.
             For Each Cntl As Control In Container.Controls
                 If Cntl.TabIndex = iTab Then
                     GetControlValue(RegAppName, Cntl, "")
@@ -631,8 +644,8 @@ Module modCommon
         Dim iTab As Integer
 
         'first do the controls in tab order
-        For iTab = 0 To Container.Controls.Count - 1
-            ' Uses the same TabIndex order as GetControlValues, so the same controls are skipped.
+        For iTab = 0 To MaxTabIndex(Container)
+            ' Uses the same TabIndex order as GetControlValues, so the same controls are visited.
             For Each Cntl As Control In Container.Controls
                 If Cntl.TabIndex = iTab Then
                     SaveControlValue(RegAppName, Cntl)
