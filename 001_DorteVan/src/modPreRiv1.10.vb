@@ -148,8 +148,8 @@ Partial Public Module modPreRiv1
                             Dim CurrMonth As Integer = Reader.GetItem
                             Dim CurrDay As Integer = Reader.GetItem
                             Dim CurrTime As Double = Reader.GetItem
-                            .DateTime.Add(New Date(CurrYear, CurrMonth, CurrDay).AddHours(CurrTime))
                             If CurrYear = 9999 Then Exit Do
+                            .DateTime.Add(New Date(CurrYear, CurrMonth, CurrDay).AddHours(CurrTime))
                             ' Boundary files hold a single series kept under XSect key 0, with the
                             ' values on the same line as the date.
                             With .XSect(0)
