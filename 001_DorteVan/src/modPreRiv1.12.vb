@@ -193,7 +193,7 @@ Namespace DorteVan
                         p.CloseMainWindow()
                     End If
                 Next
-                Dim HelpPath = My.Application.Info.DirectoryPath + "\" + HelpPDF
+                Dim HelpPath = My.Application.Info.DirectoryPath + "\Help\" + HelpPDF
                 If Debugger.IsAttached Then
                     HelpPath = "D:\Project Files\Model_DorteVan\Document\Users Guide\DorteVan User's Guide.pdf"
                 End If
@@ -275,6 +275,7 @@ Namespace DorteVan
                                 Next
                             Catch ex As Exception
                                 Cancelled = True
+                                Exit Sub
                             End Try
                         End If
                     Else
