@@ -103,7 +103,7 @@ Partial Public Module modPreRiv1
                                         With .Branch(i)
                                             For j As Integer = 0 To .NumXSects - 1
                                                 With .XSect(j)
-                                                    NamesInUse.Add(.Name)
+                                                    NamesInUse.Add(.LookupName)
                                                 End With
                                             Next j
                                         End With
@@ -122,7 +122,7 @@ Partial Public Module modPreRiv1
                             End With
 
                         Case DialogResult.Cancel
-                            Return False
+                            InpFile.CloseFile() : Return False
                     End Select
                 Else
                     'Initialize Info into empty arrays
@@ -160,7 +160,7 @@ Partial Public Module modPreRiv1
                         End With
                         ' An empty reply, from Cancel or a cleared box, aborts the import. The
                         ' default single space trims to no prefix.
-                        If DefaultPrefix = "" Then Return False
+                        If DefaultPrefix = "" Then InpFile.CloseFile() : Return False
                         ' HEC-RAS prefixes are cut to one character and uppercased.
                         DefaultPrefix = Left(DefaultPrefix.Trim(), 1).ToUpper
 
@@ -356,6 +356,11 @@ Partial Public Module modPreRiv1
                 'Save cross-section Geometry for the final point
                 If Geom.Points IsNot Nothing Then XSectLibrary.XSects.Add(Geom)
 
+                If PrevXSectName <> "" Then
+                    WarningMsg("The following cross section names in the Library are duplicated:\n\n{0}\n\n" & _
+                        "Please examine the Cross Section Library file (and Hydrodynamic input file if applicable) and manually reassign names to avoid duplicates.", PrevXSectName)
+                End If
+
             Else
                 'Assume we have a HEC-2 file
                 If Not XSGOnly AndAlso Not Project.ExpertMode Then
@@ -380,7 +385,7 @@ Partial Public Module modPreRiv1
                 If Not XSGOnly Then Hydro.Initialize() : Hydro.Reset()
                 XSectLibrary.Initialize()
                 Dim T1 As String = "", T2 As String = "", T3 As String = "", InsideT1ER As Boolean = False
-                Dim ManningsN As Double = 0.0#, LibName As String = "", Comments As String = ""
+                Dim ManningsN As Double = 0.0#, LibName As String = "", Comments As String = "", ElevAdj As Double = 0.0#
                 Do Until InpFile.EndOfFile()
                     'Get next line
                     Line = InpFile.ReadLine()
@@ -418,7 +423,7 @@ Partial Public Module modPreRiv1
                                 "\n\n{1}\n\n{2}", _
                                 T1, T2, T3).Replace("\n", vbCr), _
                                 "Import HEC-2", " ")
-                            If DefaultPrefix = "" Then Return False
+                            If DefaultPrefix = "" Then InpFile.CloseFile() : Return False
                             ' HEC-2 prefixes keep up to two characters and keep their case.
                             DefaultPrefix = Left(DefaultPrefix.Trim(), 2)
                             If Not XSGOnly Then
@@ -500,9 +505,9 @@ Partial Public Module modPreRiv1
                             For i As Integer = 0 To DescriptionLines.Length - 1
                                 ' A comment line is matched to this section by number: the value
                                 ' after its first two characters is compared with the value after
-                                ' the first character of the name. For example, "XS 1200, bridge"
+                                ' the prefix of the name. For example, "XS 1200, bridge"
                                 ' matches "A1200".
-                                If Val(Mid(DescriptionLines(i), 3)) = Val(Mid(Geom.Name, 2)) Then
+                                If Val(Mid(DescriptionLines(i), 3)) = Val(Mid(Geom.Name, Len(DefaultPrefix) + 1)) Then
                                     Dim CommaPos As Integer = InStr(DescriptionLines(i), ",")
                                     ' When no comma is present, InStr returns 0, so the whole line
                                     ' is appended. A comma in the first 8 characters starts the
@@ -529,10 +534,13 @@ Partial Public Module modPreRiv1
                                 End If
                             End If
                             ' A nonzero value in this field is added to the bed elevation here.
-                            ' The GR cards later add the lowest elevation on top of it.
-                            If Not XSGOnly And Val(CardData(9)) <> 0.0# Then
+                            ' The GR cards later add the lowest elevation on top of it, and the
+                            ' library invert takes the same adjustment.
+                            ElevAdj = Val(CardData(8))
+                            If NumStas = 0 Then Geom.InvertElev += ElevAdj
+                            If Not XSGOnly And ElevAdj <> 0.0# Then
                                 'Adjust Bed Elevation
-                                Hydro.Branch(Hydro.NumBranches - 1).XSect(Hydro.Branch(Hydro.NumBranches - 1).NumXSects - 1).BedElevation += Val(CardData(9))
+                                Hydro.Branch(Hydro.NumBranches - 1).XSect(Hydro.Branch(Hydro.NumBranches - 1).NumXSects - 1).BedElevation += ElevAdj
                             End If
                         End With
 
@@ -553,7 +561,7 @@ Partial Public Module modPreRiv1
                                 If i > 1 Then 'we read the first "GR" line above and processed it
                                     Line = InpFile.ReadLine
                                     ReadHEC2Line(Line, Card, CardData)
-                                    If Card <> "GR" Then WarningMsg("Expected GR card; instead read {0} card.", Card) : Return False
+                                    If Card <> "GR" Then WarningMsg("Expected GR card; instead read {0} card.", Card) : InpFile.CloseFile() : Return False
                                 End If
                                 For j As Integer = 1 To 9 Step 2
                                     ' Fields j = 1, 3, 5, 7, 9 map to pairs 1 to 5 on the card, so
@@ -585,7 +593,7 @@ Partial Public Module modPreRiv1
                             Next i
 
                             'Initialize bed elevation
-                            Geom.InvertElev = BedElev
+                            Geom.InvertElev = BedElev + ElevAdj
                             If Geom.Points(0).Depth <> 0.0# Then
                                 Pt.Depth = 0.0#
                                 Pt.Station = Geom.Points(0).Station - 0.01
@@ -641,7 +649,7 @@ Partial Public Module modPreRiv1
             End If
             ' The input file is closed before any further dialogs, so the editor below can open
             ' it.
-            InpFile.CloseFile()
+            InpFile.CloseFile() : InpFile = Nothing
 
             'If truncating cross-section names
             If NamesTruncated Then
@@ -704,6 +712,7 @@ Partial Public Module modPreRiv1
             Return True
         Catch ex As Exception
             ' Any exception while parsing or saving ends up here and returns False.
+            If InpFile IsNot Nothing Then InpFile.CloseFile()
             ErrorMsg("", ex)
             Return False
         End Try
