@@ -38,6 +38,7 @@ Partial Public Module modPreRiv1
     Friend Function LoadPRJFile(ByVal PRJFile As String, Optional ByRef PathsWereReset As Boolean = False) As Boolean
 
 
+        Dim SR As clsFileIO = Nothing
         Try
 
             Dim ErrorFiles As New List(Of String)
@@ -48,7 +49,7 @@ Partial Public Module modPreRiv1
             ' is changed.
             If version = enumFileVersion.Invalid Then WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.") : Return False
 
-            Dim SR As New clsFileIO(PRJFile, clsFileIO.enumFileMode.Read)
+            SR = New clsFileIO(PRJFile, clsFileIO.enumFileMode.Read)
 
             'read the version - no action taken
             If version > enumFileVersion.Version_2_1_2 Then SR.ReadLine()
@@ -264,7 +265,7 @@ Partial Public Module modPreRiv1
             End While
             ' A project that has just been loaded starts out unmodified.
             Project.Modified = False
-            SR.CloseFile()
+            SR.CloseFile() : SR = Nothing
             If ErrorFiles.Count > 0 Or ExtDataFiles.Count > 0 Then
                 Dim Msg As String = "Attention: the following files identified in the PRJ file could not be found or were located in a folder other than that of (or beneath) the PRJ file:\n\n"
                 For Each file As String In ErrorFiles
@@ -287,6 +288,7 @@ Partial Public Module modPreRiv1
         Catch ex As Exception
             ' Any parse failure, such as a non-numeric count line, lands here. Project may already
             ' be partly filled when this happens.
+            If SR IsNot Nothing Then SR.CloseFile()
             ErrorMsg("", ex)
             Return False
         End Try
