@@ -163,7 +163,7 @@ Partial Public Module modPreRiv1
     ' Entries for which FileOrNull returns "NULL" are not listed. Listed names are stored in their
     ' long form.
     If FileOrNull(FileName, SilentCancel, Nothing, Nothing) <> "NULL" AndAlso GetFileVersion(GetLongFilename(FileName)) <> enumFileVersion.Version_2_1_3 AndAlso
-       Not lstOldVersionFiles.Contains(FileName) Then
+       Not lstOldVersionFiles.Contains(GetLongFilename(FileName)) Then
       lstOldVersionFiles.Add(GetLongFilename(FileName))
     End If
   End Sub
