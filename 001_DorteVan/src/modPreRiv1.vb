@@ -408,7 +408,7 @@ Partial Public Module modPreRiv1
 
                 'Set the initial directory - First check if a local initialization was passed
                 If String.IsNullOrEmpty(InitDir) AndAlso Not String.IsNullOrEmpty(Project.FileName) Then
-                    .InitialDirectory = Project.FileName
+                    .InitialDirectory = Path.GetDirectoryName(Project.FileName)
                 Else  'Otherwise, use the passed initialization value
                     .InitialDirectory = TestNull(InitDir, "")
                 End If
@@ -500,7 +500,7 @@ Partial Public Module modPreRiv1
                     If Project.FileName = "" Then
                         .InitialDirectory = GetSetting(REGAPP, "General", "InitDir")
                     Else
-                        .InitialDirectory = Project.FileName
+                        .InitialDirectory = Path.GetDirectoryName(Project.FileName)
                     End If
                 Else  'Otherwise, use the passed initialization value
                     .InitialDirectory = InitDir
