@@ -81,8 +81,9 @@ Friend Class InterpTimeSeries
             Case enumAggregate.Week
                 DL2 = DL1.AddDays(7)
             Case enumAggregate.Month
-                ' December rolls over to January of the next year; the day of month is kept.
-                DL2 = New Date(CInt(DL1.Year + IIf(DL1.Month = 12, 1, 0)), CInt(IIf(DL1.Month = 12, 1, DL1.Month + 1)), DL1.Day)
+                ' December rolls over to January of the next year; the day of month is kept, or
+                ' becomes the last day of a shorter next month.
+                DL2 = DL1.Date.AddMonths(1)
             Case enumAggregate.CalendarYear, enumAggregate.WaterYear, enumAggregate.ClimaticYear
                 DL2 = New Date(DL1.Year + 1, DL1.Month, DL1.Day)
             Case enumAggregate.Growing
