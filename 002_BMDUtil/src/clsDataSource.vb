@@ -75,6 +75,7 @@ Public Class clsDataSource
                     BMD2 = New BMD2Net.clsBMD2(FileName, True)
                     BMD2.Close()
                     BMD2 = New BMD2Net.clsBMD2(FileName, False)
+                    AddHandler BMD2.Progress, AddressOf ProgressHandler
                 End If
         End Select
     End Sub
@@ -443,7 +444,7 @@ Public Class clsDataSource
     Public Function Conc(t As Integer, Optional ForceSeek As Boolean = False) As Single(,)
         Select Case DataType
             Case enumDataType.BMD
-                Return BMD(t, True)
+                Return BMD(t, ForceSeek)
             Case enumDataType.BMD2
                 Dim result(BMD2.NumSegments - 1, BMD2.NumVariables - 1) As Single
                 Dim BMD2Conc As Single(,) = BMD2.DataAtTime(t)
