@@ -471,6 +471,10 @@ Public Class clsHydroLink
         If errcode <> 0 Then
             Throw New HydroLinkException
         End If
+        _hlclose(handle, errcode)
+        If errcode <> 0 Then
+            Throw New HydroLinkException
+        End If
 
     End Sub
 
@@ -549,6 +553,9 @@ Public Class clsHydroLink
             Dim creatorValue As enumCreator
 
             _hlgetcreator(handle, creatorValue, errcode)
+            If errcode <> 0 Then
+                Throw New HydroLinkException
+            End If
             Return creatorValue
         End Get
         Set(value As enumCreator)
