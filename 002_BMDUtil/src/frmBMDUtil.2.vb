@@ -46,7 +46,7 @@ Partial Public Class frmBMDUtil
 
     Private Sub cboDta_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboDta.SelectionChangeCommitted
 
-        lstDta(cboDta.SelectedIndex).HydOption = cboHydOption.SelectedIndex
+        If cboDta.SelectedIndex < lstDta.Count Then lstDta(cboDta.SelectedIndex).HydOption = cboHydOption.SelectedIndex
 
     End Sub
 
