@@ -368,6 +368,7 @@ Partial Public Class frmBMDUtil
                 'If the dataset is empty, don't even bother
                 If lstDta.Last.NumTimes = 0 Then
                     WarningMsg("This file contains no data and will not be loaded.")
+                    lstDta.Last.Close()                             'Properly close the file and free the lock
                     lstDta.Remove(lstDta.Last)
                     Exit Sub
                 End If
