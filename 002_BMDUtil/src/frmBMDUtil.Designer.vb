@@ -240,7 +240,7 @@ Partial Class frmBMDUtil
         '
         Me.mnuFileSaveBatch.Image = CType(resources.GetObject("mnuFileSaveBatch.Image"), System.Drawing.Image)
         Me.mnuFileSaveBatch.Name = "mnuFileSaveBatch"
-        Me.mnuFileSaveBatch.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
+        Me.mnuFileSaveBatch.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.mnuFileSaveBatch.Size = New System.Drawing.Size(199, 22)
         Me.mnuFileSaveBatch.Text = "&Save for Batch..."
         Me.mnuFileSaveBatch.ToolTipText = "Save settings for later batch operations"
