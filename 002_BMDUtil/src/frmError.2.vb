@@ -54,7 +54,9 @@ Public Class frmError
         Else
             Beep()
             ' Modal, so ErrorMsg returns only after the dialog closes.
-            Call New frmError(ErrorText, ex, Project).ShowDialog()
+            Using frm As New frmError(ErrorText, ex, Project)
+                frm.ShowDialog()
+            End Using
         End If
 
     End Sub
