@@ -80,12 +80,14 @@ Public Class frmSelectOption
         Else
             dlg.chkIgnore.Text = IgnoreText
         End If
-        dlg.ShowDialog()
+        dlg.ShowDialog(ParentForm)
         ' Storing Cancel here is harmless, since a remembered Cancel is never replayed and the
         ' question is asked again.
         If dlg.chkIgnore.Checked Then
             DoThisFromNowOn(FormCaption) = dlg.Result
         End If
-        Return dlg.Result
+        Dim SelectedResult As enumResult = dlg.Result
+        dlg.Dispose()
+        Return SelectedResult
     End Function
 End Class
