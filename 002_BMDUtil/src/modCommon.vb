@@ -2,6 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Printing
 Imports System.Globalization
 Imports System.IO
+Imports System.Linq
 Imports System.Net
 Imports System.Reflection
 Imports System.Text.RegularExpressions
@@ -35,7 +36,7 @@ Module modCommon
         FormatSQL = SqlString.Replace(vbCrLf, "\n").Replace("\n  ", " ").Replace("\n", " ").Replace("  ", " ")
         If ReplaceDataFields Then
             ' replace any data fields with [Data_Fields] for easier reading.
-            Do While FormatSQL.Contains("Dta.RecID")
+            Do While Regex.IsMatch(FormatSQL, "Dta\.RecID.*?AS Selected_By")
                 FormatSQL = Regex.Replace(FormatSQL, "Dta\.RecID.*?AS Selected_By", "<Data_Fields>")
             Loop
             For i As Integer = 1 To 9
@@ -282,14 +283,10 @@ Module modCommon
     ''' <param name="Container">The parent control, typically a form or GroupBox control</param>
     Public Sub GetControlValues(ByVal RegAppName As String, ByRef Container As Control)
         ' This in order so the controls get created the same each time
-        For i As Integer = 0 To Container.Controls.Count - 1
-            For Each ctl As Control In Container.Controls
-                If ctl.TabIndex = i Then
-                    GetControlValue(RegAppName, ctl)
-                    GetControlValues(RegAppName, ctl)
-                End If
-            Next
-        Next i
+        For Each ctl As Control In Container.Controls.Cast(Of Control)().OrderBy(Function(c) c.TabIndex)
+            GetControlValue(RegAppName, ctl)
+            GetControlValues(RegAppName, ctl)
+        Next
     End Sub
 
     ''' <summary>
@@ -362,14 +359,10 @@ Module modCommon
     ''' <param name="Container">The parent control, typically a form or GroupBox control</param>
     Public Sub SaveControlValues(ByVal RegAppName As String, ByRef Container As Control)
         ' This in order so the controls get created the same each time
-        For i As Integer = 0 To Container.Controls.Count - 1
-            For Each ctl As Control In Container.Controls
-                If ctl.TabIndex = i Then
-                    SaveControlValue(RegAppName, ctl)
-                    SaveControlValues(RegAppName, ctl)
-                End If
-            Next
-        Next i
+        For Each ctl As Control In Container.Controls.Cast(Of Control)().OrderBy(Function(c) c.TabIndex)
+            SaveControlValue(RegAppName, ctl)
+            SaveControlValues(RegAppName, ctl)
+        Next
 
     End Sub
 
@@ -719,15 +712,15 @@ Module modCommon
                         Case 2 ' DD  this appears on Win7/Samsung laptop
                             DateString = New Date(Now.Year, Now.Month, CInt(DateString.Substring(0, 2))).ToShortDateString
                         Case 3   ' DMM
-                            DateString = New Date(Now.Year, CInt(DateString.Substring(2, 1)), CInt(DateString.Substring(0, 2))).ToShortDateString
+                            DateString = New Date(Now.Year, CInt(DateString.Substring(1, 2)), CInt(DateString.Substring(0, 1))).ToShortDateString
                         Case 4   ' DDMM
                             DateString = New Date(Now.Year, CInt(DateString.Substring(2, 2)), CInt(DateString.Substring(0, 2))).ToShortDateString
                         Case 5   ' DMMYY
-                            DateString = New Date(Thread.CurrentThread.CurrentCulture.Calendar.ToFourDigitYear(CInt(DateString.Substring(3, 2))), CInt(DateString.Substring(2, 1)), CInt(DateString.Substring(0, 2))).ToShortDateString
+                            DateString = New Date(Thread.CurrentThread.CurrentCulture.Calendar.ToFourDigitYear(CInt(DateString.Substring(3, 2))), CInt(DateString.Substring(1, 2)), CInt(DateString.Substring(0, 1))).ToShortDateString
                         Case 6   ' DDMMYY
                             DateString = New Date(Thread.CurrentThread.CurrentCulture.Calendar.ToFourDigitYear(CInt(DateString.Substring(4, 2))), CInt(DateString.Substring(2, 2)), CInt(DateString.Substring(0, 2))).ToShortDateString
                         Case 7   ' DMMYYYY
-                            DateString = New Date(CInt(DateString.Substring(3, 4)), CInt(DateString.Substring(2, 1)), CInt(DateString.Substring(0, 2))).ToShortDateString
+                            DateString = New Date(CInt(DateString.Substring(3, 4)), CInt(DateString.Substring(1, 2)), CInt(DateString.Substring(0, 1))).ToShortDateString
                         Case 8   ' DDMMYYYY
                             DateString = New Date(CInt(DateString.Substring(4, 4)), CInt(DateString.Substring(2, 2)), CInt(DateString.Substring(0, 2))).ToShortDateString
                         Case Else
@@ -928,7 +921,7 @@ Module modCommon
         Try
             Dim ProgramPath As String = GetSetting(RegAppName, "ProgramPath", Filename, DefaultPath)
             While Not My.Computer.FileSystem.FileExists(IO.Path.Combine(ProgramPath, Filename))
-                If WarningMsg(String.Format("The requested program ({0}) was not found on the expected path ({1}).\n\n{2}\n\nDo you want to reselect the program path? Click OK to browse to a new location where the program is stored, or Cancel to abort.", Filename, ProgramPath.Replace("\", "\\"), ErrorMsg).ToFmt, "", Nothing, False, "WRDB Warning") = DialogResult.Cancel Then Return False
+                If WarningMsg(String.Format("The requested program ({0}) was not found on the expected path ({1}).\n\n{2}\n\nDo you want to reselect the program path? Click OK to browse to a new location where the program is stored, or Cancel to abort.", Filename, ProgramPath.Replace("\", "\\"), ErrorMsg), "", Nothing, False, "WRDB Warning") = DialogResult.Cancel Then Return False
                 Dim dlg As New VistaFolderBrowserDialog
                 dlg.Description = "Select folder containing program " & Filename
                 dlg.UseDescriptionForTitle = True
@@ -1000,8 +993,8 @@ Module modCommon
                         statuslabel = i
                     ElseIf TypeOf i Is ToolStripProgressBar AndAlso progressbar Is Nothing Then
                         progressbar = i
-                    ElseIf TypeOf i Is LinkLabel AndAlso lnkCancel Is Nothing Then
-                        lnkCancel = i
+                    ElseIf TypeOf i Is ToolStripControlHost AndAlso TypeOf DirectCast(i, ToolStripControlHost).Control Is LinkLabel AndAlso lnkCancel Is Nothing Then
+                        lnkCancel = DirectCast(DirectCast(i, ToolStripControlHost).Control, LinkLabel)
                     End If
                 Next
                 Exit For
