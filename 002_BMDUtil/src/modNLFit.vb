@@ -7,6 +7,7 @@ Module modNLFit
     ' Non-Linear Fit routines: used to compute "Fit Sine Curve" results
 
     Friend SineCurvePeriod As Integer
+    Private SineCurvePeriodExact As Double
     ''' <summary>
     ''' ComputeSineCurve treats an iteration count equal to this value as failure to converge.
     ''' </summary>
@@ -53,9 +54,10 @@ Module modNLFit
             y0(3) = System.Math.PI
             y1(3) = 0.0#
             y2(3) = 2.0# * System.Math.PI
-            ' Storing the Double period in the Integer field rounds it. USERFUNC fits with this
-            ' rounded value, while the residuals below use Period as given.
+            ' Storing the Double period in the Integer field rounds it. USERFUNC fits with the
+            ' exact copy, as the residuals below use Period as given.
             SineCurvePeriod = Period
+            SineCurvePeriodExact = Period
 
             ' NLFIT takes the upper bounds before the lower ones, hence y2 then y1.
             NLFIT(3, M, tDateTime, tValue, y0, y2, y1, P, STDDEV1, IRESP)
@@ -78,9 +80,9 @@ Module modNLFit
             End If
 
             'Check for either the Amplitude or mean = one of the limit bounds (within 0.0001 tolerance)
-            For IDX As Integer = 1 To 3
-                ' Absolute tolerance against each lower and upper bound, applied to the phase as
-                ' well. An amplitude of 0.00005 counts as sitting on its lower bound 0.
+            For IDX As Integer = 1 To 2
+                ' Absolute tolerance against each lower and upper bound, not applied to the phase.
+                ' An amplitude of 0.00005 counts as sitting on its lower bound 0.
                 If (System.Math.Abs(P(IDX) - y1(IDX)) < 0.0001 Or System.Math.Abs(P(IDX) - y2(IDX)) < 0.0001) Then
                     SameBound = True
                 End If
@@ -89,7 +91,7 @@ Module modNLFit
             If SameBound Or IRESP = 1 Then
                 ' One iteration means the loop ended on its first pass, either with no accepted
                 ' step or with changes below SCHECK's threshold.
-                MessageBox.Show(String.Format("The non-linear curve-fit algorithm stopped after {0} iterations with one or more parameters set to the minimum or maximum allowable value, indicating that an acceptable solution could not be found.{1}", IRESP, mText), "Non-Linear Curve Fit Non-Convergence Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(ToFmt(String.Format("The non-linear curve-fit algorithm stopped after {0} iterations with one or more parameters set to the minimum or maximum allowable value, indicating that an acceptable solution could not be found.{1}", IRESP, mText)), "Non-Linear Curve Fit Non-Convergence Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False 'Exit Function
             End If
 
@@ -155,9 +157,9 @@ Module modNLFit
         C = p(3)              ' phase angle
         cotfi = p(2)   ' amplitude
         PZ = p(1)        ' mean
-        ' The period comes from the module field, so SineCurvePeriod must be set before NLFIT
+        ' The period comes from the module field, so SineCurvePeriodExact must be set before NLFIT
         ' runs. The Static locals are reassigned on every call and carry nothing between calls.
-        W = (System.Math.PI * 2) / SineCurvePeriod
+        W = (System.Math.PI * 2) / SineCurvePeriodExact
         Y = PZ + cotfi * System.Math.Sin((W * X(k)) + C)
         ' Sin uses radians as the angle of measure
 
