@@ -155,6 +155,7 @@ Public Class clsBMD2
     ''' Nothing means the moment list has not been loaded yet.
     ''' </summary>
     Private lstMoments As List(Of Date) = Nothing
+    Private fileGeneration As Integer = 0
 
     <DllImport("kernel32.dll", EntryPoint:="SetDllDirectory", CharSet:=CharSet.Auto, SetLastError:=True)>
     Private Shared Function SetDllDirectory(lpPathName As String) As Boolean
@@ -485,6 +486,8 @@ Public Class clsBMD2
     ''' </summary>
     Public Function SegmentMetadataIndex(MetadataKey As String) As Integer
         Static _keys As List(Of String) = Nothing
+        Static _keys_generation As Integer = 0
+        If _keys_generation <> fileGeneration Then _keys = Nothing : _keys_generation = fileGeneration
 
         If _keys Is Nothing Then
             _keys = New List(Of String)
@@ -560,6 +563,8 @@ Public Class clsBMD2
     ''' </summary>
     Public Function VariableMetadataIndex(MetadataKey As String) As Integer
         Static _keys As List(Of String) = Nothing
+        Static _keys_generation As Integer = 0
+        If _keys_generation <> fileGeneration Then _keys = Nothing : _keys_generation = fileGeneration
 
         If _keys Is Nothing Then
             _keys = New List(Of String)
@@ -662,6 +667,8 @@ Public Class clsBMD2
             ' Static locals in an instance member exist once per instance. The moment array is
             ' copied on the first call and reused for every later lookup on this object.
             Static _moments() As Date = Nothing
+            Static _moments_generation As Integer = 0
+            If _moments_generation <> fileGeneration Then _moments = Nothing : _moments_generation = fileGeneration
 
             If _moments Is Nothing Then _moments = Moments.ToArray
 
@@ -784,6 +791,9 @@ Public Class clsBMD2
     ''' </summary>
     Public Overloads Function Open(Filename As String, Optional Optimized As Boolean = False) As Boolean
         If Not FileSystem.FileExists(Filename) Then Throw New FileNotFoundException("File was not found.", Filename)
+        If isOpen Then Me.Close()
+        lstMoments = Nothing
+        fileGeneration += 1
 
         Dim fname = New StringBuilder(Filename & Chr(0), 512)
         ' Optimized = True asks the library to optimize on read. Otherwise no optimization is
@@ -813,9 +823,9 @@ Public Class clsBMD2
         Return (errcode = 0)
     End Function
     Public Function Close() As Boolean
+        ' Closing an object that is not open makes no library call and reports success.
+        If Not isOpen Then Return True
         Try
-            ' Closing an object that is not open makes no library call and reports success.
-            If Not isOpen Then Return True
             bmd2close(handle, errcode)
             If errcode <> 0 Then Throw New BMD2Exception
             isOpen = False
@@ -829,7 +839,7 @@ Public Class clsBMD2
     Public Function Reopen() As Boolean
         Dim optimized = False
         If isOpen Then
-            optimized = optimized
+            optimized = IsOptimized()
             Me.Close()
         End If
         Return Open(Filename, optimized)
@@ -873,12 +883,14 @@ Public Class clsBMD2
             ' The cancel request is passed to the library, then the loop exits without waiting for
             ' 100 percent.
             If isCancelled Then
+                isCancelled = False
                 bmd2canceloptimization(handle, errcode)
                 If errcode <> 0 Then Throw New BMD2Exception
                 Exit Do
             End If
             Dim pct As UInteger
             bmd2getprogress(handle, pct, errcode)
+            If errcode <> 0 Then Throw New BMD2Exception
             If pct <> percent_complete Then percent_complete = pct
             System.Threading.Thread.Sleep(100)
             RaiseEvent Progress("Optimizing file...", percent_complete)
