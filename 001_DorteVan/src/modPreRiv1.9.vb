@@ -362,11 +362,9 @@ Partial Public Module modPreRiv1
                 Day = File.GetItem
                 Hour = File.GetItem
 
-                ' Unlike the other types, the date of the 9999 end record is stored before the
-                ' loop exits.
-                .DateTime.Add(New Date(Year, Month, Day).AddHours(Hour))
-
                 If Year = 9999 Then Exit Do
+
+                .DateTime.Add(New Date(Year, Month, Day).AddHours(Hour))
 
                 With .XSect(0)
                   For i = 0 To Aux.NumConst - 1
