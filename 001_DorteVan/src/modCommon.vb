@@ -96,8 +96,9 @@ Module modCommon
         ' The first Replace turns CRLF into CR and the second turns every CR into CRLF, so both
         ' CRLF and a bare CR end as CRLF. For example "a" CRLF "b" CR "c" becomes "a" CRLF "b"
         ' CRLF "c". A bare LF is left as it is.
-        Dim f As frmError = New frmError(ErrorText.Replace(vbCrLf, vbCr).Replace(vbCr, vbCrLf), ex)
-        f.ShowDialog()
+        Using f As frmError = New frmError(ErrorText.Replace(vbCrLf, vbCr).Replace(vbCr, vbCrLf), ex)
+            f.ShowDialog()
+        End Using
     End Sub
 
     Friend Function StringFormat(ByVal FormatString As String, _
