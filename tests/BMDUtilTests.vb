@@ -323,6 +323,9 @@ Public Class BMDUtilResultsTests
         Dim Deadline = Now.AddSeconds(20)
         Do Until frm.tvInfo.Nodes.Count > 8 OrElse Now > Deadline : Application.DoEvents() : Loop
         Assert.Equal($"Max. Difference:: {-106.0:N3} (Temp at Seg3)", frm.tvInfo.Nodes(8).Text)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.cboDta, {EventArgs.Empty})
+        Assert.Equal("(Difference between two BMD files)", frm.cboDta.Text)
+        Assert.Empty(Dismissed)
     End Sub
 
     <Fact>

@@ -150,6 +150,11 @@ Public Class RunTests
         BMD.Close()
         OpenBMD("river-HDA.bmd", 4).Close()
         Assert.True(File.Exists(Path.Combine(Dir, "river-H.out")))
+        'a hotstart file chosen in the run options is kept; none falls back to the linkage file
+        Dim Opt As New clsOptRiv1H With {.HotstartName = "other.hhs"}
+        Assert.EndsWith("other.hhs", Project.RunOptions.HotstartName)
+        Opt.HotstartName = ""
+        Assert.Equal(Project.RunOptions.HydName, Project.RunOptions.HotstartName)
     End Sub
 
     <Fact>
@@ -227,6 +232,10 @@ Public Class RunTests
         Dim BMD As New BMDUtil.clsBMD(Path.Combine(Dir, "river-R.bmd"), False)
         Assert.InRange(BMD.NumTimes, 1, 60 * 24)
         BMD.Close()
+        'a cancelled routing does not go on to water quality
+        Dim Msgs = RunModel(enumRiv1Type.Riv1RQ, CancelRun:=True)
+        Assert.DoesNotContain("Initializing Riv1Q", Msgs)
+        Assert.False(File.Exists(Path.Combine(Dir, "river-Q.mes")))
     End Sub
 
 End Class

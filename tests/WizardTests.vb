@@ -151,6 +151,7 @@ Public Class WizardTests
     <Theory>
     <InlineData("txtNumXSects", "2")>
     <InlineData("txtUSFlow", "5")>
+    <InlineData("txtUSFlow", "")>
     <InlineData("txtConst_0", "40")>
     <InlineData("dtEndH", "")>
     Public Sub FinishRefusesAnOutOfRangeEntry(Entry As String, Value As String)
@@ -161,7 +162,7 @@ Public Class WizardTests
         w.txtFileP.Text = PRJ
         If Entry = "dtEndH" Then w.dtEndH.Value = w.dtStartH.Value.AddHours(-1) Else w.Controls.Find(Entry, True)(0).Text = Value
         w.btnFinish.PerformClick()
-        Assert.Single(Messages)
+        Assert.Equal("MessageBoxForm", Assert.Single(Messages))
         Assert.Equal(DialogResult.None, w.DialogResult)
         Assert.False(File.Exists(PRJ))
         w.Dispose()
