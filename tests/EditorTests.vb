@@ -213,9 +213,19 @@ Public Class EditorTests
                                 d.txtName.Text = "S9" : d.txtDescription.Text = "Renamed"
                                 UI.Press(d, "OK")
                             End Sub)
+                   Assert.False(HNPLoaded)
                    f.btnRename.PerformClick()
                    Assert.Equal(-1, XSectIndex("S2"))
                    Assert.Equal(4, Points("S9").Count)
+                   Assert.Equal({"S1", "S1", "S9", "S9"}, Enumerable.Range(0, 4).Select(Function(x) Hydro.Branch(0).XSect(x).LookupName))
+                   ' Renamed again with the hydrodynamic file now loaded.
+                   UI.Reply(Sub(d As frmAddXSect)
+                                d.txtName.Text = "S8"
+                                UI.Press(d, "OK")
+                            End Sub)
+                   f.btnRename.PerformClick()
+                   Assert.Equal({"S1", "S1", "S8", "S8"}, Enumerable.Range(0, 4).Select(Function(x) Hydro.Branch(0).XSect(x).LookupName))
+                   Assert.Equal("XS3", Hydro.Branch(0).XSect(2).Name)
                End Sub)
     End Sub
 
@@ -493,6 +503,60 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    Private ReadOnly Ones As String = String.Join(" ", Enumerable.Repeat("1", 17))
+
+    ''' <summary>A boundary file: the heading (branch, steps, interpolation, type), unit scale and conversion factors, then Rows.</summary>
+    Private Function Bcf(Name As String, Heading As String, ParamArray Rows() As String) As String
+        Return Write(Name, {"DorteVan Version: 2.1.3", "Boundary", "", "", Heading, Ones, Ones}.Concat(Rows).ToArray)
+    End Function
+
+    ''' <summary>The 9999 end record is no step: the dates and the values keep one count, opened and appended.</summary>
+    <Fact>
+    Public Sub BcfEndRecordAddsNoDate()
+        Dim First = Bcf("us.bcf", "1 2 1 Q", $"2020 1 1 0 {Ones}", $"2020 1 1 1 {Ones}", "9999 1 1 0")
+        UI.Run(Sub()
+                   Aux().Close()
+                   FileEdit(First, enumFileType.BCFH)
+                   Assert.Equal(2, AuxForm.Aux.DateTime.Count)
+                   Assert.Equal(2, AuxForm.Aux.XSect(0).Result(0).Count)
+                   UI.Reply(UI.Typed(Bcf("later.bcf", "1 2 1 Q", $"2020 1 1 2 {Ones}", $"2020 1 1 3 {Ones}", "9999 1 1 0")))
+                   AuxForm.mnuFileAppend.PerformClick()
+                   Assert.Equal(4, AuxForm.Aux.DateTime.Count)
+                   Assert.Equal(4, AuxForm.Aux.XSect(0).Result(0).Count)
+               End Sub)
+    End Sub
+
+    ''' <summary>A rating table of 60 pairs opens whole and is saved whole.</summary>
+    <Fact>
+    Public Sub RatingTableOfSixtyPairsOpensAndSaves()
+        Dim Table = Bcf("ds.bcf", "1 99999 1 T", {"60"}.Concat(Enumerable.Range(1, 60).Select(Function(i) $"{i} {10 * i}")).ToArray)
+        UI.Run(Sub()
+                   Aux().Close()
+                   FileEdit(Table, enumFileType.BCFH)
+                   Assert.Equal("600", CStr(AuxForm.dgRating(1, 59).Value))
+                   AuxForm.mnuFileSave.PerformClick()
+                   Dim Lines = File.ReadAllLines(Table)
+                   Assert.Equal("60", Lines(7))
+                   Assert.Equal("60" & vbTab & "600", Lines(67))
+               End Sub)
+    End Sub
+
+    ''' <summary>Scale Factors on a boundary file lists its one series.</summary>
+    <Fact>
+    Public Sub BcfFactorsDialogListsTheBoundary()
+        UI.Run(Sub()
+                   Aux().Close()
+                   FileEdit("", enumFileType.BCFH, 1, 1, enumBCType.Flow)
+                   Dim Rows As Integer = -1
+                   UI.Reply(Sub(d As frmFactors)
+                                Rows = d.dgScale.RowCount
+                                UI.Press(d, "Cancel")
+                            End Sub)
+                   AuxForm.mnuEditFactors.PerformClick()
+                   Assert.Equal(1, Rows)
+               End Sub)
+    End Sub
+
     ''' <summary>Import… at XS2 from a WRDB project's table (hourly flow and temperature at S1): a row per step.</summary>
     <Fact>
     Public Sub ImportFromAWRDBTableShowsEveryStep()
@@ -547,6 +611,24 @@ Public Class EditorTests
                    Assert.Equal(enumDewPoint.WetBulb, f.Aux.DewPointOption)
                    Assert.InRange(f.Aux.XSect(0).Result(3)(0), 50, 79.9)
                    Assert.InRange(f.Aux.XSect(0).Result(3)(1), 60, 69.9)
+               End Sub)
+    End Sub
+
+    ''' <summary>Cloud cover from solar radiation (1800 kJ/m² in the hour from 01:00, near solar noon for the file's longitudes) is nearly the same at 5000 ft as at sea level.</summary>
+    <Fact>
+    Public Sub ConvertMetDataCloudCoverBarelyChangesWithElevation()
+        Met("2020 1 1 1 0 0 50 60 29.92 1800", "2020 1 1 2 0 0 50 60 29.92 1800")
+        UI.Run(Sub()
+                   Dim f = Aux("river.met")
+                   Dim Cover As New List(Of Single)
+                   UI.Reply("OK")
+                   For Each Elevation In {"0", "5000"}
+                       UI.Reply("OK", UI.Typed(Elevation))
+                       f.mnuConvertData.PerformClick()
+                       Cover.Add(f.Aux.XSect(0).Result(0)(0))
+                   Next
+                   Assert.InRange(Cover(0), 0.1, 0.9)
+                   Assert.InRange(Cover(1), Cover(0) - 0.05, Cover(0) + 0.05)
                End Sub)
     End Sub
 
