@@ -185,6 +185,23 @@ Public Class HydroTests
     End Sub
 
     <Fact>
+    Public Sub ASeedYearThatIsNoNumberIsRefused()
+        Dim f As frmHydro = Open()
+        Dim Seed As String = f.txtSeedYear.Text
+        f.txtSeedYear.Text = "abc"
+        Dim e As New System.ComponentModel.CancelEventArgs
+        Reply("OK")
+        Try
+            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtSeedYear, {e})
+        Finally
+            'the editor closes only on a seed year it takes
+            f.txtSeedYear.Text = Seed
+        End Try
+        Assert.True(e.Cancel)
+        Assert.Single(Seen, Function(s) s.StartsWith("Warning"))
+    End Sub
+
+    <Fact>
     Public Sub AddInsertRenameAndDeleteBranches()
         Dim f As frmHydro = Open()
         Reply(Typed("Trib"))

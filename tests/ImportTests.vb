@@ -218,6 +218,22 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub DeleteRowsOfTheSpecsDeletesTheSameRowsOfEveryGrid()
+        Dim Table As String = WRDBTable()
+        Using f As frmImport = NewBuilder()
+            Assert.True(Guarded(Function() f.LoadIMPFile(WriteSpec(1, {"XS1", Table, "S1"}, {"XS2", Table, "S2"}, {"XS1", Table, "S2"}))))
+            f.LoadForm()
+            f.dgXSect.ClearSelection()
+            f.dgXSect(0, 0).Selected = True : f.dgXSect(0, 1).Selected = True
+            Dim Menu As ContextMenuStrip = f.dgXSect.ContextMenuStrip
+            Dim Delete As ToolStripItem = Menu.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Delete Rows")
+            Guarded(Function() GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Menu, {New ToolStripItemClickedEventArgs(Delete)}))
+            Assert.Equal(Enumerable.Repeat(f.dgXSect.RowCount, 3), {f.dgScale, f.dgConversion, f.dgLoad}.Select(Function(dg) dg.RowCount))
+            Assert.Equal({"XS1", "S2"}, {CStr(f.dgXSect(0, 0).Value), CStr(f.dgXSect(2, 0).Value)})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GraphSettingsOfTheRunMenuNameTheBMDs()
         InitializeConstants()
         Project.RunOptions.Initialize(True)

@@ -381,6 +381,11 @@ Public Class ProjectTests
             Dim Scaled As Object = GetType(frmProject).GetField("ScaledPicture", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main)
             Assert.InRange(CSng(Scaled.ScaleX(.Maximum) - Scaled.ScaleX(.Value)), 0, Main.picDiagram.Width)
         End With
+        'a box narrowed to no width draws nothing
+        Main.picDiagram.Anchor = AnchorStyles.Top Or AnchorStyles.Left
+        Main.picDiagram.Width = 0
+        Main.mnuDiagramZoom200.PerformClick()
+        Assert.Equal({"Open"}, Shown)
     End Sub
 
     <Fact>
@@ -525,7 +530,7 @@ Public Class ProjectTests
         For Deck As Integer = 1 To 2
             Lines.AddRange({"T1 Deck " & Deck, "T2 Basin", "T3 Existing", Card("NC", {"0.1", "0.1", "0.035"})})
             For Station As Integer = 1 To 2
-                Lines.Add(Card("X1", {CStr(Deck * 100 + Station), "3", "0", "20", "1000", "1000", "1000"}))
+                Lines.Add(Card("X1", {CStr(Deck * 100 + Station), "3", "0", "20", "1000", "1000", "1000", "", "2.5"}))
                 Lines.Add(Card("GR", {"105", "0", "100", "10", "105", "20"}))
             Next
             Lines.AddRange({"EJ", "ER"})
@@ -542,6 +547,10 @@ Public Class ProjectTests
         Assert.Equal({"XSECT 2-2", "XSECT 2-1"}, Hydro.Branch(1).XSect.Take(2).Select(Function(x) x.Name))
         Assert.Equal(2000, Hydro.StartDate.Year)
         Assert.Equal(2, Hydro.NumCompSteps)
+        'the X1 card's elevation adjustment raises the bed of the section and of its library shape
+        Assert.Equal({102.5F, 102.5F}, Hydro.Branch(1).XSect.Take(2).Select(Function(x) x.BedElevation))
+        Assert.True(LoadXSGFile(InFolder("basin.xsg")))
+        Assert.All(XSectLibrary.XSects, Sub(x) Assert.Equal(102.5, x.InvertElev))
     End Sub
 
     <Fact>
@@ -644,6 +653,31 @@ Public Class ProjectTests
         Assert.Contains("Downstream", Cfg)
         Assert.DoesNotContain("Upstream", Cfg)
         Assert.DoesNotContain("Spare", Cfg)
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesNewWithEveryGroupDeletedAsksNothing()
+        OpenProject()
+        Typed.Enqueue("Upstream")
+        User = Sub(f)
+                   If TypeOf f Is frmPreferences Then
+                       With CType(f, frmPreferences)
+                           Do While .cboConfig.Items.Count > 0
+                               .btnDelete.PerformClick()
+                           Loop
+                           Try
+                               .btnNew.PerformClick()
+                           Finally
+                               .btnCancel.PerformClick()
+                           End Try
+                       End With
+                   Else
+                       Respond(f)
+                   End If
+               End Sub
+        Main.mnuEditPrefs.PerformClick()
+        Assert.DoesNotContain("New Configuration Group", Shown)
+        Assert.DoesNotContain("DorteVan Error", Shown)
     End Sub
 
     <Fact>
