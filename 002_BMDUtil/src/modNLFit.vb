@@ -6,8 +6,7 @@ Imports WRDB.Data
 Module modNLFit
     ' Non-Linear Fit routines: used to compute "Fit Sine Curve" results
 
-    Friend SineCurvePeriod As Integer
-    Private SineCurvePeriodExact As Double
+    Friend SineCurvePeriod As Double
     ''' <summary>
     ''' ComputeSineCurve treats an iteration count equal to this value as failure to converge.
     ''' </summary>
@@ -54,10 +53,8 @@ Module modNLFit
             y0(3) = System.Math.PI
             y1(3) = 0.0#
             y2(3) = 2.0# * System.Math.PI
-            ' Storing the Double period in the Integer field rounds it. USERFUNC fits with the
-            ' exact copy, as the residuals below use Period as given.
+            ' USERFUNC fits with this period, as the residuals below use Period as given.
             SineCurvePeriod = Period
-            SineCurvePeriodExact = Period
 
             ' NLFIT takes the upper bounds before the lower ones, hence y2 then y1.
             NLFIT(3, M, tDateTime, tValue, y0, y2, y1, P, STDDEV1, IRESP)
@@ -157,9 +154,9 @@ Module modNLFit
         C = p(3)              ' phase angle
         cotfi = p(2)   ' amplitude
         PZ = p(1)        ' mean
-        ' The period comes from the module field, so SineCurvePeriodExact must be set before NLFIT
+        ' The period comes from the module field, so SineCurvePeriod must be set before NLFIT
         ' runs. The Static locals are reassigned on every call and carry nothing between calls.
-        W = (System.Math.PI * 2) / SineCurvePeriodExact
+        W = (System.Math.PI * 2) / SineCurvePeriod
         Y = PZ + cotfi * System.Math.Sin((W * X(k)) + C)
         ' Sin uses radians as the angle of measure
 
