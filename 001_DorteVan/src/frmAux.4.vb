@@ -19,7 +19,7 @@ Partial Friend Class frmAux
 
         ' Calculates amount of cloud cover based on the Revised Lacis and Hansen parameterization (1974)
 
-        Dim Altitude As Single                        ' approximation of pi
+        Dim PiApprox As Single                        ' approximation of pi
         Dim SolarConst As Single                      ' solar constant (btu/hr/sq ft)
         Dim PressRatio As Single                      ' pressure ratio based on ground elevation
         Dim J As Integer                              ' iteration counter
@@ -63,21 +63,21 @@ Partial Friend Class frmAux
         Dim Length1 As Single                         ' altitude angle of sun
         Dim AmountOut As Single                       ' computed solar radiation
 
-        Dim Bubba As Single
+        Dim HourAngle As Single                       ' sunset hour angle (radians)
 
-        ' Altitude holds an approximation of pi, not a sun angle. Every degree, radian and hour
+        ' PiApprox holds an approximation of pi. Every degree, radian and hour
         ' conversion below is built from it, so changing it shifts all of them together.
-        Altitude = 3.1415                             ' radians
+        PiApprox = 3.1415                             ' radians
         SolarConst = 438
         Handle = 0
         ' Pressure ratio is 1 at sea level. For example, 25320 ft gives about 0.368.
         PressRatio = Math.Exp(-Elevation / 25320)     ' convert elevation to pressure ratio
-        TwoPiOver365 = 2 * Altitude / 365
-        PhiRad = Altitude * Latitude / 180
-        RadsToDgs = 180 / Altitude
-        DeltaMax = 23.45 * Altitude / 180
-        HourConstant = Altitude / 12
-        RadsToHours = 12 / Altitude
+        TwoPiOver365 = 2 * PiApprox / 365
+        PhiRad = PiApprox * Latitude / 180
+        RadsToDgs = 180 / PiApprox
+        DeltaMax = 23.45 * PiApprox / 180
+        HourConstant = PiApprox / 12
+        RadsToHours = 12 / PiApprox
         ' Zero-based day of year plus the fraction of the day. For example, 2 January at 06:00
         ' gives 1.25. Only Int(N) is used in the solar terms below.
         N = DatePart(DateInterval.DayOfYear, Date_Time) - 1 + DatePart(DateInterval.Hour, Date_Time) /
@@ -93,16 +93,16 @@ Partial Friend Class frmAux
         ' 90 and 75 give 1.
         Factor = (Longitude - LongitudeStd) / 15
 
-        Bubba = Math.Tan(PhiRad) * Math.Tan(DeltaRad)
-        If Bubba <> 0 Then
-            Bubba = Math.Acos(Bubba)
+        HourAngle = Math.Tan(PhiRad) * Math.Tan(DeltaRad)
+        If HourAngle <> 0 Then
+            HourAngle = Math.Acos(HourAngle)
             If Delta > 0 Then
-                Bubba = Altitude - Bubba
+                HourAngle = PiApprox - HourAngle
             End If
         Else
-            Bubba = Altitude / 2
+            HourAngle = PiApprox / 2
         End If
-        Sunrise = 12 - RadsToHours * Bubba + Factor
+        Sunrise = 12 - RadsToHours * HourAngle + Factor
         ' Sunset mirrors Sunrise about solar noon (12 + Factor). For example, Sunrise 6.5 with
         ' Factor 1 gives Sunset 19.5.
         Sunset = 24 - Sunrise + 2 * Factor
@@ -157,17 +157,17 @@ Partial Friend Class frmAux
                 ThisLength = Length1 / ThisLength
                 Length1 = Math.Atan(ThisLength)
             ElseIf Length1 <> -1 Then
-                Length1 = Altitude / 2
+                Length1 = PiApprox / 2
             Else
-                Length1 = -Altitude / 2
+                Length1 = -PiApprox / 2
             End If
 
             ' Below 0.01 radians (about 0.57°) of solar altitude, the sun is treated as down and 0
             ' is returned.
             If Not (Length1 < 0.01) Then
                 ' Optical air mass, scaled by the elevation pressure ratio. 180 * Length1 /
-                ' Altitude is the solar altitude in degrees.
-                K = PressRatio / (Math.Sin(Length1) + 0.15 * (180 * Length1 / Altitude + 3.885) ^ -1.253)
+                ' PiApprox is the solar altitude in degrees.
+                K = PressRatio / (Math.Sin(Length1) + 0.15 * (180 * Length1 / PiApprox + 3.885) ^ -1.253)
                 Temp = 0.00614 * Math.Exp(0.0489 * EP)
                 A1 = Math.Exp(-(0.465 + 0.0408 * Temp) * (0.129 + 0.171 * Math.Exp(-0.88 * K)) * K)
                 BetaO = Math.Exp(-(0.465 + 0.0408 * Temp) * (0.179 + 0.421 * Math.Exp(-0.721 * K)) * K)
