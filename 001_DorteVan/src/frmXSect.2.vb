@@ -82,19 +82,19 @@ Partial Friend Class frmXSect
       ' not asked about again.
       Static OKAll As Boolean = False
       With zgXSect.GraphPane
-        Dim CurveInCrisis As CurveItem = Nothing
-        Dim PtInCrisis As Integer
+        Dim NearestCurve As CurveItem = Nothing
+        Dim NearestPoint As Integer
 
-        If .FindNearestPoint(New PointF(e.X, e.Y), CurveInCrisis, PtInCrisis) Then
+        If .FindNearestPoint(New PointF(e.X, e.Y), NearestCurve, NearestPoint) Then
           ' The end points bound the section, so only interior points can be removed here.
-          If PtInCrisis = 0 Or PtInCrisis = CurveInCrisis.Points.Count - 1 Then
+          If NearestPoint = 0 Or NearestPoint = NearestCurve.Points.Count - 1 Then
             WarningMsg("You cannot use this utility to delete either the first or last point in the cross section.")
             Return False
           End If
-          If OKAll OrElse WarningMsg("Are you sure you want to delete the point at {0:0.00}, {1:0.00}?{2}{2}(You will not be warned again during this session)", CurveInCrisis.Points(PtInCrisis).X, CurveInCrisis.Points(PtInCrisis).Y, vbCr) = DialogResult.OK Then
+          If OKAll OrElse WarningMsg("Are you sure you want to delete the point at {0:0.00}, {1:0.00}?{2}{2}(You will not be warned again during this session)", NearestCurve.Points(NearestPoint).X, NearestCurve.Points(NearestPoint).Y, vbCr) = DialogResult.OK Then
             OKAll = True
             ' Assumes the curve's point order matches CurrentXSect.Points.
-            CurrentXSect.Points.RemoveAt(PtInCrisis)
+            CurrentXSect.Points.RemoveAt(NearestPoint)
             LoadXSect(CurrentXSect.Name)
             XSectLibrary.Modified = True
           End If
