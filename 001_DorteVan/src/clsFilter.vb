@@ -66,10 +66,10 @@ Friend Class clsFilter
 
             'Calc difference from last real
             Dim RunX As Single = ThisX - _LastX
-            Dim RisY As Single = ThisY - _LastY
+            Dim RiseY As Single = ThisY - _LastY
             ' A zero RunX gives Infinity or NaN, not an exception, so the Catch is not reached. A
             ' NaN slope change fails the ">" test below.
-            Dim Slope As Single = RisY / RunX  'tan theta in slpe formular
+            Dim Slope As Single = RiseY / RunX  'tan theta in slpe formular
             Dim dSlopeChange As Single = Math.Abs(Slope - _LastSlope)
 
             'Calc difference from last filtered
