@@ -631,24 +631,25 @@ Public Class ProjectTests
         Assert.Contains("Item" & vbLf & "Parameter Code" & vbLf & arConstituentID(0), Printed)
     End Sub
 
+    ''' <summary>Opens Preferences, drives it with Body and answers every other window.</summary>
+    Private Sub Preferences(Body As Action(Of frmPreferences))
+        User = Sub(f)
+                   If TypeOf f Is frmPreferences Then Body(CType(f, frmPreferences)) Else Respond(f)
+               End Sub
+        Main.mnuEditPrefs.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub PreferencesRenameAndDeleteTheSelectedGroup()
         OpenProject()
         For Each Name As String In {"Upstream", "Downstream", "Spare"}
             Typed.Enqueue(Name)
         Next
-        User = Sub(f)
-                   If TypeOf f Is frmPreferences Then
-                       With CType(f, frmPreferences)
-                           .btnNew.PerformClick() : .btnRename.PerformClick()
-                           .btnNew.PerformClick() : .btnDelete.PerformClick()
-                           .btnOK.PerformClick()
-                       End With
-                   Else
-                       Respond(f)
-                   End If
-               End Sub
-        Main.mnuEditPrefs.PerformClick()
+        Preferences(Sub(p)
+                        p.btnNew.PerformClick() : p.btnRename.PerformClick()
+                        p.btnNew.PerformClick() : p.btnDelete.PerformClick()
+                        p.btnOK.PerformClick()
+                    End Sub)
         Dim Cfg As String = File.ReadAllText(InFolder("Default.cfg"))
         Assert.Contains("Downstream", Cfg)
         Assert.DoesNotContain("Upstream", Cfg)
@@ -659,23 +660,16 @@ Public Class ProjectTests
     Public Sub PreferencesNewWithEveryGroupDeletedAsksNothing()
         OpenProject()
         Typed.Enqueue("Upstream")
-        User = Sub(f)
-                   If TypeOf f Is frmPreferences Then
-                       With CType(f, frmPreferences)
-                           Do While .cboConfig.Items.Count > 0
-                               .btnDelete.PerformClick()
-                           Loop
-                           Try
-                               .btnNew.PerformClick()
-                           Finally
-                               .btnCancel.PerformClick()
-                           End Try
-                       End With
-                   Else
-                       Respond(f)
-                   End If
-               End Sub
-        Main.mnuEditPrefs.PerformClick()
+        Preferences(Sub(p)
+                        Do While p.cboConfig.Items.Count > 0
+                            p.btnDelete.PerformClick()
+                        Loop
+                        Try
+                            p.btnNew.PerformClick()
+                        Finally
+                            p.btnCancel.PerformClick()
+                        End Try
+                    End Sub)
         Assert.DoesNotContain("New Configuration Group", Shown)
         Assert.DoesNotContain("DorteVan Error", Shown)
     End Sub
