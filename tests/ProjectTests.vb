@@ -661,9 +661,9 @@ Public Class ProjectTests
         OpenProject()
         Typed.Enqueue("Upstream")
         Preferences(Sub(p)
-                        Do While p.cboConfig.Items.Count > 0
+                        For i As Integer = 1 To p.cboConfig.Items.Count
                             p.btnDelete.PerformClick()
-                        Loop
+                        Next
                         Try
                             p.btnNew.PerformClick()
                         Finally
