@@ -1,8 +1,8 @@
 Imports System.Reflection
 Imports Xunit.Sdk
 
-' Mono's libgdiplus can free a font's family twice when the finalizer thread deletes a font
-' while the test's thread draws text ("double free or corruption" in GdipDeleteFontFamily).
+' Under Mono, libgdiplus can crash the test host ("double free or corruption" in
+' GdipDeleteFontFamily) when the finalizer thread deletes a font while a test runs.
 ' The fonts, bitmaps and brushes that the previous test left to the garbage collector are
 ' therefore finalized before each test, while the test's thread waits.
 <Assembly: Tests.FinalizeBeforeEachTest>
