@@ -111,6 +111,17 @@ Public Class BMDUtilJobsTests
     End Sub
 
     <Fact>
+    Public Sub MergedThatIsCancelledOpensNoMergedFile()
+        frm.OpenDta({WriteBmd("late.bmd", 3, 24), WriteBmd("early.bmd", 3)})
+        frm.SelectAll()
+        'Cancel is clicked while the first file's frames are written
+        AddHandler frm.lnkSelectAll.TextChanged, Sub() If frm.lnkSelectAll.Text = "Cancel" Then frm.BeginInvoke(Sub() frm.lnkSelectAll.PerformClick())
+        Answer(FileAs("merged.bmd", 1), Sub(f) CType(f, frmMerge).btnOK.PerformClick())
+        frm.mnuExtractMerged.PerformClick()
+        Assert.Equal(2, frm.cboDta.Items.Count)
+    End Sub
+
+    <Fact>
     Public Sub ExtractDifferencesWritesFirstMinusSecondInTheChosenFormat()
         frm.OpenDta({WriteBmd("a.bmd", 3), WriteBmd("b.bmd", 3, 0, 3)})
         frm.cboDta.SelectedIndex = 0

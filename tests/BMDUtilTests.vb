@@ -335,6 +335,27 @@ Public Class BMDUtilResultsTests
         Assert.Equal($"DO (mg/L):  {1.0:E3} - {203.0:E3}", Vars.Nodes(0).Text)
     End Sub
 
+    ''' <summary>
+    ''' Written on disk as it is created: a value reads back before Close, and a segment never named is
+    ''' stored with no name.
+    ''' </summary>
+    <Fact>
+    Public Sub CreatedBmdOnDiskReadsBackAndStoresUnnamedSegments()
+        Dim f = Path.Combine(Folder, "disk.bmd")
+        Dim bmd As New clsBMD(f, True, 1970, False, 2, 2, 1)
+        bmd.SegmentName(0) = "Seg1" : bmd.VarName(0) = "DO" : bmd.VarUnits(0) = "mg/L"
+        For t = 0 To 1
+            bmd.Time(t) = Start.AddHours(t)
+            bmd.Conc(0, 1, t) = 5 + t
+        Next
+        Assert.Equal(6.0F, bmd.Conc(0, 1, 1))
+        bmd.Close()
+        Dim r As New clsBMD(f, False)
+        Assert.Equal({"Seg1", ""}, {r.SegmentName(0), r.SegmentName(1)})
+        Assert.Equal(6.0F, r.Conc(0, 1, 1))
+        r.Close()
+    End Sub
+
     <Fact>
     Public Sub ExtractToBmd2TakesBranchAndRiverMileOfEachOwnSegment()
         frm.OpenDta(WriteRiver())

@@ -109,6 +109,15 @@ Public Class DorteVanStartTests
             'Second is on top; opening First from the list puts it there
             f.mnuFileMRU.DropDownItems(1).PerformClick()
             Assert.Equal(First, Project.FileName)
+            'a recent file that is gone is not opened, and the open project keeps its name
+            File.Delete(Second)
+            Dim Shown As New List(Of String)
+            Using Answer("OK", Shown)
+                f.mnuFileMRU.DropDownItems(1).PerformClick()
+            End Using
+            Assert.Equal({"OK"}, Shown)
+            Assert.Equal(First, Project.FileName)
+            f.mnuFileMRU.DropDownItems(1).PerformClick()
             f.Close()
 
             Dim Menu As New ToolStripMenuItem

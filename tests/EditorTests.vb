@@ -669,6 +669,68 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>A file of one time step is graphed too; the graph's time step is then 0.</summary>
+    <Fact>
+    Public Sub GraphMenuGraphsAFileOfOneStep()
+        Lat("one.lat", 0, 1)
+        UI.Run(Sub()
+                   Dim f = Aux("one.lat")
+                   Dim GraphFile = Path.GetTempPath & "DorteVan 3.0\one.Graph"
+                   File.Delete(GraphFile)
+                   f.ssTabMain.SelectedIndex = 1
+                   f.cboXSect.SelectedIndex = 0
+                   f.mnuGraphTS.PerformClick()
+                   Assert.Contains("TimeStep=0", File.ReadAllText(GraphFile))
+                   Dim Started As Process = Nothing
+                   UI.WaitFor(Function()
+                                  Started = Process.GetProcesses.FirstOrDefault(Function(p) CommandLine(p).Contains(GraphFile))
+                                  Return Started IsNot Nothing
+                              End Function, 10)
+                   Started?.Kill()
+               End Sub)
+    End Sub
+
+    ''' <summary>A new file's time steps are asked for; a step of zero is refused and asked again.</summary>
+    <Fact>
+    Public Sub NewFileRefusesATimeStepOfZero()
+        UI.Run(Sub()
+                   Open("river.lat", Function(p) p.mnuFileOpenLat)
+                   AuxForm.Close()
+                   ProjectForm.mnuFileCreateLat.PerformClick()
+                   Dim f = AuxForm
+                   f.lstXSects.SetItemChecked(0, True)
+                   f.lstConstituents.SetItemChecked(0, True)
+                   UI.Reply(UI.Typed("01/01/2020 00:00"), UI.Typed("01/01/2020 03:00"), UI.Typed("0"), "OK", UI.Typed("1"))
+                   f.ssTabMain.SelectedIndex = 1
+                   Assert.Contains(UI.Seen, Function(s) s.Contains("Invalid numeric format"))
+                   Assert.Equal(4, f.Aux.DateTime.Count)
+               End Sub)
+    End Sub
+
+    ''' <summary>Save As onto the file in the v1.2 format, cancelled at the format warning: the file stays as it was.</summary>
+    <Fact>
+    Public Sub SaveAsAnEarlierFormatCancelledKeepsTheFile()
+        Dim Pow = Write("river.pow", "DorteVan Version: 2.1.3", "Plant", "", "", "2 1 1 0", "3 1 1 1 1 2 0", "2020 1 1 0", "50", "20", "2020 1 1 1", "50", "20", "9999 1 1 0", "XS3", "XS2")
+        Dim Before = File.ReadAllText(Pow)
+        'the save dialog may still show for a moment after the overwrite prompt: the warning is waited for
+        Dim CancelTheWarning As Action(Of Form) = Nothing, Waits As Integer = 0
+        CancelTheWarning = Sub(d)
+                               Waits += 1
+                               If d.GetType.Name = "MessageBoxForm" OrElse Waits > 20 Then UI.Press(d, "Cancel") Else UI.Reply(CancelTheWarning)
+                           End Sub
+        UI.Run(Sub()
+                   Open("river.pow", Function(p) p.mnuFileOpenPow)
+                   UI.Reply(Sub(d As Form)
+                                Dim Owner = d.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                                CType(GetType(FileDialog).GetField("fileTypeComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Owner), ComboBox).SelectedIndex = 1
+                                UI.Typed(Pow)(d)
+                            End Sub, Sub(d As Form) UI.Press(d, "Yes", "OK"), CancelTheWarning)
+                   AuxForm.mnuFileSaveAs.PerformClick()
+                   Assert.Contains(UI.Seen, Function(s) s.Contains("earlier version"))
+                   Assert.Equal(Before, File.ReadAllText(Pow))
+               End Sub)
+    End Sub
+
     Private Function CommandLine(p As Process) As String
         Try
             Return File.ReadAllText($"/proc/{p.Id}/cmdline").Replace(vbNullChar, " ")

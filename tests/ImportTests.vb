@@ -122,6 +122,22 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub SpecOfAnUnknownVersionIsRefusedAndTheBuilderStaysUsable()
+        Dim Spec As String = WriteSpec(1, {"XS1", "NULL", "S1"})
+        File.WriteAllText(Spec, File.ReadAllText(Spec).Replace("2.1.3", "9.9"))
+        Dim Warned As Boolean = False
+        Using f As frmImport = NewBuilder()
+            Assert.False(Guarded(Function() f.LoadIMPFile(Spec), Function(d)
+                                                                     Warned = True
+                                                                     d.Close()
+                                                                     Return True
+                                                                 End Function))
+            Assert.True(Warned)
+            Assert.True(f.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BuildFileFromADataFileStairSteps()
         Dim Data As String = Path.Combine(Dir, "Gauge.out")
         File.WriteAllLines(Data, {"Date" & vbTab & "FLOWCFS" & vbTab & "TEMP", "01/01/2000 00:00" & vbTab & "3" & vbTab & "11",

@@ -249,6 +249,23 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub OpenIsRefusedWhileAnEditorKeepsItsChanges()
+        OpenProject()
+        File.Copy(PRJ, InFolder("copy.prj"))
+        User = Sub(f)
+                   If TypeOf f Is frmAux Then Return
+                   If Buttons(f).Any(Function(b) b.Text.Replace("&", "") = "Yes") Then Press(f, "Cancel") Else Respond(f)
+               End Sub
+        Main.mnuEditLatH.PerformClick()
+        AuxForm.txtDescription1.Text = "Edited inflows"
+        Typed.Enqueue(InFolder("copy.prj"))
+        Main.mnuFileOpen.PerformClick()
+        Assert.Equal(PRJ, Project.FileName)
+        Assert.Contains("river.prj", Main.Text)
+        Assert.False(AuxForm.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub UndoTakesBackTheLastEdit()
         OpenProject()
         Main.ActiveControl = Main.txtDescription
@@ -262,20 +279,30 @@ Public Class ProjectTests
     <Fact>
     Public Sub ReplaceChangesTheFolderOfEveryFile()
         OpenProject()
+        'a quality boundary on a branch past the last hydrodynamic one
+        Project.NumBranchesQ = 2 : Project.BranchQ(1).DSBCFile = InFolder("trib.bcf")
         Typed.Enqueue(Folder) : Typed.Enqueue("/elsewhere")
         Main.mnuEditReplace.PerformClick()
         Assert.Equal("/elsewhere/river.hnp", Main.txtHnp.Text)
         Assert.Equal("/elsewhere/river.bcf <US Branch 1>", Main.cboBcfH.Text)
+        Assert.Equal("/elsewhere/trib.bcf", Project.BranchQ(1).DSBCFile)
         Assert.True(Project.Modified)
+        'Reset Paths puts it in the project's folder too
+        Project.BranchQ(1).DSBCFile = "/moved/trib.bcf"
+        Main.mnuEditResetPaths.PerformClick()
+        Assert.Equal("/elsewhere/trib.bcf", Project.BranchQ(1).DSBCFile.Replace("\", "/"))
     End Sub
 
     <Fact>
     Public Sub ArchiveHoldsTheProjectAndEveryFileItNames()
         OpenProject()
+        'a quality boundary on a branch past the last hydrodynamic one
+        File.Copy(InFolder("river.bcf"), InFolder("trib.bcf"))
+        Project.NumBranchesQ = 2 : Project.BranchQ(1).USBCFile = InFolder("trib.bcf")
         Typed.Enqueue(InFolder("river.zip"))
         Main.mnuFileArchive.PerformClick()
         Using Zip As New ICSharpCode.SharpZipLib.Zip.ZipFile(InFolder("river.zip"))
-            Assert.Equal({"river.bcf", "river.hnp", "river.lat", "river.prj", "river.wit", "river.xsg"}, Zip.Cast(Of ICSharpCode.SharpZipLib.Zip.ZipEntry).Select(Function(z) Path.GetFileName(z.Name)).OrderBy(Function(n) n))
+            Assert.Equal({"river.bcf", "river.hnp", "river.lat", "river.prj", "river.wit", "river.xsg", "trib.bcf"}, Zip.Cast(Of ICSharpCode.SharpZipLib.Zip.ZipEntry).Select(Function(z) Path.GetFileName(z.Name)).OrderBy(Function(n) n))
         End Using
         Assert.StartsWith("Archive file", Shown.Last)
     End Sub

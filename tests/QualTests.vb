@@ -64,6 +64,16 @@ Public Class QualTests
         Return QNP
     End Function
 
+    ''' <summary> Saves the network as test.hnp and builds a QNP from it, as File | Build does. </summary>
+    Private Sub BuildFromHNP()
+        Dim HNP As String = Path.Combine(Folder, "test.hnp")
+        Assert.True(SaveHNPFile(HNP))
+        Project.HNPFile = HNP
+        HNPLoaded = False
+        Hydro.NumBranches = 0
+        Assert.True(BuildQNP())
+    End Sub
+
     Private Shared Function KineticsRow(ByVal dg As DataGridView, ByVal Index As Integer) As DataGridViewRow
         Return dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Tag) = Index)
     End Function
@@ -100,13 +110,8 @@ Public Class QualTests
 
     <Fact>
     Public Sub BuildQNPFromAnHNPGivesItsCrossSections()
-        Dim HNP As String = Path.Combine(Folder, "test.hnp"), QNP As String = Path.Combine(Folder, "built.qnp")
-        Assert.True(SaveHNPFile(HNP))
-        Project.HNPFile = HNP
-        HNPLoaded = False
-        Hydro.NumBranches = 0
-
-        Assert.True(BuildQNP())
+        Dim QNP As String = Path.Combine(Folder, "built.qnp")
+        BuildFromHNP()
         Dim f As frmQual = QualForm
         Application.DoEvents()
         Assert.Equal({"XS1", "XS2", "XS3"}, f.lstPrint.Items.Cast(Of String).ToArray)
@@ -122,6 +127,35 @@ Public Class QualTests
             Assert.Equal(1.0F, .Kinetics(76))
         End With
         Assert.Equal(1.047F, Qual.Kinetics(0))
+    End Sub
+
+    ''' <summary>
+    ''' A QNP whose names differ from the HNP's in both branches loads: each branch warns once, and
+    ''' QNPErr.txt beside it lists every mismatch.
+    ''' </summary>
+    <Fact>
+    Public Sub NamesDifferingFromTheHnpInTwoBranchesAreAllListed()
+        ReDim Preserve Hydro.Branch(1)
+        Hydro.NumBranches = 2
+        Hydro.Branch(1).Initialize()
+        With Hydro.Branch(1)
+            .Name = "Trib" : .NumXSects = 3 : .DSBranch = 0
+            For x As Integer = 0 To 2
+                .XSect(x).Name = "T" & (x + 1)
+            Next
+        End With
+        Dim QNP As String = Path.Combine(Folder, "test.qnp")
+        BuildFromHNP()
+        Assert.True(SaveQNPFile(QNP))
+        For b As Integer = 0 To 1
+            Hydro.Branch(b).XSect(1).Name = "Renamed" & b
+        Next
+        UI.Run(Sub()
+                   UI.Reply("OK", "OK")
+                   Assert.True(LoadQNPFile(QNP, False))
+                   Assert.Equal(2, UI.Seen.Count)
+               End Sub)
+        Assert.Equal(2, File.ReadAllLines(Path.Combine(Folder, "QNPErr.txt")).Length)
     End Sub
 
     <Fact>

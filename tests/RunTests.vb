@@ -134,6 +134,7 @@ Public Class RunTests
         Assert.InRange(Value(BMD, "Outflow", "M4"), 165, 175)
         Assert.InRange(Value(BMD, "Outflow", "M3") - Value(BMD, "Outflow", "M2"), 49, 51)
         Assert.True(Value(BMD, "Elevation", "M4") > 107)
+        Assert.Equal(BMD.Time(72), BMD.EndTime)
         BMD.Close()
         Assert.True(File.Exists(Path.Combine(Dir, "river.hyd")))
     End Sub
@@ -232,10 +233,12 @@ Public Class RunTests
         Dim BMD As New BMDUtil.clsBMD(Path.Combine(Dir, "river-R.bmd"), False)
         Assert.InRange(BMD.NumTimes, 1, 60 * 24)
         BMD.Close()
-        'a cancelled routing does not go on to water quality
+        'a cancelled routing does not go on to water quality, and its earlier results stay
+        File.WriteAllText(Path.Combine(Dir, "river-Q.bmd"), "earlier results")
         Dim Msgs = RunModel(enumRiv1Type.Riv1RQ, CancelRun:=True)
         Assert.DoesNotContain("Initializing Riv1Q", Msgs)
         Assert.False(File.Exists(Path.Combine(Dir, "river-Q.mes")))
+        Assert.Equal("earlier results", File.ReadAllText(Path.Combine(Dir, "river-Q.bmd")))
     End Sub
 
 End Class

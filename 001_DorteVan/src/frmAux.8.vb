@@ -374,10 +374,9 @@ Partial Friend Class frmAux
                     GraphIni.SetKeyText($"Graph{GraphIndex}", "NumSeries", NumSeries, "alwayscreate")
                     GraphIni.SetKeyText($"Graph{GraphIndex}", "GraphType", GraphTypeInt, "alwayscreate")
                     ' The graph time step is the gap between the first two date-times in minutes.
-                    ' For example, 00:00 and 01:00 give 60. At least two time steps are needed
-                    ' here.
+                    ' For example, 00:00 and 01:00 give 60. A single time step gives 0.
                     GraphIni.SetKeyText($"Graph{GraphIndex}", "TimeStep",
-                                        .DateTime(1).Subtract(.DateTime(0)).TotalMinutes, "alwayscreate")
+                                        If(.DateTime.Count > 1, .DateTime(1).Subtract(.DateTime(0)).TotalMinutes, 0), "alwayscreate")
 
 
                     For SeriesIndex As Integer = 0 To NumSeries - 1
@@ -542,7 +541,7 @@ Partial Friend Class frmAux
                                                    "(fractional hours are allowed; e.g., 0.25 = 15 minutes):", "Enter Time Step", TimeStep)
 
                                 If TimeStep = "" Then Exit Sub 'End if user cancels
-                                If IsNumeric(TimeStep) Then Exit Do
+                                If IsNumeric(TimeStep) AndAlso CDbl(TimeStep) > 0 Then Exit Do
                                 WarningMsg("Invalid numeric format was used; please try again.")
                             Loop
 

@@ -27,9 +27,10 @@ Partial Friend Class frmImport
         eFileVersion = GetFileVersion(FileName)
 
         ' A version of 0 means the file is not recognised. This return comes before the reader is
-        ' opened, so there is nothing to close.
+        ' opened, so there is nothing to close; the form is enabled again here.
         If eFileVersion = 0 Then
             WarningMsg("The file was found to be created by a newer or unrecognized version of DorteVan and cannot be opened with this version.")
+            Enabled = True
             Return False
         End If
 

@@ -61,11 +61,11 @@ Partial Friend Class frmProject
                             .XSGFile = Replace(.XSGFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
                             .LatFileQ = Replace(.LatFileQ, str1Find, str2Replace, 1, 1, CompareMethod.Text)
                             .PowFile = Replace(.PowFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
-                            ' BranchQ is indexed with the H branch count too, so it must hold at
-                            ' least NumBranchesH entries.
                             For n1 As Integer = 0 To .NumBranchesH - 1
                                 If .BranchH(n1).USBCFile <> "" Then .BranchH(n1).USBCFile = Replace(.BranchH(n1).USBCFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
                                 If .BranchH(n1).DSBCFile <> "" Then .BranchH(n1).DSBCFile = Replace(.BranchH(n1).DSBCFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
+                            Next
+                            For n1 As Integer = 0 To .NumBranchesQ - 1
                                 If .BranchQ(n1).USBCFile <> "" Then .BranchQ(n1).USBCFile = Replace(.BranchQ(n1).USBCFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
                                 If .BranchQ(n1).DSBCFile <> "" Then .BranchQ(n1).DSBCFile = Replace(.BranchQ(n1).DSBCFile, str1Find, str2Replace, 1, 1, CompareMethod.Text)
                             Next
@@ -108,6 +108,8 @@ Partial Friend Class frmProject
                         For n1 As Integer = 0 To .NumBranchesH - 1
                             If .BranchH(n1).USBCFile <> "" Then .BranchH(n1).USBCFile = strProjDir & "\" & Path.GetFileName(.BranchH(n1).USBCFile)
                             If .BranchH(n1).DSBCFile <> "" Then .BranchH(n1).DSBCFile = strProjDir & "\" & Path.GetFileName(.BranchH(n1).DSBCFile)
+                        Next
+                        For n1 As Integer = 0 To .NumBranchesQ - 1
                             If .BranchQ(n1).USBCFile <> "" Then .BranchQ(n1).USBCFile = strProjDir & "\" & Path.GetFileName(.BranchQ(n1).USBCFile)
                             If .BranchQ(n1).DSBCFile <> "" Then .BranchQ(n1).DSBCFile = strProjDir & "\" & Path.GetFileName(.BranchQ(n1).DSBCFile)
                         Next
@@ -325,14 +327,14 @@ Partial Friend Class frmProject
             End Select
         End If
 
-        ' FileName is set before CloseAllForms runs, so it holds the chosen file even if closing
-        ' is refused.
-        Project.FileName = FileName
+        ' FileName is taken only once the chosen file has loaded, so a refused close or a failed
+        ' load keeps the current project's name.
         If CloseAllForms() Then
             Dim b As Boolean = False
             ' b comes back from LoadPRJFile and is applied as the Modified flag below. It is set
             ' after LoadForm and CheckFileVersions, so it overrides any flag they raise.
-            If LoadPRJFile(Project.FileName, b) Then
+            If LoadPRJFile(FileName, b) Then
+                Project.FileName = FileName
                 ' Load Heads Node Points File & Other Files
                 HNPLoaded = False
                 LoadHNPFile(Project.HNPFile, True)
@@ -436,12 +438,13 @@ Partial Friend Class frmProject
             ' An empty result means the open dialog was cancelled, and the current project is
             ' kept.
             If File <> "" Then
-                ' Unload all open windows except Map form
-                CloseAllForms()
-                Project.FileName = File
+                ' Unload all open windows except Map form; a window that stays open keeps the
+                ' current project
+                If Not CloseAllForms() Then Exit Sub
 
                 Dim b As Boolean = False
                 If LoadPRJFile(File, b) Then
+                    Project.FileName = File
                     ' Load Heads Node Points File if one specified; other files handled by frmHnp
                     CheckFileVersions()
                     HNPLoaded = False

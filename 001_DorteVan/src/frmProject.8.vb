@@ -27,10 +27,10 @@ Partial Friend Class frmProject
             zf = ZipFile.Create(ArchName)
             With Project
                 Dim FileNum As Integer = 0
-                ' Seven fixed files plus the project file give 8, then four boundary files per
-                ' branch and one per met file. For example, 3 branches and 2 met files give 8 + 12
-                ' + 2 = 22.
-                Dim Cnt As Integer = 8 + .NumBranchesH * 4 + .NumMetFiles
+                ' Seven fixed files plus the project file give 8, then two boundary files per H
+                ' and per Q branch and one per met file. For example, 3 H and 3 Q branches and 2
+                ' met files give 8 + 12 + 2 = 22.
+                Dim Cnt As Integer = 8 + (.NumBranchesH + .NumBranchesQ) * 2 + .NumMetFiles
                 AddToZip(zf, .HNPFile, FileNum, Cnt)
                 AddToZip(zf, .QNPFile, FileNum, Cnt)
                 AddToZip(zf, .LatFileH, FileNum, Cnt)
@@ -41,8 +41,8 @@ Partial Friend Class frmProject
                 For i As Integer = 0 To .NumBranchesH - 1
                     AddToZip(zf, .BranchH(i).USBCFile, FileNum, Cnt)
                     AddToZip(zf, .BranchH(i).DSBCFile, FileNum, Cnt)
-                    ' BranchQ is indexed over the BranchH range, so it must hold at least
-                    ' NumBranchesH entries.
+                Next i
+                For i As Integer = 0 To .NumBranchesQ - 1
                     AddToZip(zf, .BranchQ(i).USBCFile, FileNum, Cnt)
                     AddToZip(zf, .BranchQ(i).DSBCFile, FileNum, Cnt)
                 Next i

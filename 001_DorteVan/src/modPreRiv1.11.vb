@@ -25,6 +25,14 @@ Partial Public Module modPreRiv1
 
             With Aux
 
+                ' This prompt comes before the old file is renamed, so cancelling returns False
+                ' with the file as it was.
+                If SaveAsVersion < enumFileVersion.Version_2_0_1 Then
+                    If WarningMsg("This file will be saved using the file format associated with an earlier version of DorteVan. You may lose important information by doing this.\n\nAre you sure you want to continue?") = DialogResult.Cancel Then
+                        Return False
+                    End If
+                End If
+
                 'create name for old file
                 sFileType = Path.GetExtension(.FileName)
                 ' The backup keeps the full old name and appends ".bak", so "river.LAT" becomes
@@ -50,14 +58,6 @@ Partial Public Module modPreRiv1
 
                 'Write to New File
                 If SaveAsVersion > enumFileVersion.Version_1_2 Then FileIO.WriteLine($"DorteVan Version: {VersionText(SaveAsVersion)}")
-
-                ' This prompt comes after the old file has been renamed and the new one opened.
-                ' Cancelling returns False, and the Finally block still closes the new file.
-                If SaveAsVersion < enumFileVersion.Version_2_0_1 Then
-                    If WarningMsg("This file will be saved using the file format associated with an earlier version of DorteVan. You may lose important information by doing this.\n\nAre you sure you want to continue?") = DialogResult.Cancel Then
-                        Return False
-                    End If
-                End If
 
                 ' Each of the three description lines must stay on one line. CR becomes "; " and
                 ' LF is dropped, so "a" CR LF "b" is written as "a; b".

@@ -291,15 +291,21 @@ Partial Module modPreRiv1
         If Filename.StartsWith("(") Then Return False
         ' --- Try to write a file
         Try
+            FileExists = My.Computer.FileSystem.FileExists(Filename)
             ' --- Check to see whether the file path and name can be opened
             If FileMode = enumFileMode.Write Then
+                ' --- An existing file is opened for appending, which writes nothing into it
+                If FileExists Then
+                    IO.File.Open(Filename, IO.FileMode.Append, IO.FileAccess.Write).Close()
+                    Return True
+                End If
                 ' --- Try to write a file
                 My.Computer.FileSystem.WriteAllText(Filename, "test", False)
                 ' --- Delete the temporary file
                 My.Computer.FileSystem.DeleteFile(Filename)
                 Return True
             Else
-                Return My.Computer.FileSystem.FileExists(Filename)
+                Return FileExists
             End If
         Catch ex As Exception
             Return False

@@ -19,9 +19,10 @@ Partial Public Module modPreRiv1
         CheckFileVersion(.PowFile, OldVersionFiles)
 
         For ib = 0 To .NumBranchesH - 1
-          ' The H and Q boundary files are both walked with the H branch count.
           CheckFileVersion(.BranchH(ib).USBCFile, OldVersionFiles)
           CheckFileVersion(.BranchH(ib).DSBCFile, OldVersionFiles)
+        Next
+        For ib = 0 To .NumBranchesQ - 1
           CheckFileVersion(.BranchQ(ib).USBCFile, OldVersionFiles)
           CheckFileVersion(.BranchQ(ib).DSBCFile, OldVersionFiles)
         Next
@@ -124,6 +125,8 @@ Partial Public Module modPreRiv1
                 SaveAuxFile(AuxFile, enumFileVersion.Version_2_1_3)
               End If
             End If
+          Next
+          For ib = 0 To .NumBranchesQ - 1
             If Not CheckFileVersion(.BranchQ(ib).USBCFile) Then
               AuxFile = New clsAux(.BranchQ(ib).USBCFile, enumFileType.BCFQ)
               If LoadAuxFile(AuxFile, False, False) Then

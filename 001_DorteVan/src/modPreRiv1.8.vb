@@ -264,13 +264,14 @@ Partial Public Module modPreRiv1
                                     If .Name <> Hydro.Branch(i).XSect(X).Name Then
                                         If NameWarn = False Then
                                             ' The mismatch list sits beside the water quality file
-                                            ' and is started only on the first mismatch.
+                                            ' and is started only on the first mismatch of all
+                                            ' branches.
                                             Dim QNPErr As String = Path.GetDirectoryName(QNPFile) & "\QNPErr.txt"
                                             WarningMsg("The cross section named {0} found in this Water Quality input file does not match the name of the corresponding cross section name in the Hydrodynamic input file: {1}. DorteVan does not require these names to match in order to run correctly. However, it is highly recommended that they do match to avoid errors in interpretation of model results. This warning may also be appearing because there is a mismatch in the number of cross sections between the H and Q models--please check your input carefully.\n\nThere may be other name mismatches between these two files; however, this message will not be repeated for each occurrence. A complete list can be found in the file named {2}",
                                                             .Name, Hydro.Branch(i).XSect(X).Name, QNPErr)
                                             NameWarn = True
 
-                                            F2 = New StreamWriter(QNPErr)
+                                            If F2 Is Nothing Then F2 = New StreamWriter(QNPErr)
                                         End If
                                         F2?.WriteLine(StringFormat("Cross section name mismatch; QNP: {0}; HNP: {1}", .Name, Hydro.Branch(i).XSect(X).Name))
                                     End If

@@ -880,8 +880,8 @@ Partial Public Module modPreRiv1
                       "number has therefore been reset to the maximum " & _
                       "allowable value and the associated cross section " & _
                       "name ({2}) has been assigned.", _
-                      .Node, NodeTest - 1, Hydro.Branch(Hydro.NumBranches).XSect(Hydro.Branch(Hydro.NumBranches).NumXSects).Name)
-                  .Name = Hydro.Branch(Hydro.NumBranches).XSect(Hydro.Branch(Hydro.NumBranches).NumXSects).Name
+                      .Node, NodeTest, Hydro.Branch(Hydro.NumBranches - 1).XSect(Hydro.Branch(Hydro.NumBranches - 1).NumXSects - 1).Name)
+                  .Name = Hydro.Branch(Hydro.NumBranches - 1).XSect(Hydro.Branch(Hydro.NumBranches - 1).NumXSects - 1).Name
                   CheckModified = True
                 End If
 

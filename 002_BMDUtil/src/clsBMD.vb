@@ -188,6 +188,7 @@ Public Class clsBMD
         ' bytes, matching the fixed field widths.
         _BR = New BinaryReader(_File, System.Text.Encoding.ASCII)
         _BW = New BinaryWriter(_File, System.Text.Encoding.ASCII)
+        IsFileOpen = True
 
       Else
 
@@ -323,7 +324,8 @@ Public Class clsBMD
   ''' </summary>
   Private Function NullString(ByVal s As String, ByVal length As Integer) As Char()
     'purpose: return an array of chars of size "length" ending with a null terminating character
-    Dim chars() As Char = s.ToCharArray()
+    ' A name never assigned is written as an empty one.
+    Dim chars() As Char = If(s, "").ToCharArray()
     ReDim Preserve chars(length - 1)
     chars(length - 1) = vbNullChar
     Return chars
@@ -513,7 +515,8 @@ Public Class clsBMD
       .Version = 2
       If _Times IsNot Nothing Then
         .StartTime = _Times(0)
-        .EndTime = _Times(_Times.Length - 1)
+        ' Slots past NumTimes are spare, so the end is the last time written.
+        .EndTime = _Times(Math.Max(.NumTimes, 1) - 1)
       End If
 
       'write, and get old time and seed times

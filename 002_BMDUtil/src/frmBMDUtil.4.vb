@@ -352,7 +352,9 @@ Partial Public Class frmBMDUtil
                             ' written to the header after the last frame.
                             For i2 = stIDX To endIDX : sdt.Add(lstDta(IDX).Time(i2)) : Next
                             For i2 = stIDX To endIDX
-                                If IsCancelled Then Exit For
+                                ' Cancelling closes the partly written output and returns before
+                                ' the merged file is opened.
+                                If IsCancelled Then bmd.Close() : Exit Sub
                                 ' Conc returns one time step as a segment-by-variable array, from
                                 ' which the selected subset is copied.
                                 Dim Conc(,) As Single = lstDta(IDX).Conc(i2, True)
