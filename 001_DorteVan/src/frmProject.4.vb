@@ -327,14 +327,13 @@ Partial Friend Class frmProject
             End Select
         End If
 
-        ' FileName is taken only once the chosen file has loaded, so a refused close or a failed
+        ' LoadPRJFile sets FileName only once the chosen file opens, so a refused close or a failed
         ' load keeps the current project's name.
         If CloseAllForms() Then
             Dim b As Boolean = False
             ' b comes back from LoadPRJFile and is applied as the Modified flag below. It is set
             ' after LoadForm and CheckFileVersions, so it overrides any flag they raise.
             If LoadPRJFile(FileName, b) Then
-                Project.FileName = FileName
                 ' Load Heads Node Points File & Other Files
                 HNPLoaded = False
                 LoadHNPFile(Project.HNPFile, True)
@@ -444,7 +443,6 @@ Partial Friend Class frmProject
 
                 Dim b As Boolean = False
                 If LoadPRJFile(File, b) Then
-                    Project.FileName = File
                     ' Load Heads Node Points File if one specified; other files handled by frmHnp
                     CheckFileVersions()
                     HNPLoaded = False
